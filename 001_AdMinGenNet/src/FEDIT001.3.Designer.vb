@@ -1,0 +1,49 @@
+Partial Class FEDIT001
+    Inherits AdMinGenNet.FBASE001
+
+    Friend WithEvents tb_Cellules As System.Windows.Forms.ToolStrip
+    Private WithEvents tb_cells As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_horizontallines As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_verticallines As System.Windows.Forms.ToolStripButton
+    Private WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents tb_borderleft As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_bordertop As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_borderright As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_borderbottom As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_borderouter As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_borderinner As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_noborder As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tb_borderstyle As System.Windows.Forms.ToolStripDropDownButton
+    Private WithEvents tb_borderstylethinline As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstylemediumline As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstylethickline As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstyledotted As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstyledashed As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstylemediumdashed As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents tb_borderstyledoubleline As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tb_RowCol As System.Windows.Forms.ToolStrip
+    Private WithEvents tb_addrow As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_addcolumn As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_removerow As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_removecolumn As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_merge As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tb_savewidth As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tb_applywidth As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tb_saveheight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tb_applyheight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tb_Images As System.Windows.Forms.ToolStrip
+    Private WithEvents tb_celltype_image As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_attach_image As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tb_Align As System.Windows.Forms.ToolStrip
+    Private WithEvents tb_alignleft As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_centerh As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_alignright As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_justifyh As System.Windows.Forms.ToolStripButton
+    Private WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Private WithEvents tb_aligntop As System.Windows.Forms.ToolStripButton
+    Private WithEvents tb_centerv As System.Windows.Forms.ToolStripButton
+End Class
