@@ -1,0 +1,42 @@
+''' <summary>
+''' The calendar of cMetaM's date mode: ShowCal opens it below the calling control on the given date
+''' (today when the text is not a date), and the date picked is handed back through DateSelected.
+''' </summary>
+Public Class FDATE001
+    Inherits Form
+
+    Public Event DateSelected(ByVal dDate As String)
+
+    Private WithEvents cal As MonthCalendar
+
+    Public Sub New(ByVal sDate As String)
+        FormBorderStyle = FormBorderStyle.FixedToolWindow
+        ShowInTaskbar = False
+        StartPosition = FormStartPosition.Manual
+        KeyPreview = True
+        cal = New MonthCalendar With {.MaxSelectionCount = 1, .Location = New Point(0, 0)}
+        Controls.Add(cal)
+        ClientSize = cal.Size
+        SetDate(sDate)
+    End Sub
+
+    Private Sub SetDate(ByVal sDate As String)
+        If IsDate(sDate) Then cal.SetDate(CDate(sDate)) Else cal.SetDate(Today)
+    End Sub
+
+    Public Sub ShowCal(ByVal ctl As Control, ByVal sDate As String)
+        SetDate(sDate)
+        Location = ctl.PointToScreen(New Point(0, ctl.Height))
+        ShowDialog(ctl.FindForm())
+    End Sub
+
+    Private Sub cal_DateSelected(ByVal sender As Object, ByVal e As DateRangeEventArgs) Handles cal.DateSelected
+        Hide()
+        RaiseEvent DateSelected(e.Start.ToShortDateString)
+    End Sub
+
+    Private Sub FDATE001_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Hide()
+    End Sub
+
+End Class

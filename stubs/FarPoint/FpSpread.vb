@@ -1,0 +1,1 @@
+' Stand-in for the FarPoint Spread grid (FarPoint.Win.Spread and below): not served by any registry.

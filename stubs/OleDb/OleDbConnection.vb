@@ -1,0 +1,1 @@
+' Stand-in for System.Data.OleDb over SQLite (Mono.Data.Sqlite).

@@ -1,0 +1,1 @@
+' Stand-in for ScintillaNET.Scintilla: a plain text-editing control.

@@ -1,0 +1,29 @@
+#!/usr/bin/env bash
+# Installs what is missing (Mono, Xvfb, sqlite3), builds every part (BoulesNet.sln) and runs the tests
+# under Mono and Xvfb. Prints the xunit summaries and ends with 'N passed, N failed'.
+set -u
+cd "$(dirname "$0")"
+need=()
+command -v mono >/dev/null || need+=(mono-complete)
+command -v xvfb-run >/dev/null || need+=(xvfb xauth)
+command -v sqlite3 >/dev/null || need+=(sqlite3)
+[ -e /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ] || need+=(mono-complete)
+if [ ${#need[@]} -gt 0 ]; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null || exit 1
+fi
+export MONO_IOMAP=all LANG=${TEST_LANG:-fr_CH.UTF-8}
+dotnet build BoulesNet.sln -nologo -v q 2>&1 | grep -E "error|Build succeeded|Warn.*\(s\)|Error\(s\)" | sort -u
+[ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
+runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+passed=0; failed=0
+for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
+  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1)
+  echo "$out" | grep -E "\[FAIL\]|Total:" 
+  line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
+  if [ -z "$line" ]; then echo "$dll: runner gave no summary"; echo "$out" | tail -20; failed=$((failed+1)); continue; fi
+  t=$(echo "$line" | sed -E 's/.*Total: ([0-9]+).*/\1/'); e=$(echo "$line" | sed -E 's/.*Errors: ([0-9]+).*/\1/')
+  f=$(echo "$line" | sed -E 's/.*Failed: ([0-9]+).*/\1/'); s=$(echo "$line" | sed -E 's/.*Skipped: ([0-9]+).*/\1/')
+  passed=$((passed + t - f - s)); failed=$((failed + f + e))
+done
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ]
