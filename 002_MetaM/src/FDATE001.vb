@@ -7,14 +7,16 @@ Public Class FDATE001
 
     Public Event DateSelected(ByVal dDate As String)
 
-    Private WithEvents cal As MonthCalendar
+    Friend WithEvents cal As MonthCalendar
 
     Public Sub New(ByVal sDate As String)
         FormBorderStyle = FormBorderStyle.FixedToolWindow
         ShowInTaskbar = False
         StartPosition = FormStartPosition.Manual
         KeyPreview = True
-        cal = New MonthCalendar With {.MaxSelectionCount = 1, .Location = New Point(0, 0)}
+        ' Arial: under Mono, MonthCalendar draws no day numbers in DejaVu Sans, the stand-in for
+        ' the default font.
+        cal = New MonthCalendar With {.MaxSelectionCount = 1, .Location = New Point(0, 0), .Font = New Font("Arial", 9.0!)}
         Controls.Add(cal)
         ClientSize = cal.Size
         SetDate(sDate)

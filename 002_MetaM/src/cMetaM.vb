@@ -411,7 +411,7 @@ Public Class cMetaM
                     Else
                         Text = msk.Text
                     End If
-                Case TypeOfControl.cpmJauge
+                Case TypeOfControl.cpmJauge, TypeOfControl.cpmLabel
                     Text = lbl.Text
                 Case Else
                     Text = ""
@@ -421,6 +421,8 @@ Public Class cMetaM
             Select Case _TypeCtl
                 Case TypeOfControl.cpmTextBox, TypeOfControl.cpmD2, TypeOfControl.cpmTextBoxMulti
                     txt.Text = Value
+                Case TypeOfControl.cpmLabel
+                    lbl.Text = Value
                 Case TypeOfControl.cpmComboBox
                     ' An empty value clears the selection instead of being matched against the
                     ' items.

@@ -11,12 +11,14 @@ Public Module fonctions
     Public geDate As cMetaM.TypeOfDate = cMetaM.TypeOfDate.DMY
     Public gMskDate As Object
 
-    ''' <summary>True when the text is a whole date of the form of gsMaskDate.</summary>
+    ''' <summary>
+    ''' True when the text is a whole date that CDate reads in the current culture, the test
+    ''' cMetaM makes before each CDate of a date text. The masked box's blanks ("14.__.2026") and
+    ''' dates that do not exist ("31.02.2026") fail it. The day.month.year form of gsMaskDate is
+    ''' read as such only under a culture that writes dates so (a Swiss one, e.g. de-CH or fr-CH).
+    ''' </summary>
     Public Function Is_Date(ByVal sDate As String) As Boolean
-        Dim d As Date
-        If sDate Is Nothing Then Return False
-        Return Date.TryParseExact(sDate.Trim, New String() {gsMaskDate, "d.M.yyyy", "dd/MM/yyyy", "d/M/yyyy", "yyyy-MM-dd"},
-                                  Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) OrElse IsDate(sDate)
+        Return IsDate(sDate)
     End Function
 
 End Module

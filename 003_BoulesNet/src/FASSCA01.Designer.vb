@@ -519,7 +519,7 @@ Partial Class FASSCA01
         Me.d2Joue.SelStart = 0
         Me.d2Joue.Size = New System.Drawing.Size(90, 23)
         Me.d2Joue.TabIndex = 11
-        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.Metam_ComboBox
+        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Joue.ValeurDefaut = Nothing
         Me.d2Joue.Visible = False
         '
@@ -800,7 +800,7 @@ Partial Class FASSCA01
         Me.datSort.SelStart = 0
         Me.datSort.Size = New System.Drawing.Size(90, 23)
         Me.datSort.TabIndex = 9
-        Me.datSort.TypeCtl = MetaM.cMetaM.TypeOfControl.Metam_MaskDate
+        Me.datSort.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datSort.ValeurDefaut = Nothing
         '
         'datEntr
@@ -820,7 +820,7 @@ Partial Class FASSCA01
         Me.datEntr.SelStart = 0
         Me.datEntr.Size = New System.Drawing.Size(90, 23)
         Me.datEntr.TabIndex = 7
-        Me.datEntr.TypeCtl = MetaM.cMetaM.TypeOfControl.Metam_MaskDate
+        Me.datEntr.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datEntr.ValeurDefaut = Nothing
         '
         'lbl_DateFin

@@ -833,8 +833,8 @@ Friend Class FASSCA01
                                           Handles sprdOnglet2.KeyDown, sprdOnglet3.KeyDown
         Try
 
-            ' Keys are ignored until a mode is set.
-            If DescG.Mode = E_Mode.MODE_NONDEFINI Then Exit Sub
+            ' Keys are ignored in consultation.
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
             Call W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
 
         Catch ex As Exception

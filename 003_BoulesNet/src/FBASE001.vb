@@ -220,7 +220,7 @@ Public Class FBASE001
                     Z_Edition()
             End Select
 
-            glErreurDansAction = False
+            glErreurDansAction = -1
 
         Catch ex As Exception
             ' Keeps the error number and text for the caller instead of rethrowing.

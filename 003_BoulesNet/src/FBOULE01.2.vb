@@ -34,21 +34,21 @@ Partial Class FBOULE01
         btnValider.Enabled = Not mbConcVali And mbHabiAjou
         With DescG
             Select Case .OngletCourant
-                Case e_Onglet.ONGL_INFOS
+                Case ID_ONGLPRIN
                     btnRapp.Enabled = mbConcVali
                 Case 1
-                    GetBtnOnglet(Branche, e_Onglet.ONGL_ENGA, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = Not mbConcVali And mbHabiAjou
+                    GetBtnOnglet(Branche, ID_ONGLEQUI, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = Not mbConcVali And mbHabiAjou
                     btnCodeBarr.Enabled = Not mbConcVali And mbHabiAjou
                     ' Even while editable, adding teams and barcodes stays off for the losers' B
                     ' competition.
                     If (Not mbConcVali And mbHabiAjou) AndAlso mbConcBPerdants Then
-                        GetBtnOnglet(Branche, e_Onglet.ONGL_ENGA, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = False
+                        GetBtnOnglet(Branche, ID_ONGLEQUI, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = False
                         btnCodeBarr.Enabled = False
                     End If
                 Case 2
-                    GetBtnOnglet(Branche, e_Onglet.ONGL_POUL, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Visible = False
+                    GetBtnOnglet(Branche, ID_ONGLPOUL, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Visible = False
                     Dim iColMerge As Integer
-                    With GetSprdOnglet(Branche, e_Onglet.ONGL_POUL).ActiveSheet
+                    With GetSprdOnglet(Branche, ID_ONGLPOUL).ActiveSheet
                         If gtConcours(Branche).eType = E_TypeConcours.ePoules Or gtConcours(Branche).eType = E_TypeConcours.eGroupes Then
                             iColMerge = .GetColumnMerge(0)
                             ' The merge policy is changed only when it differs from the wanted
@@ -77,20 +77,20 @@ Partial Class FBOULE01
             Select Case .eType
                 Case E_TypeConcours.ePoules
                     gbEtatOngl(Branche)(2) = True
-                    Me.DescG.Onglets(e_Onglet.ONGL_POUL).TabPage.Text = Trad("Poules")
+                    Me.DescG.Onglets(ID_ONGLPOUL).TabPage.Text = Trad("Poules")
                     fraFiltPoul.Visible = True
                 Case E_TypeConcours.eElimDirecte, E_TypeConcours.eCascade
                     gbEtatOngl(Branche)(2) = False
                     fraFiltPoul.Visible = False
                 Case E_TypeConcours.eTir  'TIRE ; DECOUPE PAR POULES
                     gbEtatOngl(Branche)(2) = True
-                    Me.DescG.Onglets(e_Onglet.ONGL_POUL).TabPage.Text = Trad("Tir")
+                    Me.DescG.Onglets(ID_ONGLPOUL).TabPage.Text = Trad("Tir")
                     fraFiltPoul.Visible = False
                     btnTourFina.Enabled = False
 
                 Case E_TypeConcours.eGroupes
                     gbEtatOngl(Branche)(2) = True
-                    Me.DescG.Onglets(e_Onglet.ONGL_POUL).TabPage.Text = Trad("Groupes")
+                    Me.DescG.Onglets(ID_ONGLPOUL).TabPage.Text = Trad("Groupes")
                     fraFiltPoul.Visible = True
                 Case E_TypeConcours.eGroupeElargi, E_TypeConcours.eSystemeSuisse
                     fraFiltPoul.Visible = False
@@ -101,9 +101,9 @@ Partial Class FBOULE01
                     End If
                     gbEtatOngl(Branche)(2) = True
                     If gtConcours(Branche).eType = E_TypeConcours.eGroupeElargi Then
-                        Me.DescG.Onglets(e_Onglet.ONGL_POUL).TabPage.Text = Trad("Groupe")
+                        Me.DescG.Onglets(ID_ONGLPOUL).TabPage.Text = Trad("Groupe")
                     Else
-                        Me.DescG.Onglets(e_Onglet.ONGL_POUL).TabPage.Text = Trad("Système suisse")
+                        Me.DescG.Onglets(ID_ONGLPOUL).TabPage.Text = Trad("Système suisse")
                     End If
             End Select
         End With
@@ -266,8 +266,8 @@ Partial Class FBOULE01
 
     Private Sub ColorQuali(ByVal iRowCnt As Integer, ByVal iColQuali As Integer)
         Dim iRow As Integer
-        If DescG.OngletCourant = e_Onglet.ONGL_POUL Then
-            With GetSprdOnglet(Branche, e_Onglet.ONGL_POUL).ActiveSheet
+        If DescG.OngletCourant = ID_ONGLPOUL Then
+            With GetSprdOnglet(Branche, ID_ONGLPOUL).ActiveSheet
                 For iRow = 0 To iRowCnt
                     ' Qualified rows are recognised by the literal text "Oui". Disqualified rows
                     ' use "O" instead.
@@ -281,7 +281,7 @@ Partial Class FBOULE01
 
     Private Sub ColorDisquali(ByVal iRowCnt As Integer, ByVal iColDisquali As Integer)
         Dim iRow As Integer
-        If DescG.OngletCourant = 1 Or DescG.OngletCourant = e_Onglet.ONGL_POUL Then
+        If DescG.OngletCourant = 1 Or DescG.OngletCourant = ID_ONGLPOUL Then
             With GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
 
                 For iRow = 0 To iRowCnt
@@ -297,7 +297,7 @@ Partial Class FBOULE01
         Try
             ' The button is enabled only when the query loads at least one linked competition. On
             ' an exception the error is stacked and the button keeps its previous state.
-            btnAffiConcLie1.Enabled = db_SelectInSpread(Branche, "select LIBL,ID from \A where ID_CONCLIEA=$", GetSprdOnglet(Branche, e_Onglet.ONGL_INFOS)) > 0
+            btnAffiConcLie1.Enabled = db_SelectInSpread(Branche, "select LIBL,ID from \A where ID_CONCLIEA=$", GetSprdOnglet(Branche, ID_ONGLPRIN)) > 0
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "CharSprdConcLie", ex)
         End Try

@@ -32,10 +32,10 @@ Partial Friend Class FBOULE01
             'Contrôle si on peut ajouter une poule
             'NE FONCTIONNE PAS DANS LES CONCOURS A 1 TOUR
 
-            sTypeTirage = If(gtConcours(Branche).eGenr = E_GenrConcours.GENR_TETE, "A", "B")
+            sTypeTirage = If(gtConcours(Branche).eGenr = E_GenrConcours.eA, "A", "B")
 
             'nombre d'équipe à récupérer pour la constitution des poules
-            commande2 = CalcNbRecupEquiRequ(Branche, E_RecupEquipe.RECUP_TIRA, "A','B", sTypeTirage)
+            commande2 = CalcNbRecupEquiRequ(Branche, 6, "A','B", sTypeTirage)
 
             ' Nothing is checked when the select returns no row, and the function then returns
             ' True.
@@ -314,8 +314,8 @@ Partial Friend Class FBOULE01
         Try
 
             'Pour le rafraichissement gestion Enabled du Bouton doit être dissocié
-            Dim bPrev As Boolean = GetBtnOnglet(Branche, E_Onglet.ONG_01, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled
-            DescG.Onglets(E_Onglet.ONG_01).Refresh = True : DescG.Onglets(E_Onglet.ONG_02).Refresh = True
+            Dim bPrev As Boolean = GetBtnOnglet(Branche, ID_ONGLEQUI, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled
+            DescG.Onglets(ID_ONGLEQUI).Refresh = True : DescG.Onglets(ID_ONGLPOUL).Refresh = True
 
             RempDonn(Branche, htmDonn, Val(cboBase.Text), False, mbConcVali, chkQualBase.Checked)
 
@@ -323,7 +323,7 @@ Partial Friend Class FBOULE01
             CharSprdConcLie()
 
             Select Case DescG.OngletCourant
-                Case E_Onglet.ONG_01, E_Onglet.ONG_02
+                Case ID_ONGLEQUI, ID_ONGLPOUL
                     'Charge les informations dans la grille si la ligne est vide !!!
                     W_OngletCharger(Branche, DescG.OngletCourant)
                     ColorSpread()
@@ -349,12 +349,12 @@ Partial Friend Class FBOULE01
             If DescG.Etat Then
 
                 Select Case DescG.OngletCourant
-                    Case E_Onglet.ONG_01
+                    Case ID_ONGLEQUI
                         ' The Tag carries the selected row to FBOULE04: the row ID on tab 1, the
                         ' text of column 2 on tab 2, empty elsewhere.
                         DescG.Tag = W_GetCurrentOngletID(Branche)
-                    Case E_Onglet.ONG_02
-                        Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, E_Onglet.ONG_02).ActiveSheet
+                    Case ID_ONGLPOUL
+                        Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPOUL).ActiveSheet
                             DescG.Tag = mySpread.GetText(mySpread.ActiveRowIndex, 2)
                         End Using
                     Case Else
@@ -450,7 +450,7 @@ Partial Friend Class FBOULE01
             Dim sStr As String
             Dim sCurID As String = ""
 
-            Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, E_Onglet.WEB).ActiveSheet
+            Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPRIN).ActiveSheet
 
                 ' IDs are read from the last column of every row up to the last non-empty one.
                 ' Example: rows holding 12, 15 and 20 give "12,15,20", so the opened window can
@@ -496,7 +496,7 @@ Partial Friend Class FBOULE01
             ' The elimination route for the losers' competition runs before the validation and
             ' busy checks, and it ends the click on its own.
             If mbConcVali And mbConcBPerdants Then
-                If gtConcours(Branche).bRecupEquipe AndAlso gtConcours(Branche).eType = E_TypeConcours.eElimDirecte AndAlso gtConcours(Branche).eGenr > E_GenrConcours.GENR_TETE Then
+                If gtConcours(Branche).bRecupEquipe AndAlso gtConcours(Branche).eType = E_TypeConcours.eElimDirecte AndAlso gtConcours(Branche).eGenr > E_GenrConcours.eA Then
                     'Saisie des résultats à partir de la liste des joueurs : inscrits au B ou V1 qui sont à l'équipe rouge            
                     ValiderEliminationDirecte2()
                     Exit Sub
@@ -506,10 +506,10 @@ Partial Friend Class FBOULE01
             'si validation bloque tirage ( est  ce le seul blocage ? )
             If db_Select(Branche, "select VALI from \A where ID= $") = "O" Then
                 Z_InitConsultation()
-                DescG.Onglets(E_Onglet.ONG_02).Refresh = True : DescG.Onglets(E_Onglet.ONG_01).Refresh = True
+                DescG.Onglets(ID_ONGLPOUL).Refresh = True : DescG.Onglets(ID_ONGLEQUI).Refresh = True
                 'Charge les informations dans la grille si la ligne est vide !!!
-                W_OngletCharger(Branche, E_Onglet.ONG_01) : ColorSpread()
-                GetBtnOnglet(Branche, E_Onglet.ONG_01, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = False
+                W_OngletCharger(Branche, ID_ONGLEQUI) : ColorSpread()
+                GetBtnOnglet(Branche, ID_ONGLEQUI, E_IdxButtonOnglet.IDX_ONGLETAJOUTER).Enabled = False
                 ErrBox(ErrApp(55), E_IconErreur.ICON_EXCLAMATION)
                 Exit Sub
             End If
@@ -548,9 +548,9 @@ Partial Friend Class FBOULE01
                                 db_Commit(Branche)
 
                                 'Modif pour pas les groupements des tours doublement tirés
-                                DescG.Onglets(E_Onglet.ONG_01).Refresh = True
+                                DescG.Onglets(ID_ONGLEQUI).Refresh = True
                                 'Recharger la sheet TOURNOIS
-                                W_OngletCharger(Branche, E_Onglet.ONG_01)
+                                W_OngletCharger(Branche, ID_ONGLEQUI)
                                 ColorSpread()
 
                                 If mbConcBPerdants Then EtatCtlConcours() 'si un tour est tiré alors Mettre A JOUR
@@ -631,13 +631,13 @@ Partial Friend Class FBOULE01
         Try
 
             'Vient de la sheet des équipes
-            mbAffiEqui = DescG.OngletCourant = E_Onglet.ONG_01
+            mbAffiEqui = DescG.OngletCourant = ID_ONGLEQUI
             ZX_FenetreControler(Branche)
 
             mbAffiEqui = False
             If Not DescG.Etat Then Exit Sub
             Select Case DescG.OngletCourant
-                Case E_Onglet.ONG_01 'EMpile la fenêtre d'ajout
+                Case ID_ONGLEQUI 'EMpile la fenêtre d'ajout
                     ' The team list order is: disqualification, then whether a draw number is set,
                     ' then the number, then the player name.
                     EmpileFenetre(Branche, "FBOULE02", E_Mode.MODE_CREATION, "", "select ID from \Z", "ID_CONCOURS=$ order by DISQUALI,TIRAPOUL is not null,TIRAPOUL,NOM_JOUE", True)
@@ -657,15 +657,15 @@ Partial Friend Class FBOULE01
         Try
 
             'Vient de la sheet des équipes
-            mbAffiEqui = DescG.OngletCourant = E_Onglet.ONG_01
+            mbAffiEqui = DescG.OngletCourant = ID_ONGLEQUI
             ZX_FenetreControler(Branche)
 
             mbAffiEqui = False
             If Not DescG.Etat Then Exit Sub
             Select Case DescG.OngletCourant
-                Case E_Onglet.ONG_01
+                Case ID_ONGLEQUI
                     EmpileFenetre(Branche, "FBOULE02", E_Mode.MODE_CONSULTATION, W_GetCurrentOngletID(Branche), "select ID from \Z", "ID_CONCOURS=$ order by DISQUALI,TIRAPOUL is not null,TIRAPOUL,NOM_JOUE", True)
-                Case E_Onglet.ONG_02
+                Case ID_ONGLPOUL
                     ' With the pool filter on, only pools not finished (TERM='N') can be browsed.
                     EmpileFenetre(Branche, msFenetreGestion, E_Mode.MODE_CONSULTATION, W_GetCurrentOngletID(Branche), "select ID from POULES", If(optFiltPoul0.Checked, "TERM='N' and ", "") & "ID_CONCOURS=$ order by NUME", True)
             End Select

@@ -105,7 +105,7 @@ Partial Friend Class FBOULE01
             End If
 
             Select Case gtConcours(Branche).eType
-                Case E_TypeConcours.eInit, E_TypeConcours.eGroupes
+                Case E_TypeConcours.ePoules, E_TypeConcours.eGroupes
 
                     ' A finished competition, or one with no unfinished POULES row, selects
                     ' optFiltPoul1. Otherwise optFiltPoul0 is selected.

@@ -175,7 +175,7 @@ Partial Friend Class FBOULE01
 
                 ' A validated cascade can only be un-validated when its genre is
                 ' eMasculinTirage1960. Every other cascade stops here with message 429.
-                If gtConcours(Branche).eType = E_TypeConcours.eCascade AndAlso gtConcours(Branche).eGenr <> E_GenreConcours.eMasculinTirage1960 Then
+                If gtConcours(Branche).eType = E_TypeConcours.eCascade AndAlso gtConcours(Branche).eGenr <> E_GenrConcours.eA Then
                     ErrBox(ErrApp(429), E_IconErreur.ICON_INFORMATION)
                     W_TerminerAction()
                     Exit Sub
@@ -742,12 +742,12 @@ Private Sub ValiderPoules()
                 fJa = New FJAUGE01(Branche)
                 fJa.NbJauges = 1
                 fJa.Libelle = Trad("Création des poules")
-                poules43(Branche, s43, s32, , , chkQualBase.Checked, Val(cboBase.Text))
+                poules43(Branche, s43, s32, True, False, chkQualBase.Checked, Val(cboBase.Text))
                 ' The gauge runs over the number of pools.
                 fJa(0) = s43 + s32
                 Dim sIDPOUL As String
                 For bv = 1 To s43
-                    fJa.set_ActValue(0, bv)
+                    fJa.ActValue(0) = bv
                     ' POULES and POUEQU IDs are both drawn from the "POULES" sequence.
                     sIDPOUL = db_NextID("POULES")
                     sSQL = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sIDPOUL, bv)
@@ -758,7 +758,7 @@ Private Sub ValiderPoules()
                     Next
                 Next
                 For bv = 1 To s32
-                    fJa.set_ActValue(0, s43 + bv)
+                    fJa.ActValue(0) = s43 + bv
                     sIDPOUL = db_NextID("POULES")
                     sSQL = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sIDPOUL, s43 + bv)
                     db_Exec(Branche, sSQL)
@@ -768,7 +768,7 @@ Private Sub ValiderPoules()
                         db_Exec(Branche, sSQL)
                     Next
                 Next
-                RempDonn(Branche, htmDonn, Val(cboBase.Text), True, , chkQualBase.Checked)
+                RempDonn(Branche, htmDonn, Val(cboBase.Text), True, True, chkQualBase.Checked)
 
                 ' After the draw, qualification is reset and disqualified teams lose their draw
                 ' number.

@@ -231,7 +231,7 @@ Partial Class FBOULE01
         Me.d2ConcLieA.SelStart = 0
         Me.d2ConcLieA.Size = New System.Drawing.Size(866, 23)
         Me.d2ConcLieA.TabIndex = 5
-        Me.d2ConcLieA.TypeCtl = MetaM.cMetaM.TypeOfControl.Combo
+        Me.d2ConcLieA.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2ConcLieA.ValeurDefaut = Nothing
         Me.d2ConcLieA.Width = 866
         '
@@ -1190,7 +1190,7 @@ Partial Class FBOULE01
         Me.datConc.SelStart = 0
         Me.datConc.Size = New System.Drawing.Size(90, 23)
         Me.datConc.TabIndex = 3
-        Me.datConc.TypeCtl = MetaM.cMetaM.TypeOfControl.datePicker
+        Me.datConc.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datConc.ValeurDefaut = Nothing
         '
         'mskHeur
@@ -1210,7 +1210,7 @@ Partial Class FBOULE01
         Me.mskHeur.SelStart = 0
         Me.mskHeur.Size = New System.Drawing.Size(38, 23)
         Me.mskHeur.TabIndex = 5
-        Me.mskHeur.TypeCtl = MetaM.cMetaM.TypeOfControl.TimeMask
+        Me.mskHeur.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.mskHeur.ValeurDefaut = Nothing
         Me.mskHeur.Width = 38
         '
@@ -1230,7 +1230,7 @@ Partial Class FBOULE01
         Me.d2Club.SelStart = 0
         Me.d2Club.Size = New System.Drawing.Size(209, 23)
         Me.d2Club.TabIndex = 8
-        Me.d2Club.TypeCtl = MetaM.cMetaM.TypeOfControl.Combo
+        Me.d2Club.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Club.ValeurDefaut = Nothing
         Me.d2Club.Width = 209
         '

@@ -102,7 +102,7 @@ Partial Class FBOULE01
                 If lsGenr = mtID.ID_GENR_B Then
                     ' This applies only when the genre becomes B and CalcNbEquiElimDire returns
                     ' exactly 1. A positive result of check 5 then blocks the team merge.
-                    If CalcNbEquiElimDire(Branche) = 1 Then
+                    If CalcNbEquiElimDire(Branche, -1) = 1 Then
                         lsSql = CalcNbRecupEquiRequ(Branche, 5)
                         If Val(db_Select(Branche, lsSql)) > 0 Then
                             ' This rule is used throughout. When lblVali is "O", the user may
@@ -511,7 +511,7 @@ Partial Class FBOULE01
 
         Try
             ' Navigation is ignored outside consultation mode.
-            If DescG.Mode <> E_Mode.consultation Then Exit Sub
+            If DescG.Mode <> E_Mode.MODE_CONSULTATION Then Exit Sub
             'Control et recalcule des valeurs calculées
             ZX_FenetreControler(Branche)
             ' ZX_FenetreControler reports its result through DescG.Etat. False leaves the current
@@ -544,7 +544,7 @@ Partial Class FBOULE01
             lsTexte = ""
 
             ' Any competition type other than normal gets only messages 381 and 382.
-            If gtConcours(Branche).eType <> E_TypeConcours.eNormal Then
+            If gtConcours(Branche).eType <> E_TypeConcours.ePoules Then
                 lsTexte = RempDonnP3Trad(1)
             Else
 

@@ -297,7 +297,7 @@ Partial Class FBOULE02
         Me.d2AjoutEquipe.SelStart = 0
         Me.d2AjoutEquipe.Size = New System.Drawing.Size(90, 23)
         Me.d2AjoutEquipe.TabIndex = 11
-        Me.d2AjoutEquipe.TypeCtl = MetaM.cMetaM.TypeOfControl.MOD_LIST2
+        Me.d2AjoutEquipe.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2AjoutEquipe.ValeurDefaut = Nothing
         Me.d2AjoutEquipe.Visible = False
         '
@@ -325,7 +325,7 @@ Partial Class FBOULE02
         Me.d2CantEtra.SelStart = 0
         Me.d2CantEtra.Size = New System.Drawing.Size(90, 23)
         Me.d2CantEtra.TabIndex = 10
-        Me.d2CantEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.MOD_LIST2
+        Me.d2CantEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2CantEtra.ValeurDefaut = Nothing
         Me.d2CantEtra.Visible = False
         '
@@ -353,7 +353,7 @@ Partial Class FBOULE02
         Me.d2ClubEtra.SelStart = 0
         Me.d2ClubEtra.Size = New System.Drawing.Size(90, 23)
         Me.d2ClubEtra.TabIndex = 9
-        Me.d2ClubEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.MOD_LIST2
+        Me.d2ClubEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2ClubEtra.ValeurDefaut = Nothing
         Me.d2ClubEtra.Visible = False
         '
@@ -397,7 +397,7 @@ Partial Class FBOULE02
         Me.d2AjoutLettre.SelStart = 0
         Me.d2AjoutLettre.Size = New System.Drawing.Size(90, 23)
         Me.d2AjoutLettre.TabIndex = 8
-        Me.d2AjoutLettre.TypeCtl = MetaM.cMetaM.TypeOfControl.MOD_LIST2
+        Me.d2AjoutLettre.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2AjoutLettre.ValeurDefaut = Nothing
         Me.d2AjoutLettre.Visible = False
         '

@@ -324,7 +324,7 @@ Friend Class FBOULE02
                         ' its first column (ID) is what ValueBox returns.
                         viRows = db_Select(Branche, String.Format("select ID,iif(TIRAPOUL is null,'Sans numéro','Equipe ' & TIRAPOUL) & ' - ' & iif(NOM_JOUE like {0}, NOM_JOUE, CHEFEQUI)
                                            from EQUIPE where (NOM_JOUE like {1} or CHEFEQUI like {2}) and ID_CONCOURS={3} order by TIRAPOUL,CHEFEQUI", vsID, vsID, vsID, gtConcours(Branche).sID), vasLigne)
-                        ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.MOD_COMBO
+                        ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                         ErrMsg.Combo = vasLigne
                         ErrMsg.BoxVisi = True
                         vsID = ""
@@ -1170,7 +1170,7 @@ Friend Class FBOULE02
                 W_EtatBtn(Branche, E_Button.BTN_GESTION, E_EtatCtl.ETAT_ENABLED, False, E_IdxButtonGestion.IDX_SUPPRIMER)
             ElseIf gtConcours(Branche).eType = E_TypeConcours.eElimDirecte And gtConcours(Branche).eGenr = E_GenrConcours.eB Then
                 ' This only applies to a direct-elimination competition of genre B.
-                If CalcNbEquiElimDire(Branche) = 1 Then
+                If CalcNbEquiElimDire(Branche, -1) = 1 Then
                     'C'est la dernière équipe du concours, donc on interdit la suppression
                     W_EtatBtn(Branche, E_Button.BTN_GESTION, E_EtatCtl.ETAT_ENABLED, False, E_IdxButtonGestion.IDX_CREER)
                     W_EtatBtn(Branche, E_Button.BTN_GESTION, E_EtatCtl.ETAT_ENABLED, False, E_IdxButtonGestion.IDX_SUPPRIMER)

@@ -104,7 +104,7 @@ Friend Class FBOULE03
                                 db_Select(Branche, String.Format("select P.ID,'Poule '&P.NUME&' - '&iif(E.NOM_JOUE like {0}, E.NOM_JOUE, E.CHEFEQUI) from POULES P,POUEQU PE,EQUIPE E 
                                            where P.ID=PE.ID_POUL and PE.ID_EQUI=E.ID and (E.NOM_JOUE like {1} or E.CHEFEQUI like {2}) 
                                            and E.ID_CONCOURS={3} order by P.NUME", soId, soId, soId, gtConcours(Branche).sID), saNume_Pare)
-                                ErrMsg.TypeCtl = E_TypeCtl.CTL_COMBO
+                                ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                                 ErrMsg.Combo = saNume_Pare
                                 ErrMsg.BoxVisi = True
                                 soId = ""

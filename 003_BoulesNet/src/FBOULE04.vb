@@ -176,15 +176,15 @@ Public Class FBOULE04
             cboEqui.BackColor = CHAMP_OBLIGATOIRE
             cboTour.BackColor = CHAMP_OBLIGATOIRE
             txtTira.BackColor = CHAMP_OBLIGATOIRE
-            If IsID(fDescG(Branche, E_Onglets.ONGL_SELECTION).Tag) Then
-                Select Case fDescG(Branche, E_Onglets.ONGL_SELECTION).CodeOuti
+            If IsID(fDescG(Branche, 1).Tag) Then
+                Select Case fDescG(Branche, 1).CodeOuti
                     Case "FBOULE01", "FBOULE03", "FTERRA04"
                         'MONTER EN OFFICE
                         cboEqui.SelectedIndex = -1
                         ' Going through -1 makes SelectedIndexChanged fire even when the same team
                         ' was already selected, so the round is recomputed.
-                        cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), fDescG(Branche, E_Onglets.ONGL_SELECTION).Tag)
-                        fDescG(Branche, E_Onglets.ONGL_SELECTION).Tag = ""
+                        cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), fDescG(Branche, 1).Tag)
+                        fDescG(Branche, 1).Tag = ""
                 End Select
             End If
         Catch ex As Exception
@@ -1087,8 +1087,8 @@ Public Class FBOULE04
 
 
             ' This must run before PositionneCboPers, which reads and empties the same Tag.
-            If IsID(fDescG(Branche, E_Onglets.ONGL_SELECTION).Tag) Then
-                DescG.CurrOngletID = db_Format(fDescG(Branche, E_Onglets.ONGL_SELECTION).Tag)
+            If IsID(fDescG(Branche, 1).Tag) Then
+                DescG.CurrOngletID = db_Format(fDescG(Branche, 1).Tag)
             End If
 
             ZX_InitConsultation(Branche, ChampsEcran)

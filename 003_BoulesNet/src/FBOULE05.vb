@@ -513,7 +513,7 @@ TestBase:
             mbTirage = False
 
             ' Ne pas extraire les jokers
-            mdlDBTools.set_db_ExtraitJokers(Branche, False)
+            mdlDBTools.db_ExtraitJokers(Branche) = False
 
             ' Mise en évidence de la première étape
             chkEtapTira0.ForeColor = Color.Blue
@@ -552,7 +552,7 @@ TestBase:
             Select Case mdlBoulesTerrains.gtConcours(Branche).eType
                 Case mdlBoules.E_TypeConcours.ePoules
                     ' Extraire les jokers
-                    mdlDBTools.set_db_ExtraitJokers(Branche, True)
+                    mdlDBTools.db_ExtraitJokers(Branche) = True
 
                     ' Jokers are extracted only while the pool counts are computed.
                     mdlBoules.poules43(Branche, iNbPoules, iNbPoules4, False, False, mbQualBase, miBase)
@@ -573,7 +573,7 @@ TestBase:
                     End If
 
                     ' Ne plus extraire les jokers
-                    mdlDBTools.set_db_ExtraitJokers(Branche, False)
+                    mdlDBTools.db_ExtraitJokers(Branche) = False
 
                 Case mdlBoules.E_TypeConcours.eGroupes
                     ' Calcul des groupes
@@ -1167,7 +1167,7 @@ TestBase:
             mvPoul = Nothing
             cdRepartition = Nothing
             ' Joker extraction is switched back on at every exit, including the early ones.
-            mdlDBTools.set_db_ExtraitJokers(Branche, True)
+            mdlDBTools.db_ExtraitJokers(Branche) = True
         End Try
     End Sub
 

@@ -404,7 +404,7 @@ Partial Class FBOULE06
         Me.mskHeurFin.SelStart = 0
         Me.mskHeurFin.Size = New System.Drawing.Size(38, 23)
         Me.mskHeurFin.TabIndex = 5
-        Me.mskHeurFin.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.mskHeurFin.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.mskHeurFin.ValeurDefaut = Nothing
         Me.mskHeurFin.Width = 38
         '
@@ -433,7 +433,7 @@ Partial Class FBOULE06
         Me.mskHeurDebu.SelStart = 0
         Me.mskHeurDebu.Size = New System.Drawing.Size(38, 23)
         Me.mskHeurDebu.TabIndex = 2
-        Me.mskHeurDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.mskHeurDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.mskHeurDebu.ValeurDefaut = Nothing
         Me.mskHeurDebu.Width = 38
         '
@@ -454,7 +454,7 @@ Partial Class FBOULE06
         Me.datDateFin.SelStart = 0
         Me.datDateFin.Size = New System.Drawing.Size(90, 23)
         Me.datDateFin.TabIndex = 4
-        Me.datDateFin.TypeCtl = MetaM.cMetaM.TypeOfControl.Datee
+        Me.datDateFin.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDateFin.ValeurDefaut = Nothing
         '
         'datDateDebu
@@ -474,7 +474,7 @@ Partial Class FBOULE06
         Me.datDateDebu.SelStart = 0
         Me.datDateDebu.Size = New System.Drawing.Size(90, 23)
         Me.datDateDebu.TabIndex = 1
-        Me.datDateDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.Datee
+        Me.datDateDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDateDebu.ValeurDefaut = Nothing
         '
         'txtJury
@@ -1550,7 +1550,7 @@ Partial Class FBOULE06
         Me.txtTemps6.SelStart = 0
         Me.txtTemps6.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps6.TabIndex = 46
-        Me.txtTemps6.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps6.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps6.ValeurDefaut = Nothing
         Me.txtTemps6.Width = 38
         '
@@ -1571,7 +1571,7 @@ Partial Class FBOULE06
         Me.txtTemps5.SelStart = 0
         Me.txtTemps5.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps5.TabIndex = 39
-        Me.txtTemps5.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps5.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps5.ValeurDefaut = Nothing
         Me.txtTemps5.Width = 38
         '
@@ -1592,7 +1592,7 @@ Partial Class FBOULE06
         Me.txtTemps4.SelStart = 0
         Me.txtTemps4.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps4.TabIndex = 32
-        Me.txtTemps4.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps4.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps4.ValeurDefaut = Nothing
         Me.txtTemps4.Width = 38
         '
@@ -1613,7 +1613,7 @@ Partial Class FBOULE06
         Me.txtTemps3.SelStart = 0
         Me.txtTemps3.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps3.TabIndex = 25
-        Me.txtTemps3.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps3.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps3.ValeurDefaut = Nothing
         Me.txtTemps3.Width = 38
         '
@@ -1634,7 +1634,7 @@ Partial Class FBOULE06
         Me.txtTemps2.SelStart = 0
         Me.txtTemps2.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps2.TabIndex = 18
-        Me.txtTemps2.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps2.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps2.ValeurDefaut = Nothing
         Me.txtTemps2.Width = 38
         '
@@ -1655,7 +1655,7 @@ Partial Class FBOULE06
         Me.txtTemps1.SelStart = 0
         Me.txtTemps1.Size = New System.Drawing.Size(38, 23)
         Me.txtTemps1.TabIndex = 11
-        Me.txtTemps1.TypeCtl = MetaM.cMetaM.TypeOfControl.Horaire
+        Me.txtTemps1.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.txtTemps1.ValeurDefaut = Nothing
         Me.txtTemps1.Width = 38
         '

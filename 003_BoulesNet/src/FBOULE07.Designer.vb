@@ -315,7 +315,7 @@ Partial Class FBOULE07
 		Me.d2CantEtra.SelStart = 0
 		Me.d2CantEtra.Size = New System.Drawing.Size(90, 23)
 		Me.d2CantEtra.TabIndex = 16
-		Me.d2CantEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.eScreen
+		Me.d2CantEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
 		Me.d2CantEtra.ValeurDefaut = Nothing
 		Me.d2CantEtra.Visible = False
 		'
@@ -335,7 +335,7 @@ Partial Class FBOULE07
 		Me.d2ClubEtra.SelStart = 0
 		Me.d2ClubEtra.Size = New System.Drawing.Size(90, 23)
 		Me.d2ClubEtra.TabIndex = 17
-		Me.d2ClubEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.eScreen
+		Me.d2ClubEtra.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
 		Me.d2ClubEtra.ValeurDefaut = Nothing
 		Me.d2ClubEtra.Visible = False
 		'

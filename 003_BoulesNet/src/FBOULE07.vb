@@ -272,7 +272,7 @@ Friend Class FBOULE07
 
 				Select Case Index
 
-					Case E_IdxButtonGestion.IDX_AJOUTER
+					Case E_IdxButtonGestion.IDX_CREER
 						CreeNlleEqui()
 
 					Case Else

@@ -1063,11 +1063,11 @@ Partial Friend Class FBOULE08
                 sRequete = $"TIRSOR where STAD={sTire} and TYPE='E' and NUME>0 and ID_EQUI={sID_EQUI} and ID_CONCOURS={gtConcours(Branche).sID}"
                 If db_SelectCount(Branche, sRequete) = 0 Then
                     Select Case CInt(sTire)
-                        Case 0
-                            sRequete = Trad("le 1er match")
                         Case 1
-                            sRequete = Trad("le 2ème match")
+                            sRequete = Trad("le 1er match")
                         Case 2
+                            sRequete = Trad("le 2ème match")
+                        Case 3
                             sRequete = Trad("le 3ème match")
                     End Select
                     ErrBox(ErrApp(30, sRequete), E_IconErreur.ICON_EXCLAMATION)

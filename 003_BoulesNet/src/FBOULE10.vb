@@ -879,11 +879,11 @@ Friend Class FBOULE10
                         where (M3.ID_EQU1=Z.ID or M3.ID_EQU2=Z.ID) and M3.SCOR1 is not null and M3.TYPE='G' and M3.ID_CONCOURS={gtConcours(Branche).sID}),
                        Z.TIRASORTGROU from \A A,POUEQU P,\Z Z where Z.DISQUALI='N' and Z.ID=P.ID_EQUI and P.ID_POUL=A.ID and A.ID="
                     ' The jokers are expanded once on the fixed part of the query, and
-                    ' set_db_ExtraitJokers is switched off for the per-group queries built from
+                    ' db_ExtraitJokers is switched off for the per-group queries built from
                     ' it. The Finally block switches it back on, including after an early Exit Sub
                     ' on a tie.
                     sqlWhere = W_ExtraitJokers(Branche, sqlWhere)
-                    set_db_ExtraitJokers(Branche, False)
+                    db_ExtraitJokers(Branche) = False
                     For b = 0 To iNbPoules - 1
                         iNbPoules = db_Select(Branche, $"{sqlWhere}{db_FormatID(T1(0, b))} order by 2 desc,3 desc,4 desc", T2)
                         If iDiviGrou < iNbPoules Then
@@ -909,7 +909,7 @@ Friend Class FBOULE10
                             End If
                         End If
                     Next b
-                    set_db_ExtraitJokers(Branche, True)
+                    db_ExtraitJokers(Branche) = True
                     T1 = Nothing
                     T2 = Nothing
                     ' Global cut check: the last qualified team (key iRangMax - 1) against the
@@ -987,7 +987,7 @@ Friend Class FBOULE10
             ErrEmpile(NOM_MODULE, $"QualTourFina({iSystTenn})", ex)
 
         Finally
-            set_db_ExtraitJokers(Branche, True)
+            db_ExtraitJokers(Branche) = True
         End Try
     End Sub
 
@@ -1086,7 +1086,7 @@ Friend Class FBOULE10
                   from \A A,POUEQU P,\Z Z
                   where Z.ID=P.ID_EQUI and P.ID_POUL=A.ID and A.ID="
             sql = W_ExtraitJokers(Branche, sql)
-            set_db_ExtraitJokers(Branche, False)
+            db_ExtraitJokers(Branche) = False
 
             If iNbPoule = 1 Then
                 ' Dans ce cas, peu de travail pour récupérer les données.
@@ -1185,7 +1185,7 @@ Friend Class FBOULE10
             ErrAffiche(NOM_MODULE, "CalcClasGlob", ex)
 
         Finally
-            set_db_ExtraitJokers(Branche, True)
+            db_ExtraitJokers(Branche) = True
         End Try
     End Sub
 

@@ -524,7 +524,7 @@ Partial Friend Class FBOULE11
             ' Once the save ends in normal mode, the other tab is flagged for reload so it shows
             ' the same edits.
             btnOngletModifierClick(DescG.OngletCourant)
-            If DescG.Mode = E_Mode.Normal Then
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                 ColorSpread()
                 If DescG.OngletCourant = ID_ONGLTIRASTAD Then
                     DescG.Onglets(ID_ONGLTIRAEQUI).Refresh = True
@@ -541,7 +541,7 @@ Partial Friend Class FBOULE11
         Try
             K_Onglet_Annuler(Branche, DescG.OngletCourant)
             ' Shading is redone only after leaving edit mode.
-            If DescG.Mode = E_Mode.Normal Then ColorSpread()
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then ColorSpread()
         Catch ex As Exception
             ErrAffiche(NOM_MODULE, "btnOngletAnnuler_Click", ex)
         End Try
@@ -551,7 +551,7 @@ Partial Friend Class FBOULE11
         Try
 
             ' Keys reach the grid handler only while editing.
-            If DescG.Mode = E_Mode.Normal Then Exit Sub
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
 
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
 

@@ -308,7 +308,7 @@ Friend Class FBOULE14
         Try
             ' In consultation, the tab is reloaded before editing starts. Otherwise this click is
             ' the save, and FBOULE14 refuses it when VALI is 'O'.
-            If DescG.Mode = E_Mode.CONSULTATION Then
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                 K_Onglet_Charger(Branche, Index)
             Else
                 If DescG.CodeOuti = "FBOULE14" Then
@@ -322,7 +322,7 @@ Friend Class FBOULE14
             If K_Onglet_Modifier(Branche, Index, ChampsEcran) Then
                 ' If the mode is back to consultation, the save has gone through. Only then is
                 ' message 175 shown, for a Swiss-system competition with VALI 'O'.
-                If DescG.Mode = E_Mode.CONSULTATION Then
+                If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                     If DescG.CodeOuti = "FBOULE16" Then
                         If gtConcours(Branche).eType = mdlBoules.E_TypeConcours.eSystemeSuisse Then
                             If db_Select(Branche, "select VALI from \A where ID=$") = "O" Then
@@ -348,7 +348,7 @@ Friend Class FBOULE14
     Private Sub sprdOnglet_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sprdOnglet0.KeyDown
         Try
             ' Keys are ignored in consultation, so editing keys only act in modify mode.
-            If DescG.Mode = E_Mode.CONSULTATION Then
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                 Exit Sub
             End If
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)

@@ -811,13 +811,13 @@ Partial Friend Class FBOULE15
                             ' goal-average and draw columns; the matches column goes through CInt
                             ' alone. The team ID is read from column 7, after the DISQUALI column.
                             tClass.Add(iPosit, New T_CLASSEMENT With {
-                                       .sEqui = .GetText(iCurRow, 0),
-                                       .iMG = CInt(.GetText(iCurRow, 1)),
-                                       .iBH = CInt(Val(.GetText(iCurRow, 2))),
-                                       .iBHr = CInt(Val(.GetText(iCurRow, 3))),
-                                       .iGA = CInt(Val(.GetText(iCurRow, 4))),
-                                       .iTira = CInt(Val(.GetText(iCurRow, 5))),
-                                       .sID = db_FormatID(.GetText(iCurRow, 7))
+                                       .sEqui = oSheet.GetText(iCurRow, 0),
+                                       .iMG = CInt(oSheet.GetText(iCurRow, 1)),
+                                       .iBH = CInt(Val(oSheet.GetText(iCurRow, 2))),
+                                       .iBHr = CInt(Val(oSheet.GetText(iCurRow, 3))),
+                                       .iGA = CInt(Val(oSheet.GetText(iCurRow, 4))),
+                                       .iTira = CInt(Val(oSheet.GetText(iCurRow, 5))),
+                                       .sID = db_FormatID(oSheet.GetText(iCurRow, 7))
                                        })
                             iPosit += 1
                         End If

@@ -84,7 +84,7 @@ Public Class FBOULE18
 
     'Libellés fixes
     Me.lblJoueur.Text = db_Select(Branche, $"select E.CHEFEQUI & ', ' & C.NOM from CLUBS C,EQUIPE E,POUEQU PE 
-                                            where C.ID=E.ID_CLUB and E.ID=PE.ID_EQUI and PE.ID={CLng(Val(sIDEqui))} 
+                                            where C.ID=E.ID_CLUB and E.ID=PE.ID_EQUI and PE.ID={sIDEqui} 
                                             and PE.ID_CONCOURS={gtConcours(Branche).sID} and E.ID_CONCOURS={gtConcours(Branche).sID}")
     Me.lblTour.Text = Stad2Text(sTour & sStad, False)
 
@@ -258,7 +258,7 @@ Public Class FBOULE18
                   from POUEQU PE,MATCHS M,MATTIR Z
                  where Z.ID_CONCOURS=PE.ID_CONCOURS and M.ID_CONCOURS=PE.ID_CONCOURS
                    and Z.ID_MATC=M.ID and Z.ID_EQUI=PE.ID_EQUI and M.TYPE='{sTour.Replace("'", "''")}' and M.STAD={CLng(Val(sStad))} and (M.ID_EQU1=PE.ID_EQUI or M.ID_EQU2=PE.ID_EQUI)
-                   and PE.ID_CONCOURS={gtConcours(Branche).sID} and PE.ID_EQUI={CLng(Val(sIDEqui))}"
+                   and PE.ID_CONCOURS={gtConcours(Branche).sID} and PE.ID_EQUI={sIDEqui}"
     ' The 20 selected columns are read in order, four per row, into the entry grid. When no row
     ' exists, every entry cell starts at 0.
     If db_Select(Branche, sSQL, vValue) > 0 Then
@@ -297,7 +297,7 @@ Public Class FBOULE18
                  from POUEQU PE,MATCHS M,MATTIR Z
                 where Z.ID_CONCOURS=PE.ID_CONCOURS and M.ID_CONCOURS=PE.ID_CONCOURS
                   and Z.ID_MATC=M.ID and Z.ID_EQUI=PE.ID_EQUI and M.TYPE='T' and M.STAD=1 and (M.ID_EQU1=PE.ID_EQUI or M.ID_EQU2=PE.ID_EQUI)
-                  and PE.ID_CONCOURS={gtConcours(Branche).sID} and PE.ID_EQUI={CLng(Val(sIDEqui))}"
+                  and PE.ID_CONCOURS={gtConcours(Branche).sID} and PE.ID_EQUI={sIDEqui}"
       If db_Select(Branche, sSQL, vValue) > 0 Then
         With Me.sprTir.ActiveSheet
           .Cells(6, 0).Text = vValue(0)

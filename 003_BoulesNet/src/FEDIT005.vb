@@ -1451,7 +1451,7 @@ Partial Friend Class FEDIT005
                 sprdOnglet1.SetPrintInfo(oPrintInfo, 0)
                 sprdOnglet1.SafePrint(sprdOnglet1, 0)
 
-                InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
             End If
         Catch ex As Exception
             If Not mbXDA Then ErrBox(ErrApp(8162, "PDF"), E_IconErreur.ICON_CROIX)
@@ -1480,7 +1480,7 @@ Partial Friend Class FEDIT005
                 Else
                     sprdOnglet1.SaveExcel(InfoMG.LastDirUsed, FarPoint.Excel.ExcelSaveFlags.SaveCustomRowHeaders)
                 End If
-                InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
             End If
         Catch ex As Exception
             If Not mbXDA Then ErrBox(ErrApp(8162, "XLS"), E_IconErreur.ICON_CROIX)
@@ -1502,7 +1502,7 @@ Partial Friend Class FEDIT005
             End If
             If bDoSave Then
                 sprdOnglet1.ActiveSheet.SaveTextFile(InfoMG.LastDirUsed, FarPoint.Win.Spread.TextFileFlags.ForceCellDelimiter)
-                InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
             End If
         Catch ex As Exception
             If Not mbXDA Then ErrBox(ErrApp(8162, "TXT"), E_IconErreur.ICON_CROIX)

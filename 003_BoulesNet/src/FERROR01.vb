@@ -131,7 +131,7 @@ Public Class FERROR01
 		' and the input is refreshed instead of answering Yes.
 		If ErrMsg.BoxVisi = True Then
 			ErrMsg.Etat = True
-			If mMetaM.TypeCtl = TypeOfControl.ComboBox Then
+			If mMetaM.TypeCtl = TypeOfControl.cpmComboBox Then
 				' ListIndex -1 means nothing is selected, which gives an empty value.
 				If mMetaM.ListIndex = -1 Then
 					ErrMsg.ValueBox = ""
@@ -142,7 +142,7 @@ Public Class FERROR01
 				ErrMsg.ValueBox = mMetaM.Text
 			End If
 
-			If ErrMsg.TypeCtl = TypeOfControl.TextButton Then K_LanceAction(Branche, E_Action.QUESTIONBOX_BTN_D2_TEST)
+			If ErrMsg.TypeCtl = TypeOfControl.cpmD2 Then K_LanceAction(Branche, E_Action.QUESTIONBOX_BTN_D2_TEST)
 			If ErrMsg.Etat = False Then
 				' BoxVisi is tested again because it can change during the action; when it is off,
 				' both the box and the value are emptied.
@@ -414,7 +414,7 @@ Public Class FERROR01
         mMetaM.Size = New System.Drawing.Size(htmMsg.Width - 15, 20)
         mMetaM.BringToFront()
 
-        If mMetaM.TypeCtl = TypeOfControl.ComboBox Then
+        If mMetaM.TypeCtl = TypeOfControl.cpmComboBox Then
             ' Choices are loaded only when Combo is an array.
             If IsArray(ErrMsg.Combo) Then mMetaM.Add(ErrMsg.Combo, 1)
         End If

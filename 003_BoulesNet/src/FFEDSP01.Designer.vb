@@ -561,7 +561,7 @@ Partial Class FFEDSP01
         Me.d2Joue.SelStart = 0
         Me.d2Joue.Size = New System.Drawing.Size(90, 23)
         Me.d2Joue.TabIndex = 15
-        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.CTL_JOUEUR
+        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Joue.ValeurDefaut = Nothing
         Me.d2Joue.Visible = False
         '
@@ -763,7 +763,7 @@ Partial Class FFEDSP01
         Me.datSort.SelStart = 0
         Me.datSort.Size = New System.Drawing.Size(90, 23)
         Me.datSort.TabIndex = 11
-        Me.datSort.TypeCtl = MetaM.cMetaM.TypeOfControl.CTL_DATE
+        Me.datSort.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datSort.ValeurDefaut = Nothing
         Me.datSort.Visible = False
         '
@@ -784,7 +784,7 @@ Partial Class FFEDSP01
         Me.datEntr.SelStart = 0
         Me.datEntr.Size = New System.Drawing.Size(90, 23)
         Me.datEntr.TabIndex = 9
-        Me.datEntr.TypeCtl = MetaM.cMetaM.TypeOfControl.CTL_DATE
+        Me.datEntr.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datEntr.ValeurDefaut = Nothing
         '
         'lbl_DateFin

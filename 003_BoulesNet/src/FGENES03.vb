@@ -639,8 +639,8 @@ Public Class FGENES03 : Inherits FBASE001
                     My.Computer.FileSystem.MoveFile(msFic, sSaveFic)
                     ' AppendAllText would add to an older .crc, so that file is removed first.
                     KillFile(sSaveFic & ".crc")
-                    File.AppendAllText(sSaveFic & ".crc", CoderCrc(hashCode.ToString))
-                    InfoMG.LastDirUsed = sSaveFic.Substring(0, sSaveFic.LastIndexOf("\"))
+                    File.AppendAllText(sSaveFic & ".crc", cd(hashCode.ToString))
+                    InfoMG.LastDirUsed = IO.Path.GetDirectoryName(sSaveFic)
                     LogSprd(Trad("Le script est enregistré sous :"), sSaveFic, Color.Magenta, True)
                 Else
                     LogSprd(Trad("Le script n'a pas été enregistré."), "", Color.Red, True)

@@ -297,7 +297,7 @@ Friend Class FGENES04
                         .AppendText(IO.File.ReadAllText(Files(i), Encoding.UTF7))
                     End If
                     If i = 0 Then
-                        InfoMG.LastDirUsed = Files(0).Substring(0, Files(0).LastIndexOf("\"))
+                        InfoMG.LastDirUsed = IO.Path.GetDirectoryName(Files(0))
                         msFileLoaded = Files(i)
                         btnExecScript.Enabled = True
                     End If

@@ -99,7 +99,7 @@ Public Class FJAUGE01
                 With colJauge(i)
                     .Name = "colJauge" & i.ToString
                     .TabIndex = i + 1
-                    .TypeCtl = MetaM.cMetaM.TypeOfControl.Jauge
+                    .TypeCtl = MetaM.cMetaM.TypeOfControl.cpmJauge
                     .MinValue = 0
                     .MaxValue = 100
                     .ActValue = 0

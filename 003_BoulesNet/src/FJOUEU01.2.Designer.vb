@@ -44,8 +44,8 @@ Partial Class FJOUEU01
     Friend WithEvents lbl_ContVali As System.Windows.Forms.Label
     Friend WithEvents imgLicePhot As System.Windows.Forms.Panel
     Friend WithEvents lbl_Lice As System.Windows.Forms.Label
-    Friend WithEvents lbl_FSP As System.Windows.Forms.Label
-    Friend WithEvents lbl_FSPDeut As System.Windows.Forms.Label
+    Friend WithEvents lbl_CALVEREX As System.Windows.Forms.Label
+    Friend WithEvents lbl_CALVEREXDeut As System.Windows.Forms.Label
     Friend WithEvents lblLiceClub As System.Windows.Forms.Label
     Friend WithEvents lblLiceNom As System.Windows.Forms.Label
     Friend WithEvents lblLiceCate As System.Windows.Forms.Label

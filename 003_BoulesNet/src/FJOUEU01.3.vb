@@ -76,7 +76,7 @@ Partial Friend Class FJOUEU01
                             vNumDispo(1, 1) = txtNumeLice.Text
                         End If
                         ErrMsg.BoxVisi = True
-                        ErrMsg.TypeCtl = cMetaM.TypeOfControl.COMBO
+                        ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmComboBox
                         ErrMsg.Combo = vNumDispo
                         ErrMsg.ValueBox = txtNumeLice.Text
                         If ErrQuestionBox(ErrApp(47).ToString,
@@ -112,7 +112,7 @@ Partial Friend Class FJOUEU01
                             End If
 
                             ErrMsg.BoxVisi = True
-                            ErrMsg.TypeCtl = cMetaM.TypeOfControl.COMBO
+                            ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmComboBox
                             ErrMsg.Combo = vNumDispo
                             ErrMsg.ValueBox = txtNumeLice.Text
                             If ErrQuestionBox(ErrApp(48, vResu(0, 0)),
@@ -209,7 +209,7 @@ Partial Friend Class FJOUEU01
                             Next
 
                             ErrMsg.BoxVisi = True
-                            ErrMsg.TypeCtl = cMetaM.TypeOfControl.COMBO
+                            ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmComboBox
                             ErrMsg.Combo = vNumDispo
                             ErrMsg.ValueBox = txtNumeLice.Text
                             If ErrQuestionBox(ErrApp(49, d2Club.Text, sSQL),

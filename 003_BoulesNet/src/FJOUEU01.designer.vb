@@ -632,7 +632,7 @@ Partial Class FJOUEU01
         Me.d2Club.SelStart = 0
         Me.d2Club.Size = New System.Drawing.Size(220, 23)
         Me.d2Club.TabIndex = 5
-        Me.d2Club.TypeCtl = MetaM.cMetaM.TypeOfControl.BoxTwoD
+        Me.d2Club.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Club.ValeurDefaut = Nothing
         Me.d2Club.Width = 220
         '
@@ -1001,7 +1001,7 @@ Partial Class FJOUEU01
         Me.datDebu.SelStart = 0
         Me.datDebu.Size = New System.Drawing.Size(90, 23)
         Me.datDebu.TabIndex = 8
-        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.MskInput
+        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDebu.ValeurDefaut = Nothing
         '
         'datFin
@@ -1021,7 +1021,7 @@ Partial Class FJOUEU01
         Me.datFin.SelStart = 0
         Me.datFin.Size = New System.Drawing.Size(90, 23)
         Me.datFin.TabIndex = 10
-        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.MskInput
+        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datFin.ValeurDefaut = Nothing
         '
         'd2Pays
@@ -1040,7 +1040,7 @@ Partial Class FJOUEU01
         Me.d2Pays.SelStart = 0
         Me.d2Pays.Size = New System.Drawing.Size(172, 23)
         Me.d2Pays.TabIndex = 20
-        Me.d2Pays.TypeCtl = MetaM.cMetaM.TypeOfControl.BoxTwoD
+        Me.d2Pays.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Pays.ValeurDefaut = Nothing
         Me.d2Pays.Width = 172
         '

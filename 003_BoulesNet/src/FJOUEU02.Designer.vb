@@ -87,7 +87,7 @@ Partial Class FJOUEU02
         Me.d2Joue.SelStart = 0
         Me.d2Joue.Size = New System.Drawing.Size(90, 23)
         Me.d2Joue.TabIndex = 1
-        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.CtlButtonZoom
+        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Joue.ValeurDefaut = Nothing
         Me.d2Joue.Visible = False
         '

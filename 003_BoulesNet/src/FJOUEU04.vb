@@ -565,7 +565,7 @@ Public Class FJOUEU04
             ElseIf iNbro = 1 Then
                 ExistLicence = tCombo(0, 0)
             Else
-                ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.COMBO
+                ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                 ErrMsg.Combo = tCombo
                 ErrMsg.BoxVisi = True
                 If ErrQuestionBox(ErrApp(141).ToString, "OK", "Annuler", "") = DialogResult.Yes Then

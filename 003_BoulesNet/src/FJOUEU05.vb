@@ -768,7 +768,7 @@ Friend Class FJOUEU05
                         ' -----------------------------------------------------------------------------------------------------
                         ' Traiter concours par concours
                         ' -----------------------------------------------------------------------------------------------------
-                        Call set_db_ExtraitJokers(Branche, False) ' TIRAGE AU SORT
+                        db_ExtraitJokers(Branche) = False ' TIRAGE AU SORT
 
                         sValiDate = String.Format(" and {0}" & vbCrLf _
                                                 & "                              and {1}" & vbCrLf _
@@ -898,7 +898,7 @@ Friend Class FJOUEU05
                         Next iIdxConc
                         ' The setting is restored after the loop. The Catch restores it too, so an
                         ' exception does not leave it switched off.
-                        Call set_db_ExtraitJokers(Branche, True)
+                        db_ExtraitJokers(Branche) = True
 
                         ' ***************************************************************************************************
                         ' PHASE 2 : Calcul des points.
@@ -1133,7 +1133,7 @@ Friend Class FJOUEU05
         Catch ex As Exception
             ' En cas d'erreur -> FAIL
             w_TabData = Nothing
-            set_db_ExtraitJokers(Branche, True)
+            db_ExtraitJokers(Branche) = True
             ' This matches the SuspendLayout at the start, so the spread is not left suspended
             ' after an error.
             GetSprdOnglet(Branche, ID_ONGLAP).ResumeLayout()

@@ -214,7 +214,7 @@ Partial Friend Class FJOUEU06
         Me.d2Joue.SelStart = 0
         Me.d2Joue.Size = New System.Drawing.Size(90, 23)
         Me.d2Joue.TabIndex = 1
-        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.D2_Button
+        Me.d2Joue.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Joue.ValeurDefaut = Nothing
         Me.d2Joue.Visible = False
         '

@@ -208,7 +208,7 @@ Friend Class FMAIN001
 
                         cMenuHeader.MenuBar_Enable(MENU_LANGUES) = Not fDescGOpenTree
 
-                    ElseIf fDescG(Branche).Mode = E_ACTION_MODE.RECHERCHE Then
+                    ElseIf fDescG(Branche).Mode = E_Mode.MODE_CONSULTATION Then
 
                         cMenuHeader.MenuBar_Enable(MENU_EDITION) = True
                         cMenuHeader.ToolBar_Enable(MENU_EDITION) = True
@@ -359,7 +359,7 @@ Friend Class FMAIN001
         End If
 
         'Libère les variables MiniGène
-        ExitVar()
+        mdlMiniGene.ExitVar()
 
         'Libère les fenêtres MiniGène
         InitCtl(Me, False)

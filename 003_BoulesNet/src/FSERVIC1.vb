@@ -1156,8 +1156,8 @@ Friend Class FSERVIC1
                     With DescG.Onglets(DescG.OngletCourant).D
                         ' Both flags come from comparing QBObli with the prohibition values.
                         ' designBouton, the double-click and GotFocus read them.
-                        mbRattacher = (.QBObli < E_QBObli.QBRATTProhibe)
-                        mbPreciser = (.QBObli > E_QBObli.QBPRECProhibe)
+                        mbRattacher = (.QBObli < E_QuickBox.QB_OBLI)
+                        mbPreciser = (.QBObli > E_QuickBox.QB_AUCUNE)
 
 
                     End With

@@ -185,7 +185,7 @@ Partial Class FTERRA01
         Me.datConc.SelStart = 0
         Me.datConc.Size = New System.Drawing.Size(90, 23)
         Me.datConc.TabIndex = 2
-        Me.datConc.TypeCtl = MetaM.cMetaM.TypeOfControl.Data
+        Me.datConc.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datConc.ValeurDefaut = Nothing
         '
         'lblJourSema

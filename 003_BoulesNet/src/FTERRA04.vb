@@ -477,7 +477,7 @@ Friend Class FTERRA04
                         sLIBL = Sheet.GetText(Sheet.ActiveRowIndex, mlColLiblMatc)
 
                         ErrMsg.BoxVisi = True
-                        ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.STRING_BOX
+                        ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTextBox
                         ErrMsg.Tag = sIDMatch
                         ' This shows the court or court range of the match: a match on courts 3
                         ' and 4 gives "3-4".

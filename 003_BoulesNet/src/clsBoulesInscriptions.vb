@@ -74,7 +74,7 @@ Public Class SharedLogic_Inscriptions
             'Si plusieurs licences valides..
             'Lecture du nom du club pour info
             With ErrMsg
-                .TypeCtl = E_Controle.E_CB
+                .TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                 .Combo = RSQ
                 ' The combo opens on an entry taken from the first result rather than on an empty
                 ' choice.

@@ -57,7 +57,7 @@ Public Class clsMainHeader
     ''' items with Clone(False) and do not query again. iInitFirstMenu must name a bar still held in
     ''' _MnuMG.
     ''' </summary>
-    Default Public ReadOnly Property GetMenuBar(Branche As Integer) As MenuStrip
+    Default Public ReadOnly Property Item(Branche As Integer) As MenuStrip
         Get
             If Not _MnuMG.ContainsKey(Branche) Then
                 _MnuMG.Add(Branche, New MenuStrip With {.GripStyle = ToolStripGripStyle.Hidden, .Location = New Point(0, 0), .Height = 24})
@@ -509,7 +509,7 @@ Public Class clsMainHeader
                         ' The Name is the icon name, so ToolBar_Enable addresses tool buttons by
                         ' icon name. The Tag holds the tool code used on click. Rights are checked
                         ' against branch 0.
-                        oTBButton = New ToolStripButton(My.Resources.ResourceManager.GetObject(InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).IconName)) With {.Tag = InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).CodeOutil, .Name = InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).IconName, .AutoSize = False, .Size = New Size(32, 32), .ToolTipText = Trad(InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).Libl), .Enabled = cHabili.GetDroit(0, InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).CodeOutil, "F", E_ModeHabil.modVoir)}
+                        oTBButton = New ToolStripButton(CType(My.Resources.ResourceManager.GetObject(InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).IconName), Image)) With {.Tag = InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).CodeOutil, .Name = InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).IconName, .AutoSize = False, .Size = New Size(32, 32), .ToolTipText = Trad(InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).Libl), .Enabled = cHabili.GetDroit(0, InfoMG.BtnToolBar(nPosBtnOutils - nSepFinBouMenuInit).CodeOutil, "F", E_ModeHabil.modVoir)}
                         AddHandler oTBButton.Click, AddressOf MnuMG_ToolStripBtn_Click
                         _ToolMG(Branche).Items.Add(oTBButton)
                         oTBButton = Nothing
@@ -528,7 +528,7 @@ Public Class clsMainHeader
             _ToolMG(Branche).Items.Add(New ToolStripSeparator())
 
             _ToolMG(Branche).BackColor = BackColorFenetre.Color2
-            ' GetMenuBar must already have created this branch's bar, or this throws.
+            ' Item must already have created this branch's bar, or this throws.
             _MnuMG(Branche).BackColor = BackColorFenetre.Color2
             Dim ToolLab = New ToolStripLabel(BackColorFenetre.TextLabel) With {.Tag = "lblBase", .Name = "lblBase", .Text = BackColorFenetre.TextLabel, .Font = New Font(FMAIN001.Font.Name, 12, FontStyle.Bold), .ForeColor = BackColorFenetre.ColorLabel, .BackColor = BackColorFenetre.Color2, .AutoSize = True, .DoubleClickEnabled = False, .TextAlign = ContentAlignment.MiddleRight}
             _ToolMG(Branche).Items.Add(ToolLab)
@@ -802,7 +802,7 @@ Public Class clsMainHeader
                 DestroyMenu()
                 _MnuMG = New Dictionary(Of Integer, MenuStrip)
                 _ToolMG = New Dictionary(Of Integer, ToolStrip)
-                ' Resetting these makes the next GetMenuBar and GetToolBar redesign from the
+                ' Resetting these makes the next Item and GetToolBar redesign from the
                 ' database in the new language.
                 iInitFirstMenu = -1
                 bInitFirstToolbar = False

@@ -433,7 +433,7 @@ Module mdlBoules
           Case "FBOULE02"
             ' Recherche une equipe non mitigee
             K_LanceAction(DGTree, E_Action.CUSTOM_3)
-            If GW_GetPassData() = "N" Then
+            If W_GetPassData() = "N" Then
               If ErrQuestionBox(ErrApp(3)) = DialogResult.No Then
                 ' Arrete le traitement
                 fDescG(DGTree).Etat = False
@@ -443,7 +443,7 @@ Module mdlBoules
           Case "FBOULE01"
             ' Recherche une equipe non mitigee
             K_LanceAction(DGTree, E_Action.CUSTOM_7)
-            If GW_GetPassData() = "N" Then
+            If W_GetPassData() = "N" Then
               If ErrQuestionBox(ErrApp(3)) = DialogResult.No Then
                 ' Arrete le traitement
                 fDescG(DGTree).Etat = False

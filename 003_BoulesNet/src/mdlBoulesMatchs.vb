@@ -739,7 +739,7 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
             If iMode = 1 Then
                 If bTerrains Then
                     ErrMsg.BoxVisi = True
-                    ErrMsg.TypeCtl = T_TypeCtrl.eCtrlComboSaisie
+                    ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
                     ErrMsg.Tag = sID
                     TerrainProposer(DGTree)
                 Else
@@ -1192,7 +1192,7 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
                 ' Checks for rounds of this group whose match count differs from iModEqui; the
                 ' user picks one of them to complete.
                 If db_Select(DGTree, sSELEJOUE, sIdM) > 0 Then
-                    ErrMsg.TypeCtl = T_TypeCtrl.eCtrlCombo
+                    ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                     ErrMsg.Combo = sIdM
                     ErrMsg.BoxVisi = True
                     ErrMsg.ValueBox = sIdM(1, 0)
@@ -1260,7 +1260,7 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
                            and not exists (select 1 from MATCHS M2 where M2.ID_EQU1=M.ID_EQU1 and M2.TYPE='G' and M2.STAD=M.STAD and M2.ID_CONCOURS=M.ID_CONCOURS)
                            order by M.STAD", Trad("Tour"), SELEJOUE(0, iCpt), gtConcours(DGTree).sID)
                         If db_Select(DGTree, sSELEJOUE, sIdM) > 0 Then
-                            ErrMsg.TypeCtl = T_TypeCtrl.eCtrlCombo
+                            ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                             ErrMsg.Combo = sIdM
                             ErrMsg.BoxVisi = True
                             ErrMsg.ValueBox = sIdM(1, 0)

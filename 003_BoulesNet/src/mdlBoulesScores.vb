@@ -250,7 +250,7 @@ Module mdlBoulesScores
 			Else	' type 13 format texte
 				ErrMsg.BoxVisi = True
 				ErrMsg.ValueBox = ""
-				ErrMsg.TypeCtl = cMetaM.TypeOfControl.TypeCtl_Texte
+				ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmTextBox
 				If ErrQuestionBox(ErrApp(410, gtConcours(DGTree).sLIBL, t_MatchInfo(2), t_MatchInfo(0), t_MatchInfo(1)), Trad("Valider"), Trad("Annuler"), "", 130) = DialogResult.Yes Then
 					Dim sErr As String = ErrMsg.ValueBox.Trim
 					sErr = sErr.Replace(".", "à")

@@ -587,7 +587,7 @@ Friend Module mdlBoulesTerrains
             If iMode = 1 Then
                 If gtConcours(DGTree).tTerrains.bTerrains Then
                     ErrMsg.BoxVisi = True
-                    ErrMsg.TypeCtl = cMetaM.TypeOfControl.Label
+                    ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmLabel
                     ErrMsg.Tag = sID
                     TerrainProposer(DGTree)
                 Else

@@ -53,7 +53,7 @@ Module mdlBoulesZShared
                     ' above. In FASSCA01 the first column gets the extra "µtxtNumeµ" argument.
                     If DescG.CodeOuti = "FASSCA01" Then
 
-                        ZX_InitFenetreD2(A, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_INT, , "µtxtNumeµ")
+                        ZX_InitFenetreD2(A, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_INT, "", "µtxtNumeµ", "", False, False)
 
                     Else
 
@@ -70,17 +70,17 @@ Module mdlBoulesZShared
                     ZX_InitFenetreD2(A, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
 
                     ' ZX_InitFenetreD2_RechSimi follows the Nom and Prénom columns.
-                    ZX_InitFenetreD2_RechSimi(A)
+                    ZX_InitFenetreD2_RechSimi(A, True)
 
                     ZX_InitFenetreD2(A, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
 
-                    ZX_InitFenetreD2_RechSimi(A)
+                    ZX_InitFenetreD2_RechSimi(A, True)
 
                     ' Column 7 (C.ID) is a combo of the listed clubs sorted by name. In FCLUBS01
                     ' it also gets "µlblIDµ".
                     If DescG.CodeOuti = "FCLUBS01" Then
 
-                        ZX_InitFenetreD2(A, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_COMBO, "select C.ID,C.NOM from ASSCAN A,CLUBS C where A.SUIS='O' and C.OFFICIEL='O' and A.ID=C.ID_CANT order by 2", "µlblIDµ")
+                        ZX_InitFenetreD2(A, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_COMBO, "select C.ID,C.NOM from ASSCAN A,CLUBS C where A.SUIS='O' and C.OFFICIEL='O' and A.ID=C.ID_CANT order by 2", "µlblIDµ", "", False, False)
 
                     Else
 
@@ -159,10 +159,10 @@ Module mdlBoulesZShared
 
                         ' One ZX_InitFenetreS call per column, in the same order as Champs: seven
                         ' calls.
-                        ZX_InitFenetreS(.D, E_CellType.CT_EDIT, sIDNomLienAsscan, "$", True)
+                        ZX_InitFenetreS(.D, E_CellType.CT_EDIT, sIDNomLienAsscan, "$", True, False)
 
                         ' Committee roles are listed by TRI, official roles by LIBL.
-                        ZX_InitFenetreS(.D, E_CellType.CT_COMBO, "ID_ROLE", If(Ongl = iOngl1, "select ID,LIBL from NOMENC where TYPO='COMITE' order by TRI", "select ID,LIBL from NOMENC where TYPO='ROLESOFFICIELS' order by LIBL"), , True)
+                        ZX_InitFenetreS(.D, E_CellType.CT_COMBO, "ID_ROLE", If(Ongl = iOngl1, "select ID,LIBL from NOMENC where TYPO='COMITE' order by TRI", "select ID,LIBL from NOMENC where TYPO='ROLESOFFICIELS' order by LIBL"), "", True)
 
                         ZX_InitFenetreS(.D, E_CellType.CT_BUTTON)
 
@@ -467,7 +467,7 @@ Module mdlBoulesZShared
                                                                        select min(TRI) from NOMENC N,COMITE C where C.ID_ROLE=N.ID and N.TYPO='COMITE' and N.NOME in ('PRESIDENT','VICEPRESIDENT','SECRETAIRE') 
                                                                        and C.DATESORT is null and C.{sIDNomLienAsscan}=$ and C.ID_JOUE is not null)
                                                                     and C.ID_ROLE=N.ID and N.TYPO='COMITE' and N.NOME in ('PRESIDENT','VICEPRESIDENT','SECRETAIRE') 
-                                                                    and C.DATESORT is null and C.{sIDNomLienAsscan}=$ and C.ID_JOUE is not null)")
+                                                                    and C.DATESORT is null and C.{sIDNomLienAsscan}=$ and C.ID_JOUE is not null)", "JOUEUR")
 
         Catch ex As Exception
 

@@ -68,6 +68,7 @@ Public Module mdlConstantes
         CT_EDIT = 1
         CT_BUTTON = 7
         CT_COMBO = 8
+        CT_IMAGE = 9
         CT_CHECK = 10
         CT_POURCENT = 14
         CT_GENERAL = 16

@@ -284,7 +284,7 @@ Public Module mdlDBTools
             Next
 
             If nPos2 = 0 Then
-                sSql = sSql & " from " & sQuery.Replace("update", "")
+                sSql = sSql & " from " & Replace(sQuery.Substring(0, W_InStr(sQuery, "set") - 1), "update", "", , , CompareMethod.Text)
             Else
                 sSet = sQuery.Substring(0, W_InStr(sQuery, "set") - 1)
                 sSet = Replace(sSet, "update", "", , , CompareMethod.Text)

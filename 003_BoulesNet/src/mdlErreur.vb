@@ -94,7 +94,7 @@ Friend Module mdlErreur
             If _MessCache(iErrNo) Then
                 Mess = _MessGetCache(iErrNo)
             Else
-                Mess = db_Select(TYPE_BASE.BASE_DONNEES, $"select LIBL{If(InfoMG.Traduction, InfoMG.LangueActu, "")} from MESERR where MESS={iErrNo}")
+                Mess = db_Select(0, $"select LIBL{If(InfoMG.Traduction, InfoMG.LangueActu, "")} from MESERR where MESS={iErrNo}")
                 ' An empty result is never cached, so an unknown number queries the database on
                 ' every call.
                 If Mess.Length = 0 Then
@@ -346,7 +346,7 @@ Friend Module mdlErreur
                 ' case.
                 SCode = sMess.Substring(PosDeb + 1, 4)
                 sVal = sMess.Substring(PosDeb + 6, (IndexFin - PosDeb - 6))
-                sAff = db_Select(TYPE_BASE.BASE_DONNEES, $"select LIBL{If(InfoMG.Traduction, InfoMG.LangueActu, "")} from MESERR where MESS={Val(sVal)}")
+                sAff = db_Select(0, $"select LIBL{If(InfoMG.Traduction, InfoMG.LangueActu, "")} from MESERR where MESS={Val(sVal)}")
                 sMess = sMess.Replace($"#{SCode}={sVal}#", sAff)
                 PosDeb = sMess.IndexOf("#incl=", StringComparison.CurrentCultureIgnoreCase)
                 iBoucle = iBoucle + 1
@@ -511,7 +511,7 @@ Friend Module mdlErreur
 
         'Requete pour recherche libelle clé étrangère
         sSql = $"select LIBL{If(InfoMG.Traduction, InfoMG.LangueActu, "")} from MESERR where TYPE='DEL' and TABL_A='{fDescG(Branche).TableA.Replace("'", "''")}' and TABL_Z='{sTableZ.Replace("'", "''")}'"
-        sSql = db_Select(TYPE_BASE.BASE_DONNEES, sSql)
+        sSql = db_Select(0, sSql)
         If sSql.Length = 0 Then
             ' When no specific MESERR row exists, the resource template is filled with \A as the
             ' current table and \Z as the linked table.

@@ -47,7 +47,7 @@ Partial Module mdlMiniGene
                                 ' LastDirUsed holds the full file name only for the save call and
                                 ' is then cut back to its folder, e.g. "C:\Exports\A_B.xls"
                                 ' becomes "C:\Exports".
-                                InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+                                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
                                 fpS = Nothing
                             End If
                         End With
@@ -423,7 +423,7 @@ Partial Module mdlMiniGene
         Try
             ' If ACTI_QUITTER_OCCU throws, W_ActionEvenement sets Etat to False. The rollback
             ' below is then skipped and this function returns False, so the window stays open.
-            If .Mode <> E_Mode.MODE_NULL Then
+            If .Mode <> E_Mode.MODE_CONSULTATION Then
                 W_ActionEvenement(DGTree, E_Action.ACTI_QUITTER_OCCU)
             End If
 
@@ -574,7 +574,7 @@ Partial Module mdlMiniGene
 									' Printing is offered only in idle mode and only if
 									' ZX_FenetreControler leaves Etat True. FenetreEdition is
 									' cleared again after the print action.
-									If .Mode = E_Mode.MODE_NULL Then
+									If .Mode = E_Mode.MODE_CONSULTATION Then
 										e.SuppressKeyPress = True
 										.Etat = True
 										ZX_FenetreControler(DGTree)
@@ -598,7 +598,7 @@ Partial Module mdlMiniGene
 					Case Keys.F4
 						e.SuppressKeyPress = True
 						' In idle mode Alt+F4 goes through the Fermer button.
-						If fDescG(DGTree).Mode = E_Mode.MODE_NULL Then
+						If fDescG(DGTree).Mode = E_Mode.MODE_CONSULTATION Then
 							e.SuppressKeyPress = True
 							GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_FERMER).PerformClick()
 						End If
@@ -617,11 +617,11 @@ Partial Module mdlMiniGene
 				Select Case e.KeyCode
 					Case Keys.F4
 						' F4 opens only enabled date-entry controls, and only outside idle mode.
-						If fDescG(DGTree).Mode <> E_Mode.MODE_NULL AndAlso TypeOf fDescG(DGTree).Frm.ActiveControl Is cMetaM Then
+						If fDescG(DGTree).Mode <> E_Mode.MODE_CONSULTATION AndAlso TypeOf fDescG(DGTree).Frm.ActiveControl Is cMetaM Then
 							With CType(fDescG(DGTree).Frm.ActiveControl, cMetaM)
 								If .Enabled Then
                                     Select Case .TypeCtl
-                                        Case MetaM.cMetaM.TypeOfControl.DATE_SAISIE
+                                        Case MetaM.cMetaM.TypeOfControl.cpmDate
                                             e.SuppressKeyPress = True
                                             .PerformClick()
                                     End Select
@@ -629,7 +629,7 @@ Partial Module mdlMiniGene
                             End With
                         End If
 					Case Keys.F3
-						If fDescGOpenTree AndAlso (fDescGNiveau(DGTree) > 0) AndAlso fDescG(DGTree).Mode = E_Mode.MODE_NULL Then
+						If fDescGOpenTree AndAlso (fDescGNiveau(DGTree) > 0) AndAlso fDescG(DGTree).Mode = E_Mode.MODE_CONSULTATION Then
 							e.SuppressKeyPress = True
 							SpreadSearch(DGTree)
 						End If
@@ -638,7 +638,7 @@ Partial Module mdlMiniGene
 						' Without a window number or an open tree, F5 launches the main window's
 						' EDITION_NC instead.
 						If (DGTree > 0) AndAlso fDescGOpenTree Then
-							If fDescG(DGTree).Mode = E_Mode.MODE_NULL Then
+							If fDescG(DGTree).Mode = E_Mode.MODE_CONSULTATION Then
 								e.SuppressKeyPress = True
 								fDescG(DGTree).Etat = True
 								ZX_FenetreControler(DGTree)
@@ -656,7 +656,7 @@ Partial Module mdlMiniGene
 					Case Keys.Delete
 						' Delete clears a combo only when its back colour marks it as
 						' non-mandatory.
-						If (fDescG(DGTree).Mode <> E_Mode.MODE_NULL) AndAlso TypeOf fDescG(DGTree).Frm.ActiveControl Is ComboBox
+						If (fDescG(DGTree).Mode <> E_Mode.MODE_CONSULTATION) AndAlso TypeOf fDescG(DGTree).Frm.ActiveControl Is ComboBox
 							If fDescG(DGTree).Frm.ActiveControl.BackColor = CHAMP_NON_OBLIGATOIRE Then
 								e.SuppressKeyPress = True
 								CType(fDescG(DGTree).Frm.ActiveControl, ComboBox).SelectedIndex = -1

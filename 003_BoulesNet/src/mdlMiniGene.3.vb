@@ -32,19 +32,19 @@ Partial Module mdlMiniGene
 					
 				Case "cMetaM"
 					Select Case CType(Ctl, cMetaM).TypeCtl
-						Case cMetaM.TypeOfControl.CtlDate2
+						Case cMetaM.TypeOfControl.cpmD2
 							W_RetourneTypeControle = E_TypeControle.TC_D2
-						Case cMetaM.TypeOfControl.CtlDate
+						Case cMetaM.TypeOfControl.cpmDate
 							W_RetourneTypeControle = E_TypeControle.TC_DATE
-						Case cMetaM.TypeOfControl.CtlHeure
+						Case cMetaM.TypeOfControl.cpmTime
 							W_RetourneTypeControle = E_TypeControle.TC_TIME
-						Case cMetaM.TypeOfControl.CtlCombo
+						Case cMetaM.TypeOfControl.cpmComboBox
 							W_RetourneTypeControle = E_TypeControle.TC_COMBO
-						Case cMetaM.TypeOfControl.CtlLabel
+						Case cMetaM.TypeOfControl.cpmLabel
 							W_RetourneTypeControle = E_TypeControle.TC_LABEL
-						Case cMetaM.TypeOfControl.CtlBarre
+						Case cMetaM.TypeOfControl.cpmJauge
 							W_RetourneTypeControle = E_TypeControle.TC_JAUGE
-						Case cMetaM.TypeOfControl.CtlCheckBox
+						Case cMetaM.TypeOfControl.cpmCheckBox
 							W_RetourneTypeControle = E_TypeControle.TC_CHECK
 						Case Else
 							W_RetourneTypeControle = E_TypeControle.TC_TEXT
@@ -336,7 +336,7 @@ Partial Module mdlMiniGene
 		Select Case btn
 			Case E_Button.BTN_NAVIGATION
 				
-				If prop = E_EtatCtl.E_VISIBLE Then
+				If prop = E_EtatCtl.ETAT_VISIBLE Then
 					
 					GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_PREMIER).Visible = bEtat
 					GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_PRECEDENT).Visible = bEtat
@@ -358,7 +358,7 @@ Partial Module mdlMiniGene
 				
 			Case E_Button.BTN_GESTION
 				
-				If prop = E_EtatCtl.E_VISIBLE Then
+				If prop = E_EtatCtl.ETAT_VISIBLE Then
 					
 					If (IdxBtnGestion = E_IdxButtonGestion.IDX_ALL_GESTION) Or (IdxBtnGestion = E_IdxButtonGestion.IDX_CREER) Then
 						' Each management button needs both bEtat and the user's right. AndAlso
@@ -393,7 +393,7 @@ Partial Module mdlMiniGene
 				
 			Case E_Button.BTN_VALIDATION
 				
-				If prop = E_EtatCtl.E_VISIBLE Then
+				If prop = E_EtatCtl.ETAT_VISIBLE Then
 					
 					' Validation, navigation and close buttons are not checked against rights.
 					GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_ENREGISTRER).Visible = bEtat
@@ -408,7 +408,7 @@ Partial Module mdlMiniGene
 				
 			Case E_Button.BTN_FERMER
 				
-				If prop = E_EtatCtl.E_VISIBLE Then
+				If prop = E_EtatCtl.ETAT_VISIBLE Then
 					GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_FERMER).Visible = bEtat
 				Else
 					GetBtnGestion(DGTree, E_IdxButtonGestion.IDX_FERMER).Enabled = bEtat

@@ -143,9 +143,9 @@ Partial Module mdlMiniGene
                     End With
                     With .Onglets(iNumOnglet)
                         .EtatBoutOnglAffi = False
-                        .EtatBoutOnglAjou = cHabili.GetDroit(DGTree, .CodeOuti, iNumOnglet.ToString, E_ModeHabil.modCreer)
-                        .EtatBoutOnglModi = cHabili.GetDroit(DGTree, .CodeOuti, iNumOnglet.ToString, E_ModeHabil.modModifier)
-                        .EtatBoutOnglSupp = cHabili.GetDroit(DGTree, .CodeOuti, iNumOnglet.ToString, E_ModeHabil.modSupprimer)
+                        .EtatBoutOnglAjou = cHabili.GetDroit(DGTree, fDescG(DGTree).CodeOuti, iNumOnglet.ToString, E_ModeHabil.modCreer)
+                        .EtatBoutOnglModi = cHabili.GetDroit(DGTree, fDescG(DGTree).CodeOuti, iNumOnglet.ToString, E_ModeHabil.modModifier)
+                        .EtatBoutOnglSupp = cHabili.GetDroit(DGTree, fDescG(DGTree).CodeOuti, iNumOnglet.ToString, E_ModeHabil.modSupprimer)
                         .NbLignes = 0
                     End With
                     K_Onglet_Modifier(DGTree, iNumOnglet, ChampsEcran)
@@ -425,7 +425,7 @@ Partial Module mdlMiniGene
                         W_DirectSearchD2 = True
                         Exit Function
                     Case Else
-                        ErrMsg.TypeCtl = cMetaM.TypeOfControl.ctlCombo
+                        ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmComboBox
                         ErrMsg.Combo = Combo
                         ErrMsg.BoxVisi = True
                         If ErrQuestionBox(ErrApp(8163, champsEcran.Ctl.Text), "OK", Trad("Annuler"), "") = DialogResult.Yes Then

@@ -1116,7 +1116,6 @@ Friend Module mdlSpread
                                         .CellType = New CheckBoxCellType
                                     Case CT_MEMO
                                         ' rien dans la litterature a ce jour
-                                    Case CT_IMAGE
                                     Case Else
                                 End Select
                             End With

@@ -555,7 +555,7 @@ Const NOM_MODULE As String = "mdlStrings"
                 Case 1          'si 1 localité pour le NPA saisi; on affecte son code LOCA á txtloca.text
                     txtLoca.Text = resLoca(0, 0)
                 Case Else       'sinon on propose liste avec affichage code postale + BP
-                    ErrMsg.TypeCtl = cMetaM.TypeOfControl.TC_COMBO
+                    ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmComboBox
                     ErrMsg.Combo = resLoca
                     ErrMsg.ValueBox = resLoca(0, 1)
                     ErrMsg.BoxVisi = True

@@ -102,6 +102,16 @@ Namespace My.Resources
         '''<summary>
         '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
         '''</summary>
+        Public ReadOnly Property FJOUEU01_CALVEREX() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("FJOUEU01_CALVEREX", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Recherche une ressource localisée de type System.Drawing.Bitmap.
+        '''</summary>
         Public ReadOnly Property FJOUEU01_FSP() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("FJOUEU01_FSP", resourceCulture)

@@ -1,0 +1,43 @@
+Imports System.Reflection
+Imports BoulesNet
+
+''' <summary>
+''' The login (FCONNX01) on the shipped database: the data source listed from the registry as the
+''' start command registers it, and the expiry check of MINGEN that stays in force.
+''' </summary>
+Public Class LoginTests
+
+    <Fact>
+    Public Sub ShippedUserGetsTheExpiryMessage()
+        TestSession.Start()
+        ' As start.sh registers the database: HKCU\Software\ODBC\ODBC.INI, DBQ pointing at the file.
+        Const DSN As String = "BoulesNet.Tests"
+        W_RegSetValue("Software\ODBC\ODBC.INI\", "ODBC Data Sources", DSN, "Microsoft Access Driver (*.mdb, *.accdb)")
+        W_RegSetValue("Software\ODBC\ODBC.INI\", DSN, "DBQ", TestSession.DatabasePath)
+        InfoMG.DSN = ""
+        Try
+            Using f As New FCONNX01()
+                f.Show()
+                Dim oSource As clsComboValue = f.cboDSNList.Items.Cast(Of clsComboValue).Single(Function(c) c.LIBL = DSN)
+                Assert.Equal(TestSession.DatabasePath, oSource.ID)
+                f.cboDSNList.SelectedItem = oSource
+                f.txtUser.Text = "ADMIN"
+                f.txtPW.Text = "petanque"
+                GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.btnOK, {EventArgs.Empty})
+            End Using
+        Finally
+            W_RegDeleteValue("Software\ODBC\ODBC.INI\", "ODBC Data Sources", DSN)
+            W_RegDeleteKey("Software\ODBC\ODBC.INI\", DSN)
+        End Try
+        Assert.Equal({BoulesNet.My.Resources.ID554}, TestSession.Dialogs.ToArray())
+        Assert.False(db_Connected(0))
+    End Sub
+
+    <Fact>
+    Public Sub ShippedPasswordMatchesTheUsersCrc()
+        TestSession.Start()
+        Assert.Equal("ADMIN", User.Code)
+        Assert.Equal(CRC(cd2PW("ADMIN", New TextBox With {.Text = "petanque"})), User.CRC)
+    End Sub
+
+End Class
