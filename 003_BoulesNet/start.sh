@@ -6,6 +6,8 @@
 #   where FCONNX01 (GetDSN_ODBC) lists the data sources of the login.
 # - Runs the built program: BOULESNET_EXE overrides the path of BoulesNet.exe, BOULESNET_DB that of
 #   the database file. Extra arguments go to the program (/D:<source> /U:<user> /P:<password>).
+# - The program reads and writes dates day first (FMAIN001.InitVarCulture), as on the Swiss machines
+#   it is made for: it runs in the culture BOULESNET_LANG, de_CH.UTF-8 unless set (Mono's fr-CH shows the percent sign as U+066A).
 set -e
 
 HERE=$(cd "$(dirname "$0")" && pwd)
@@ -33,5 +35,7 @@ printf '<values>\n<value name="DBQ"\ntype="string">%s</value>\n</values>\n' "$DB
     > "$ODBC/$(echo "$DSN" | tr 'A-Z' 'a-z')/values.xml"
 
 MONO_IOMAP=all
-export MONO_IOMAP
+LANG=${BOULESNET_LANG:-de_CH.UTF-8}
+LC_ALL=$LANG
+export MONO_IOMAP LANG LC_ALL
 exec mono "$EXE" "$@"

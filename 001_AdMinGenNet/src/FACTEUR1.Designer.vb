@@ -214,7 +214,7 @@ Partial Class FACTEUR1
         Me.datFin.SelStart = 0
         Me.datFin.Size = New System.Drawing.Size(93, 23)
         Me.datFin.TabIndex = 10
-        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.Date
+        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datFin.ValeurDefaut = Nothing
         '
         'datDebu
@@ -233,7 +233,7 @@ Partial Class FACTEUR1
         Me.datDebu.SelStart = 0
         Me.datDebu.Size = New System.Drawing.Size(93, 23)
         Me.datDebu.TabIndex = 8
-        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.Date
+        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDebu.ValeurDefaut = Nothing
         '
         'txtPW1

@@ -10,24 +10,6 @@ Imports System.Security.Cryptography
 
 Partial Public Class FEDIT001
     Inherits FBASE001
-#Region "Membre"
-    Private Property BorderLineColor() As System.Drawing.Color
-        Get
-            Return _BorderLineColor
-        End Get
-        Set(ByVal Value As System.Drawing.Color)
-            _BorderLineColor = Value
-        End Set
-    End Property
-    Private Property BorderLineStyle() As FarPoint.Win.ComplexBorderSideStyle
-        Get
-            Return _BorderLineStyle
-        End Get
-        Set(ByVal Value As FarPoint.Win.ComplexBorderSideStyle)
-            _BorderLineStyle = Value
-        End Set
-    End Property
-#End Region
 #Region "Spread"
     ''' <summary>
     ''' Format-out is enabled only when fprow is set, even if etat is True.

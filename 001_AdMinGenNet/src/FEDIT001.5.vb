@@ -90,11 +90,6 @@ Partial Public Class FEDIT001
     End Sub
 
     ''' <summary>
-    ''' Until a style item is clicked, this holds the default (zero) value of
-    ''' ComplexBorderSideStyle.
-    ''' </summary>
-    Private Property BorderLineStyle As FarPoint.Win.ComplexBorderSideStyle
-    ''' <summary>
     ''' The style handlers do not call DispatchTB. They store the chosen line style and copy the
     ''' item's image onto the drop-down button, so the button shows the current choice. No cells are
     ''' changed here.

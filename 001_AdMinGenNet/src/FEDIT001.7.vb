@@ -105,7 +105,7 @@ Partial Public Class FEDIT001
                 Exit Sub
             End If
             ' Tab 1 in consultation mode gets its toolbar disabled.
-            If DescG.OngletCourant = 1 AndAlso DescG.Mode = E_Mode.CONSULTATION Then
+            If DescG.OngletCourant = 1 AndAlso DescG.Mode = E_Mode.MODE_CONSULTATION Then
                 ToolBarEnable(False)
             End If
         Catch ex As Exception
@@ -138,7 +138,7 @@ Partial Public Class FEDIT001
     Protected Overrides Sub btnOngletModifierClick(ByVal Index As Integer)
         Try
             ' In selection mode the tab is loaded before it is put into edit mode.
-            If DescG.Mode = CInt(E_Mode.SELECTION) Then
+            If DescG.Mode = CInt(E_Mode.MODE_CONSULTATION) Then
                 K_Onglet_Charger(Branche, Index)
             End If
             K_Onglet_Modifier(Branche, Index, ChampsEcran)
@@ -191,10 +191,10 @@ Partial Public Class FEDIT001
     Private Sub sprdOnglet_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles sprdOnglet2.KeyDown, sprdOnglet1.KeyDown, sprdOnglet4.KeyDown, sprdOnglet5.KeyDown
         Try
             ' In consultation mode no key is handled on any tab, including the W_SS_KeyDown path.
-            If DescG.Mode = E_Mode.CONSULTATION Then Exit Sub
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
             If DescG.OngletCourant = 1 Then
                 '' Keydown EDIT SPREAD 
-                If DescG.Mode <> CInt(E_Mode.SELECTION) Then
+                If DescG.Mode <> CInt(E_Mode.MODE_CONSULTATION) Then
                     Select Case e.KeyCode
                         Case Keys.F4
                             If e.Modifiers = 0 Then

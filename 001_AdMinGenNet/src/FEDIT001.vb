@@ -14,15 +14,6 @@ Partial Public Class FEDIT001
     ''' </summary>
     Private mtToolBar As T_Toolbar
     ''' <summary>
-    ''' Color is a structure, so this field holds Color.Empty until it is assigned, never Nothing.
-    ''' </summary>
-    Private _BorderLineColor As Color
-
-    ''' <summary>
-    ''' An enum field holds the member whose value is 0 until it is assigned.
-    ''' </summary>
-    Private _BorderLineStyle As FarPoint.Win.ComplexBorderSideStyle
-    ''' <summary>
     ''' This is a two-level lookup keyed by two integers. The inner dictionary has to be created
     ''' before anything is stored under a new outer key. Reading an absent key at either level
     ''' throws KeyNotFoundException unless it is checked first. Nothing is assigned here, so the

@@ -215,7 +215,7 @@ Partial Public Class FGENES02
       Me.datValiFinSQL.SelStart = 0
       Me.datValiFinSQL.Size = New System.Drawing.Size(79, 23)
       Me.datValiFinSQL.TabIndex = 9
-      Me.datValiFinSQL.TypeCtl = MetaM.cMetaM.TypeOfControl.Dat
+      Me.datValiFinSQL.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
       Me.datValiFinSQL.ValeurDefaut = Nothing
       Me.datValiFinSQL.Visible = False
       Me.datValiFinSQL.Width = 79

@@ -789,7 +789,7 @@ Public Class FGENES02
          db_Select(Branche, "select distinct DATEFIN,'Période '& DATEDEBU &' - '& DATEFIN" &
                            " from \Z where ID_COUR=$ order by DATEFIN desc", tblResu)
          With ErrMsg
-            .TypeCtl = MetaM.cMetaM.TypeOfControl.Com
+            .TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
             .Combo = tblResu
             .BoxVisi = True
          End With
@@ -820,7 +820,7 @@ Public Class FGENES02
          End If
 
          With ErrMsg
-            .TypeCtl = MetaM.cMetaM.TypeOfControl.Dat
+            .TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
             .ValueBox = Now.ToShortDateString
             .BoxVisi = True
          End With
@@ -889,7 +889,7 @@ Public Class FGENES02
          Req = $"select DATEDEBU from \Z where ID_COUR=$ and DATEFIN={db_Format(olddat)}"
          Req = db_Select(Branche, Req)
          With ErrMsg
-            .TypeCtl = MetaM.cMetaM.TypeOfControl.Dat
+            .TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
             .ValueBox = Req
             .BoxVisi = True
          End With

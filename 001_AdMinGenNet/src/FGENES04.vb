@@ -131,7 +131,7 @@ Friend Class FGENES04
             If (s.Replace(System.Environment.NewLine, "").Length > 0) Then
                 ' Turned off for this run; the Finally turns it back on even when the statement
                 ' fails.
-                set_db_ExtraitJokers(Branche, False)
+                db_ExtraitJokers(Branche) = False
                 ExecRequ(s)
             End If
             ' lPos stays 0 when text was selected, so only a statement found around the caret
@@ -145,7 +145,7 @@ Friend Class FGENES04
         Catch ex As System.Exception
             ErrAffiche(NOM_MODULE, "btnExecInst_Click", ex)
         Finally
-            set_db_ExtraitJokers(Branche, True)
+            db_ExtraitJokers(Branche) = True
             EnableBtn(True)
             If (txtRequ.Visible) Then txtRequ.Focus()
         End Try
@@ -534,7 +534,7 @@ Friend Class FGENES04
             ' runs.
             mbStatSprd = False
             cSQLCount = cqSQL.Count
-            set_db_ExtraitJokers(Branche, False)
+            db_ExtraitJokers(Branche) = False
             For i As Integer = 0 To cSQLCount - 1
                 ' Cancellation is checked only between statements; the statement in progress
                 ' always finishes.
@@ -555,7 +555,7 @@ Friend Class FGENES04
             SprdStatut(Trad("Erreur lors de l'exécution du script !"))
             ErrAffiche(NOM_MODULE, "thdExecScript_DoWork", ex)
         Finally
-            set_db_ExtraitJokers(Branche, True)
+            db_ExtraitJokers(Branche) = True
         End Try
     End Sub
     Private Sub thdExecScript_ProgressChanged(sender As Object, e As System.ComponentModel.ProgressChangedEventArgs) Handles thdExecScript.ProgressChanged

@@ -349,7 +349,7 @@ Public Class FNOMENC1
         Try
             ' Management clicks are handled only from consultation mode. In any other mode the
             ' click is ignored.
-            If DescG.Mode <> E_Mode.MODE_CONSULT Then Exit Sub
+            If DescG.Mode <> E_Mode.MODE_CONSULTATION Then Exit Sub
             Dim m_Tmp As String = ""
             ' lblCate is not a NOMENC column (ChampBase is empty). Its typology label is saved
             ' here and put back after ZX_Gestion, so a modification leaves the same label on

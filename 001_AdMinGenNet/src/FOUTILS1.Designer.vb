@@ -229,7 +229,7 @@
         Me.d2TablA.SelStart = 0
         Me.d2TablA.Size = New System.Drawing.Size(150, 23)
         Me.d2TablA.TabIndex = 2
-        Me.d2TablA.TypeCtl = MetaM.cMetaM.TypeOfControl.D2
+        Me.d2TablA.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2TablA.ValeurDefaut = CType(Nothing, String)
         Me.d2TablA.Width = 150
         '

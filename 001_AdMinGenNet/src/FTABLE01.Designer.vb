@@ -310,7 +310,7 @@ Partial Class FTABLE01
         Me.datDu.SelStart = 0
         Me.datDu.Size = New System.Drawing.Size(80, 23)
         Me.datDu.TabIndex = 3
-        Me.datDu.TypeCtl = MetaM.cMetaM.TypeOfControl.VB_DATE
+        Me.datDu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDu.ValeurDefaut = Nothing
         '
         'lbl_DateFin
@@ -340,7 +340,7 @@ Partial Class FTABLE01
         Me.datAu.SelStart = 0
         Me.datAu.Size = New System.Drawing.Size(80, 23)
         Me.datAu.TabIndex = 5
-        Me.datAu.TypeCtl = MetaM.cMetaM.TypeOfControl.VB_DATE
+        Me.datAu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datAu.ValeurDefaut = Nothing
         '
         'sprdOnglet0

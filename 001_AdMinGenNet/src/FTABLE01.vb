@@ -549,7 +549,7 @@ Public Class FTABLE01
         'Vérifie que l'on est en consultation
         ' et que l'on double clique sur la cellule (non entête)
         ' et que l'on est sur l'onglet des données
-        If Me.DescG.Mode = E_ModeEcran.ADMINGEN_CONSULT AndAlso (e.Column >= 0 And e.Row >= 0 And Me.DescG.OngletCourant = ID_ONGLTABL) Then
+        If Me.DescG.Mode = E_Mode.MODE_CONSULTATION AndAlso (e.Column >= 0 And e.Row >= 0 And Me.DescG.OngletCourant = ID_ONGLTABL) Then
             Using oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Me.Branche, Me.DescG.OngletCourant).ActiveSheet
                 sSQL = oSheet.GetText(e.Row, e.Column)
                 'Vérifie que la colonne est la colonne du ID dans le cas d'une table
@@ -564,7 +564,7 @@ Public Class FTABLE01
     End Sub
     Private Sub sprdOnglet_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles sprdOnglet0.KeyDown
         Try
-            If Me.DescG.Mode = E_ModeEcran.ADMINGEN_CONSULT Then Exit Sub
+            If Me.DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
             Call mdlSpread.W_SS_KeyDown(Me.Branche, Me.DescG.OngletCourant, e.KeyCode, e.Modifiers)
         Catch ex As Exception
             Me.DescG.Onglets(Me.DescG.OngletCourant).Refresh = True

@@ -198,7 +198,7 @@ Friend Class FTRAD001
             sPrevPath = CType(e.Data.GetData(DataFormats.FileDrop), String())(0)
             ' Clearing first keeps grids and dictionaries from a previous file out of the new one.
             Call ResetFields()
-            msPath = My.Computer.FileSystem.GetParentPath(sPrevPath) + "\"
+            msPath = My.Computer.FileSystem.GetParentPath(sPrevPath) + IO.Path.DirectorySeparatorChar
             msFicPrin = sPrevPath.Replace(msPath, "")
             msFicPrin = msFicPrin.Substring(0, msFicPrin.IndexOf("."))
             ' Files in the Z subfolder are looked up as msPath & "Z\". A drop from

@@ -272,7 +272,7 @@ Partial Friend Class FTRAD002
         Try
             ' In consultation mode keys are not passed on, so the grid cannot be edited from the
             ' keyboard.
-            If DescG.Mode = E_Mode.MODE_CONSULT Then Exit Sub
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
 
         Catch ex As Exception

@@ -144,7 +144,7 @@ Partial Friend Class FTRAD003
         Try
 
             ' In consultation mode keystrokes go no further than the grid itself.
-            If DescG.Mode = E_MODE.CONSULTATION Then Exit Sub
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
 
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
 

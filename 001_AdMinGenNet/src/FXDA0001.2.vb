@@ -136,7 +136,7 @@ Partial Public Class FXDA0001
         End If
 
         ErrMsg.BoxVisi = True
-        ErrMsg.TypeCtl = cMetaM.TypeOfControl.CTLG_EDIT
+        ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmTextBox
         ' ValueBox is emptied before asking, so an empty value after Yes means nothing was typed.
         ErrMsg.ValueBox = ""
 
@@ -181,7 +181,7 @@ Partial Public Class FXDA0001
         End If
 
         ErrMsg.BoxVisi = True
-        ErrMsg.TypeCtl = cMetaM.TypeOfControl.CTLG_EDIT
+        ErrMsg.TypeCtl = cMetaM.TypeOfControl.cpmTextBox
         ErrMsg.ValueBox = ""
 
         Rep = ErrQuestionBox(ErrApp(8167, LePath), Trad("Valider"), Trad("Annuler"), Trad("Utiliser défaut"), 1)

@@ -37,22 +37,22 @@ Partial Public Class FXDA0001
                 .Creer = True
             End With
             ' One call per Champs column, in the same order, so the count must stay at five.
-            ZX_InitFenetreR(X_DescG.R, VISU_R, CT_EDIT)
-            ZX_InitFenetreR(X_DescG.R, VISU_R, CT_EDIT)
+            ZX_InitFenetreR(X_DescG.R, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
+            ZX_InitFenetreR(X_DescG.R, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
             ' The next-run filter matches dates up to and including the one entered.
-            ZX_InitFenetreR(X_DescG.R, VISU_R, CT_DATE, , , "<=")
+            ZX_InitFenetreR(X_DescG.R, E_ServiceVisu.VISU_R, E_CellType.CT_DATE, "", "", "<=", False, False)
             ' The union removes duplicates, so an environment that is also the CODEBASE of MINGEN
             ' ID 1, or 'MG', appears once. The user's current environment is the default.
-            ZX_InitFenetreR(X_DescG.R, VISU_R, CT_COMBO, "select V.VALE,V.VALE from PARGEN P,VALPAR V where V.CODE='ENVIRONNEMENTS' and V.ID_PARAGENE=P.ID and P.PARAGENE='XDA'
+            ZX_InitFenetreR(X_DescG.R, E_ServiceVisu.VISU_R, E_CellType.CT_COMBO, "select V.VALE,V.VALE from PARGEN P,VALPAR V where V.CODE='ENVIRONNEMENTS' and V.ID_PARAGENE=P.ID and P.PARAGENE='XDA'
                                                                                  union select CODEBASE,CODEBASE from MINGEN where ID='1'
                                                                                  union select 'MG','MG' from dual
                                                                                  order by 1", InfoMG.Environnement)
 
             ' Inactive products are listed only for supervisors, with '*' in front of the label
             ' while keeping the plain code as value.
-            ZX_InitFenetreR(X_DescG.R, VISU_R, CT_COMBO,
+            ZX_InitFenetreR(X_DescG.R, E_ServiceVisu.VISU_R, E_CellType.CT_COMBO,
                             String.Format("select PROD_MG,    PROD_MG from MINGEN where MINGEN.PRODACTF='O' 
-             union select PROD_MG,'*'&PROD_MG from MINGEN where MINGEN.PRODACTF='N' and 1={0} order by 1", If(InfoMG.AccesSuperV, "1", "0")))
+             union select PROD_MG,'*'&PROD_MG from MINGEN where MINGEN.PRODACTF='N' and 1={0} order by 1", If(InfoMG.AccesSuperV, "1", "0")), "")
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "Z_InitFenetreR", ex)
         End Try
@@ -61,7 +61,7 @@ Partial Public Class FXDA0001
     Protected Overrides Sub Z_InitTablesSecondaires()
 
         Try
-            ZX_InitTableSecondaire(Branche, "COURRI", "ID=(select ID_COUR from \A where ID=$)")
+            ZX_InitTableSecondaire(Branche, "COURRI", "ID=(select ID_COUR from \A where ID=$)", "")
 
             ' Picks the list's next planned run. If one exists after now, the earliest future
             ' NEXTEXEC is larger than any past one, so max() keeps it. If none exists, the future
@@ -75,7 +75,7 @@ Partial Public Class FXDA0001
                                                               select min(x2.NEXTEXEC) as NEXTEXEC from XDAEXE x2 where x2.NEXTEXEC>{0} and x2.ID_XDA=$
                                                               union
                                                               select max(x2.NEXTEXEC) as NEXTEXEC from XDAEXE x2 where x2.NEXTEXEC<{1} and x2.ID_XDA=$
-                                                              )))", db_Format(String.Format("{0} {1:HH:mm:ss}", gdDateSyst, TimeOfDay)), db_Format(String.Format("{0} {1:HH:mm:ss}", gdDateSyst, TimeOfDay))))
+                                                              )))", db_Format(String.Format("{0} {1:HH:mm:ss}", gdDateSyst, TimeOfDay)), db_Format(String.Format("{0} {1:HH:mm:ss}", gdDateSyst, TimeOfDay))), "")
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "Z_InitTablesSecondaires", ex)
@@ -108,9 +108,9 @@ Partial Public Class FXDA0001
 
             ' Each lookup needs one ZX_InitFenetreD2 call per Champs column, in order: three here,
             ' two for d2MailBody and seven for d2Freq.
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_EDIT)
-            ZX_InitFenetreD2(X_D2, VISU_RECHERCHE, CT_COMBO, "select 'S','Spread' from DUAL union select 'C','Recopie' from DUAL")
-            ZX_InitFenetreD2(X_D2, VISU_LISTE, CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_COMBO, "select 'S','Spread' from DUAL union select 'C','Recopie' from DUAL")
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
 
             X_DescG.D2.Add(X_D2.D2Tag, X_D2)
 
@@ -131,8 +131,8 @@ Partial Public Class FXDA0001
                 .PreRecherche = False
             End With
 
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_EDIT)
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
 
             X_DescG.D2.Add(X_D2.D2Tag, X_D2)
 
@@ -179,11 +179,11 @@ Partial Public Class FXDA0001
                 .DirectSearch = ""
             End With
 
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_INT)
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_INT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_EDIT)
             ' Codes and labels must stay the same as the iif chain in Champs, or the search combo
             ' and the list column will disagree.
-            ZX_InitFenetreD2(X_D2, VISU_RECHERCHE, CT_COMBO, "select  0,'Tous les jours'   from DUAL union 
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_COMBO, "select  0,'Tous les jours'   from DUAL union 
                                    select  1,'Mensuelle'        from DUAL union 
                                    select  2,'Bimestrielle'     from DUAL union 
                                    select  3,'Trimestrielle'    from DUAL union 
@@ -193,16 +193,16 @@ Partial Public Class FXDA0001
                                    select 12,'Annuelle'         from DUAL union 
                                    select 99,'Irrégulier'       from DUAL
                                    ")
-            ZX_InitFenetreD2(X_D2, VISU_LISTE, CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
             ' Builds a combo of months 1 to 12, named by format 'MMMM' in the current culture. The
             ' year only anchors the date. Example: i=1 gives " union select 2,'<February name>'".
             Dim X_Demi As String = String.Format("select 1,'{0:MMMM}' from DUAL", DateSerial(2021, 1, 1))
             For i As Integer = 1 To 11
                 X_Demi = X_Demi + String.Format(" union select {0},'{1:MMMM}' from DUAL", i + 1, DateAdd(DateInterval.Month, i, DateSerial(2021, 1, 1)))
             Next
-            ZX_InitFenetreD2(X_D2, VISU_RECHERCHE, CT_COMBO, X_Demi)
-            ZX_InitFenetreD2(X_D2, VISU_LISTE, CT_EDIT)
-            ZX_InitFenetreD2(X_D2, VISU_R, CT_INT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_RECHERCHE, E_CellType.CT_COMBO, X_Demi)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
+            ZX_InitFenetreD2(X_D2, E_ServiceVisu.VISU_R, E_CellType.CT_INT)
             X_DescG.D2.Add(X_D2.D2Tag, X_D2)
 
             X_D2 = Nothing
@@ -231,11 +231,11 @@ Partial Public Class FXDA0001
                 .TableZ = Split(TABLE_ONGLET, ",")(1)
             End With
 
-            ZX_InitFenetreS(X_DescG.Onglets(1).D, CT_EDIT) ' Libéllé
-            ZX_InitFenetreS(X_DescG.Onglets(1).D, CT_EDIT) ' Joker
+            ZX_InitFenetreS(X_DescG.Onglets(1).D, E_CellType.CT_EDIT) ' Libéllé
+            ZX_InitFenetreS(X_DescG.Onglets(1).D, E_CellType.CT_EDIT) ' Joker
             ' The query column is a memo bound to REQU.
-            ZX_InitFenetreS(X_DescG.Onglets(1).D, CT_MEMO, "REQU", False) ' Requête
-            ZX_InitFenetreS(X_DescG.Onglets(1).D, CT_EDIT) ' Valeur par défaut
+            ZX_InitFenetreS(X_DescG.Onglets(1).D, E_CellType.CT_MEMO, "REQU", False) ' Requête
+            ZX_InitFenetreS(X_DescG.Onglets(1).D, E_CellType.CT_EDIT) ' Valeur par défaut
 
             With X_DescG.Onglets(2)
                 ' Libellés des colonnes
@@ -253,8 +253,8 @@ Partial Public Class FXDA0001
                 .EnConsultationSeule = True
             End With
 
-            ZX_InitFenetreS(X_DescG.Onglets(2).D, CT_DATETIME) ' Prochaine éxécution
-            ZX_InitFenetreS(X_DescG.Onglets(2).D, CT_DATETIME) ' Précédente exécution
+            ZX_InitFenetreS(X_DescG.Onglets(2).D, E_CellType.CT_DATETIME) ' Prochaine éxécution
+            ZX_InitFenetreS(X_DescG.Onglets(2).D, E_CellType.CT_DATETIME) ' Précédente exécution
 
             With X_DescG.Onglets(3)
                 ' Libellés des colonnes
@@ -271,8 +271,8 @@ Partial Public Class FXDA0001
                 .EnConsultationSeule = True
             End With
 
-            ZX_InitFenetreS(X_DescG.Onglets(3).D, CT_DATETIME) ' Date
-            ZX_InitFenetreS(X_DescG.Onglets(3).D, CT_EDIT) ' ID Exécution
+            ZX_InitFenetreS(X_DescG.Onglets(3).D, E_CellType.CT_DATETIME) ' Date
+            ZX_InitFenetreS(X_DescG.Onglets(3).D, E_CellType.CT_EDIT) ' ID Exécution
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "Z_InitOnglets", ex)
@@ -454,12 +454,12 @@ Partial Public Class FXDA0001
 
     Protected Overrides Sub btnOngletModifierClick(Index As Integer)
         Try
-            If DescG.Mode = ADM_CONSULTATION Then
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                 ' In consultation the tab is reloaded before switching it to edit.
                 K_Onglet_Charger(Branche, Index)
             End If
             If K_Onglet_Modifier(Branche, Index, ChampsEcran) Then
-                If DescG.Mode = ADM_CONSULTATION Then
+                If DescG.Mode = E_Mode.MODE_CONSULTATION Then
                     btnAffiEdit.Enabled = True
                     mvXDAJokr = Nothing
                     CreateSQLXDA()
@@ -484,7 +484,7 @@ Partial Public Class FXDA0001
     Private Sub sprdOnglet_KeyDown(sender As Object, e As KeyEventArgs) Handles sprdOnglet1.KeyDown
         Try
             ' Key handling applies only outside consultation, so read-only grids ignore edit keys.
-            If DescG.Mode = ADM_CONSULTATION Then Exit Sub
+            If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
 
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
         Catch ex As Exception

@@ -546,7 +546,7 @@ Partial Class FXDA0001
         Me.d2MailBody.SelStart = 0
         Me.d2MailBody.Size = New System.Drawing.Size(100, 23)
         Me.d2MailBody.TabIndex = 7
-        Me.d2MailBody.TypeCtl = MetaM.cMetaM.TypeOfControl.TEXT
+        Me.d2MailBody.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2MailBody.ValeurDefaut = Nothing
         Me.d2MailBody.Width = 100
         '
@@ -607,7 +607,7 @@ Partial Class FXDA0001
         Me.mskHeurExec.SelStart = 0
         Me.mskHeurExec.Size = New System.Drawing.Size(38, 23)
         Me.mskHeurExec.TabIndex = 5
-        Me.mskHeurExec.TypeCtl = MetaM.cMetaM.TypeOfControl.TEMPS
+        Me.mskHeurExec.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.mskHeurExec.ValeurDefaut = Nothing
         Me.mskHeurExec.Width = 38
         '
@@ -628,7 +628,7 @@ Partial Class FXDA0001
         Me.mskHeurNextExec.SelStart = 0
         Me.mskHeurNextExec.Size = New System.Drawing.Size(38, 23)
         Me.mskHeurNextExec.TabIndex = 10
-        Me.mskHeurNextExec.TypeCtl = MetaM.cMetaM.TypeOfControl.TEMPS
+        Me.mskHeurNextExec.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmTime
         Me.mskHeurNextExec.ValeurDefaut = Nothing
         Me.mskHeurNextExec.Width = 38
         '
@@ -658,7 +658,7 @@ Partial Class FXDA0001
         Me.datNextExec.SelStart = 0
         Me.datNextExec.Size = New System.Drawing.Size(90, 23)
         Me.datNextExec.TabIndex = 9
-        Me.datNextExec.TypeCtl = MetaM.cMetaM.TypeOfControl.DATE
+        Me.datNextExec.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datNextExec.ValeurDefaut = Nothing
         '
         'cboEnviExec
@@ -716,7 +716,7 @@ Partial Class FXDA0001
         Me.d2Freq.SelStart = 0
         Me.d2Freq.Size = New System.Drawing.Size(358, 23)
         Me.d2Freq.TabIndex = 3
-        Me.d2Freq.TypeCtl = MetaM.cMetaM.TypeOfControl.TEXT
+        Me.d2Freq.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Freq.ValeurDefaut = Nothing
         Me.d2Freq.Width = 358
         '
@@ -1229,7 +1229,7 @@ Partial Class FXDA0001
         Me.d2Courri.SelStart = 0
         Me.d2Courri.Size = New System.Drawing.Size(358, 23)
         Me.d2Courri.TabIndex = 9
-        Me.d2Courri.TypeCtl = MetaM.cMetaM.TypeOfControl.TEXT
+        Me.d2Courri.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Courri.ValeurDefaut = Nothing
         Me.d2Courri.Width = 358
         '
@@ -1303,7 +1303,7 @@ Partial Class FXDA0001
         Me.datFin.SelStart = 0
         Me.datFin.Size = New System.Drawing.Size(90, 23)
         Me.datFin.TabIndex = 14
-        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.DATE
+        Me.datFin.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datFin.ValeurDefaut = Nothing
         '
         'datDebu
@@ -1323,7 +1323,7 @@ Partial Class FXDA0001
         Me.datDebu.SelStart = 0
         Me.datDebu.Size = New System.Drawing.Size(90, 23)
         Me.datDebu.TabIndex = 12
-        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.DATE
+        Me.datDebu.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmDate
         Me.datDebu.ValeurDefaut = Nothing
         '
         'lbl_DateFin

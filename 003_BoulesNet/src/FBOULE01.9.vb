@@ -742,7 +742,7 @@ Private Sub ValiderPoules()
                 fJa = New FJAUGE01(Branche)
                 fJa.NbJauges = 1
                 fJa.Libelle = Trad("Création des poules")
-                poules43(Branche, s43, s32, True, False, chkQualBase.Checked, Val(cboBase.Text))
+                poules43(Branche, s43, s32, False, False, chkQualBase.Checked, Val(cboBase.Text))
                 ' The gauge runs over the number of pools.
                 fJa(0) = s43 + s32
                 Dim sIDPOUL As String
@@ -768,7 +768,7 @@ Private Sub ValiderPoules()
                         db_Exec(Branche, sSQL)
                     Next
                 Next
-                RempDonn(Branche, htmDonn, Val(cboBase.Text), True, True, chkQualBase.Checked)
+                RempDonn(Branche, htmDonn, Val(cboBase.Text), True, False, chkQualBase.Checked)
 
                 ' After the draw, qualification is reset and disqualified teams lose their draw
                 ' number.

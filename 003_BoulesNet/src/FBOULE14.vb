@@ -84,7 +84,7 @@ Friend Class FBOULE14
                         Dim fd As Boolean = False
                         ' Unlike the pools case, fd starts False here. With no groups of four, i
                         ' stays 0 and the first group of three is shaded.
-                        CalcGroupes(Branche, sheetView.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data), nbreGroupe4, nbreEquipe4, nbreGroupe3, nbreEquipe3)
+                        CalcGroupes(Branche, sheetView.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data) + 1, nbreGroupe4, nbreEquipe4, nbreGroupe3, nbreEquipe3)
                         Dim i As Integer
                         If nbreGroupe4 > 0 Then
                             For i = 0 To nbreGroupe4 * nbreEquipe4 - 1

@@ -1224,9 +1224,8 @@ Friend Class FCLUBS01
                         'Onglet "Joueur" du club
                         db_Select(Branche, "select ID_JOUE,CATE,LICE from JOUCLU where ID=" & DescS.ID, lsRequete)
                         TabChamp(0) = db_NextID("JOUEUR")
-                        ' This must run before TabChamp(1) is overwritten, because it keeps the
-                        ' value W_LireValeurs put in slot 1 as the tab ID.
-                        DescG.Onglets(Index).ID = TabChamp(1)
+                        ' The new row's ID becomes the tab's current ID, as in the other screens.
+                        DescG.Onglets(Index).ID = TabChamp(0)
                         ' Slots 1 to 4 become player, current club, category and licence,
                         ' following the column order of the select above.
                         TabChamp(1) = db_FormatID(lsRequete(0))

@@ -36,7 +36,7 @@ Public Module mdlDBTools
         End Set
     End Property
 
-    Private Sub Debug_Print_SQL(ByVal DGTree As Integer, ByRef sSql As String)
+    Friend Sub Debug_Print_SQL(ByVal DGTree As Integer, ByRef sSql As String)
 
         ' sSql is ByRef, so with ExtraitJokers on, callers go on to run the expanded text, not
         ' only log it.

@@ -188,8 +188,8 @@ Partial Module mdlMiniGene
                         InfoLoad = "TestNotExist=True"
                         Dim RSub As String = ""
                         ' A union subset has more than one FROM, so a single cut cannot describe
-                        ' it and no count is run.
-                        If InStr(1, .SQLSubSet, "union", CompareMethod.Text) > 0 Then
+                        ' it and no count is run; nor is one for a window opened without a subset.
+                        If .SQLSubSet.Length = 0 OrElse InStr(1, .SQLSubSet, "union", CompareMethod.Text) > 0 Then
                             ' Cas des Clauses Union pour le subset
                             ' On fait pas de test
                         Else

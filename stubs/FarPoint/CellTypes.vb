@@ -10,7 +10,7 @@ Namespace FarPoint.Win.Spread.CellType
     End Interface
 
     Public MustInherit Class BaseCellType
-        Implements ICellType, ICloneable, IDisposable
+        Implements ICellType, IDisposable
         Public Property [ReadOnly] As Boolean
         Public Property WordWrap As Boolean
         Public Property TextOrientation As FarPoint.Win.TextOrientation
@@ -22,9 +22,6 @@ Namespace FarPoint.Win.Spread.CellType
         Public Overridable Function Parse(text As String) As Object Implements ICellType.Parse
             Return text
         End Function
-        Public Function Clone() As Object Implements ICloneable.Clone
-            Return MemberwiseClone()
-        End Function
         Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
@@ -35,9 +32,11 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property IsDateFormat As Boolean
         Public Property NegativeRed As Boolean
         Public Property NumberFormat As NumberFormatInfo
+        ''' <summary>A number typed in becomes a Double; other text, and digits with a leading zero (codes), stay text.</summary>
         Public Overrides Function Parse(text As String) As Object
             Dim d As Double
-            If Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
+            If text IsNot Nothing AndAlso Not (text.Length > 1 AndAlso text(0) = "0"c AndAlso Char.IsDigit(text(1))) AndAlso
+               Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then Return d
             Return text
         End Function
     End Class
@@ -47,9 +46,6 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property MaxLength As Integer = 255
         Public Property Multiline As Boolean
         Public Property CharacterCasing As CharacterCasing
-        Public Property PasswordChar As Char
-        Public Property AcceptsTab As Boolean
-        Public Property ScrollBars As ScrollBars
         Public Property [Static] As Boolean
         Public Property StringTrim As StringTrimming
         Public Property ShrinkToFit As Boolean
@@ -61,10 +57,6 @@ Namespace FarPoint.Win.Spread.CellType
             End Select
             Return text
         End Function
-        Public Overrides Function Format(value As Object) As String
-            Dim t = MyBase.Format(value)
-            Return If(PasswordChar <> Nothing, New String(PasswordChar, t.Length), t)
-        End Function
     End Class
 
     Public Class NumberCellType
@@ -72,22 +64,17 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property DecimalPlaces As Integer = 2
         Public Property DecimalSeparator As String = CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
         Public Property Separator As String = CultureInfo.CurrentCulture.NumberFormat.NumberGroupSeparator
-        Public Property ShowSeparator As Boolean
         Public Property MinimumValue As Double = -99999999999999.0
         Public Property MaximumValue As Double = 99999999999999.0
-        Public Property FixedPoint As Boolean = True
         Public Property NegativeRed As Boolean
         Public Property LeadingZero As LeadingZero
-        Public Property NullDisplay As String = ""
         Public Overrides Function Format(value As Object) As String
-            If value Is Nothing OrElse IsDBNull(value) OrElse (TypeOf value Is String AndAlso CStr(value) = "") Then Return NullDisplay
+            If value Is Nothing OrElse IsDBNull(value) OrElse (TypeOf value Is String AndAlso CStr(value) = "") Then Return ""
             Dim d As Double
             If Not TryNumber(value, d) Then Return MyBase.Format(value)
             Dim nf = CType(CultureInfo.CurrentCulture.NumberFormat.Clone(), NumberFormatInfo)
             nf.NumberDecimalSeparator = DecimalSeparator
-            nf.NumberGroupSeparator = Separator
-            If Not FixedPoint Then d = Math.Round(d, DecimalPlaces) : Return If(ShowSeparator, d.ToString("#,##0.############", nf), d.ToString("0.############", nf))
-            Return d.ToString(If(ShowSeparator, "N", "F") & DecimalPlaces.ToString(), nf)
+            Return d.ToString("F" & DecimalPlaces.ToString(), nf)
         End Function
         Public Overrides Function Parse(text As String) As Object
             If String.IsNullOrEmpty(text) Then Return Nothing
@@ -108,35 +95,18 @@ Namespace FarPoint.Win.Spread.CellType
         End Function
     End Class
 
-    Public Class PercentCellType
-        Inherits NumberCellType
-    End Class
-
-    Public Class CurrencyCellType
-        Inherits NumberCellType
-    End Class
-
     Public Class DateTimeCellType
         Inherits BaseCellType
         Public Property DateTimeFormat As DateTimeFormat = DateTimeFormat.ShortDate
-        Public Property UserDefinedFormat As String
-        Public Property DateDefault As Date = Date.Today
-        Public Property TimeDefault As Date
-        Public Property DropDownButton As Boolean
         Public Property MinimumDate As Date = Date.MinValue
         Public Property MaximumDate As Date = Date.MaxValue
-        Public Property Calendar As Calendar
-        Public Property SpinButton As Boolean
         Public Property DateSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.DateSeparator
-        Public Property TimeSeparator As String = CultureInfo.CurrentCulture.DateTimeFormat.TimeSeparator
-        Public Property ShowCalendar As Boolean
         Private Function Pattern() As String
             Select Case DateTimeFormat
                 Case DateTimeFormat.LongDate : Return "D"
                 Case DateTimeFormat.TimeOnly : Return "T"
                 Case DateTimeFormat.ShortDateWithTime : Return "g"
                 Case DateTimeFormat.LongDateWithTime : Return "F"
-                Case DateTimeFormat.UserDefined : Return If(String.IsNullOrEmpty(UserDefinedFormat), "d", UserDefinedFormat)
                 Case DateTimeFormat.General : Return "G"
                 Case Else : Return "d"
             End Select
@@ -164,10 +134,8 @@ Namespace FarPoint.Win.Spread.CellType
         Public Property DoubleClickTextToDropDown As Boolean
         Public Property DropDownOptions As FarPoint.Win.DropDownOptions
         Public Property StopEditingAfterDropDownItemSelected As Boolean
-        Public Property ListWidth As Integer
         Public Property AutoSearch As FarPoint.Win.AutoSearch
         Public Property ButtonAlign As FarPoint.Win.ButtonAlign = FarPoint.Win.ButtonAlign.Right
-        Public Property ImageList As ImageList
         ''' <summary>The caption of the item the value stands for (the value itself, its index or its ItemData).</summary>
         Public Overrides Function Format(value As Object) As String
             If value Is Nothing OrElse IsDBNull(value) Then Return ""
@@ -194,12 +162,8 @@ Namespace FarPoint.Win.Spread.CellType
 
     Public Class CheckBoxCellType
         Inherits BaseCellType
-        Public Property Caption As String
-        Public Property ThreeState As Boolean
-        Public Property TextTrue As String
-        Public Property TextFalse As String
         Public Overrides Function Format(value As Object) As String
-            Return If(IsChecked(value), If(TextTrue, "True"), If(TextFalse, "False"))
+            Return If(IsChecked(value), "True", "False")
         End Function
         Public Overrides Function Parse(text As String) As Object
             Return IsChecked(text)
@@ -217,11 +181,6 @@ Namespace FarPoint.Win.Spread.CellType
     Public Class ButtonCellType
         Inherits BaseCellType
         Public Property Text As String
-        Public Property TextDown As String
-        Public Property ButtonColor As Color = SystemColors.Control
-        Public Property ButtonColor2 As Color
-        Public Property Picture As Image
-        Public Property TwoState As Boolean
         Public Overrides Function Format(value As Object) As String
             Return If(Text, MyBase.Format(value))
         End Function
@@ -230,8 +189,6 @@ Namespace FarPoint.Win.Spread.CellType
     Public Class ImageCellType
         Inherits BaseCellType
         Public Property Style As FarPoint.Win.RenderStyle
-        Public Property TransparencyColor As Color
-        Public Property TransparencyTolerance As Integer
         Public Overrides Function Format(value As Object) As String
             Return ""
         End Function

@@ -1,8 +1,8 @@
 ' Stand-in for the FarPoint Spread grid: what FpSpread shows and how it answers the mouse and the keys.
-' It paints the active sheet (headers, cells with their colours, fonts, alignment, spans, borders, notes,
-' check boxes, buttons, images), scrolls, moves the active cell and the selection, edits a cell in a text
-' box or a combo box, and raises CellClick, CellDoubleClick, ButtonClicked, LeaveCell, EditChange, Change,
-' ComboSelChange, ComboCloseUp, EditModeOn/Off, SelectionChanged and UserZooming.
+' It paints the active sheet (headers, cells with their colours, fonts, alignment, spans, borders,
+' check boxes, buttons, images), scrolls, moves the active cell and the selection, sizes columns, edits a
+' cell in a text box or a combo box, and raises CellClick, CellDoubleClick, ButtonClicked, LeaveCell,
+' ComboSelChange and UserZooming.
 Imports FarPoint.Win.Spread.CellType
 Imports FarPoint.Win.Spread.Model
 
@@ -26,6 +26,8 @@ Namespace FarPoint.Win.Spread
         Private ReadOnly vScroll As New VScrollBar With {.Visible = False}
         Private ReadOnly hScroll As New HScrollBar With {.Visible = False}
         Private editRow, editColumn As Integer
+        Private resizing As Column
+        Private resizeStart As Integer
         Private anchorRow, anchorColumn As Integer
 
         Private Sub InitView()
@@ -177,17 +179,35 @@ Namespace FarPoint.Win.Spread
                             Next
                         Next
                     End If
+                    If kind = HitArea.Data AndAlso sheet.Columns(c.Index).MergePolicy <> MergePolicy.None Then rect.Height += MergedRows(sheet, rows, r, c.Index, covered)
                     PaintCell(g, sheet, area, r.Index, c.Index, rect, kind)
                 Next
             Next
         End Sub
+
+        ''' <summary>
+        ''' Height of the rows below that a merging column joins to this cell: those showing the same text
+        ''' (Restricted: only while the column on the left shows the same text too).
+        ''' </summary>
+        Private Shared Function MergedRows(sheet As SheetView, rows As List(Of Slot), first As Slot, column As Integer, covered As HashSet(Of Long)) As Integer
+            Dim text = sheet.GetText(first.Index, column)
+            Dim restricted = sheet.Columns(column).MergePolicy = MergePolicy.Restricted AndAlso column > 0
+            Dim height = 0
+            If text = "" Then Return 0
+            For Each r In rows.Where(Function(x) x.Start > first.Start)
+                If sheet.GetText(r.Index, column) <> text OrElse (restricted AndAlso sheet.GetText(r.Index, column - 1) <> sheet.GetText(first.Index, column - 1)) Then Exit For
+                covered.Add(CLng(r.Index) << 32 Or column)
+                height += r.Size
+            Next
+            Return height
+        End Function
 
         Private Sub PaintCell(g As Graphics, sheet As SheetView, area As Area, row As Integer, column As Integer, rect As Rectangle, kind As HitArea)
             Dim cell As New Cell(area, row, column, row, column)
             Dim isHeader = kind <> HitArea.Data
             Dim back = cell.BackColor
             If back.IsEmpty Then back = If(isHeader, SystemColors.Control, BackColor)
-            If Not isHeader AndAlso IsHighlighted(sheet, row, column) Then back = Blend(back, sheet.SelectionBackColor)
+            If Not isHeader AndAlso IsHighlighted(sheet, row, column) Then back = Blend(back, Color.FromArgb(80, SystemColors.Highlight))
             Using brush As New SolidBrush(back)
                 g.FillRectangle(brush, rect)
             End Using
@@ -200,14 +220,10 @@ Namespace FarPoint.Win.Spread
             Dim inner = Rectangle.Inflate(rect, -2, -1)
             If TypeOf cellType Is CheckBoxCellType Then
                 Dim box As New Rectangle(inner.X, inner.Y + (inner.Height - 13) \ 2, 13, 13)
-                If cell.HorizontalAlignment = CellHorizontalAlignment.Center AndAlso String.IsNullOrEmpty(CType(cellType, CheckBoxCellType).Caption) Then box.X = inner.X + (inner.Width - 13) \ 2
+                If cell.HorizontalAlignment = CellHorizontalAlignment.Center Then box.X = inner.X + (inner.Width - 13) \ 2
                 ControlPaint.DrawCheckBox(g, box, If(CheckBoxCellType.IsChecked(cell.Value), ButtonState.Checked, ButtonState.Normal) Or ButtonState.Flat)
-                TextRenderer.DrawText(g, CType(cellType, CheckBoxCellType).Caption, font, New Rectangle(box.Right + 2, inner.Y, Math.Max(0, inner.Right - box.Right - 2), inner.Height), fore, TextFormatFlags.VerticalCenter Or TextFormatFlags.Left)
             ElseIf TypeOf cellType Is ButtonCellType Then
-                Dim button = CType(cellType, ButtonCellType)
-                Using brush As New SolidBrush(button.ButtonColor)
-                    g.FillRectangle(brush, inner)
-                End Using
+                g.FillRectangle(SystemBrushes.Control, inner)
                 ControlPaint.DrawBorder3D(g, inner, Border3DStyle.Raised)
                 TextRenderer.DrawText(g, text, font, inner, fore, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis)
             ElseIf TypeOf cellType Is ImageCellType Then
@@ -216,19 +232,14 @@ Namespace FarPoint.Win.Spread
             Else
                 TextRenderer.DrawText(g, text, font, inner, fore, TextFlags(cell, cellType, isHeader))
             End If
-            Dim gridColor = If(isHeader, SystemColors.ControlDark, sheet.HorizontalGridLine.Color)
-            If isHeader OrElse sheet.HorizontalGridLine.Type <> GridLineType.None Then
-                Using pen As New Pen(gridColor)
-                    g.DrawLine(pen, rect.Left, rect.Bottom - 1, rect.Right - 1, rect.Bottom - 1)
-                    g.DrawLine(pen, rect.Right - 1, rect.Top, rect.Right - 1, rect.Bottom - 1)
-                End Using
-            End If
+            For Each line In {(sheet.HorizontalGridLine, New Point(rect.Left, rect.Bottom - 1)), (sheet.VerticalGridLine, New Point(rect.Right - 1, rect.Top))}
+                If isHeader OrElse line.Item1.Type <> GridLineType.None Then
+                    Using pen As New Pen(If(isHeader, SystemColors.ControlDark, line.Item1.Color))
+                        g.DrawLine(pen, line.Item2, New Point(rect.Right - 1, rect.Bottom - 1))
+                    End Using
+                End If
+            Next
             PaintBorder(g, cell.Border, rect)
-            If Not isHeader AndAlso CellNoteIndicatorVisible AndAlso Not String.IsNullOrEmpty(cell.Note) Then
-                Using brush As New SolidBrush(If(area.DefaultStyle.NoteIndicatorColor.IsEmpty, Color.Red, area.DefaultStyle.NoteIndicatorColor))
-                    g.FillPolygon(brush, {New Point(rect.Right - 6, rect.Top), New Point(rect.Right - 1, rect.Top), New Point(rect.Right - 1, rect.Top + 5)})
-                End Using
-            End If
             If Not isHeader AndAlso row = sheet.ActiveRowIndex AndAlso column = sheet.ActiveColumnIndex AndAlso sheet.OperationMode = OperationMode.Normal Then
                 Using pen As New Pen(Color.Black, 2)
                     g.DrawRectangle(pen, rect.X + 1, rect.Y + 1, rect.Width - 2, rect.Height - 2)
@@ -348,7 +359,7 @@ Namespace FarPoint.Win.Spread
             column = Math.Max(0, Math.Min(column, sheet.ColumnCount - 1))
             If editor IsNot Nothing Then StopCellEditing()
             If row <> sheet.ActiveRowIndex OrElse column <> sheet.ActiveColumnIndex Then
-                Dim leave As New LeaveCellEventArgs(sheet, sheet.ActiveRowIndex, sheet.ActiveColumnIndex, row, column)
+                Dim leave As New LeaveCellEventArgs(sheet.ActiveRowIndex, sheet.ActiveColumnIndex, row, column)
                 RaiseEvent LeaveCell(Me, leave)
                 If leave.Cancel Then Return False
             End If
@@ -368,7 +379,6 @@ Namespace FarPoint.Win.Spread
             If Not add OrElse sheet.SelectionPolicy <> SelectionPolicy.MultiRange Then sheet.Selections.Clear()
             sheet.Selections.Add(range)
             sheet.SetActiveCell(row, column, False)
-            RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs(sheet, range))
             EnsureVisible(row, column)
             Return True
         End Function
@@ -384,10 +394,30 @@ Namespace FarPoint.Win.Spread
             Invalidate()
         End Sub
 
+        ''' <summary>The resizable column whose right edge, in the column header, is under the mouse.</summary>
+        Private Function ColumnEdgeAt(x As Integer, y As Integer) As Column
+            Dim sheet = ActiveSheet
+            If sheet Is Nothing OrElse y >= [End](ColumnHeaderSlots(sheet)) Then Return Nothing
+            For Each c In LayoutColumns(sheet, [End](RowHeaderSlots(sheet)), DataBounds().Right)
+                If Math.Abs(c.Start + c.Size - x) <= 3 AndAlso sheet.Columns(c.Index).Resizable Then
+                    resizeStart = c.Start
+                    Return sheet.Columns(c.Index)
+                End If
+            Next
+            Return Nothing
+        End Function
+
+        Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
+            resizing = Nothing
+            MyBase.OnMouseUp(e)
+        End Sub
+
         ' ---- mouse ----
         Protected Overrides Sub OnMouseDown(e As MouseEventArgs)
             MyBase.OnMouseDown(e)
             Focus()
+            If e.Button = MouseButtons.Left Then resizing = ColumnEdgeAt(e.X, e.Y)
+            If resizing IsNot Nothing Then Return
             Dim sheet = ActiveSheet
             Dim row, column As Integer
             Dim hit = HitTest(e.X, e.Y, row, column)
@@ -403,14 +433,12 @@ Namespace FarPoint.Win.Spread
                         sheet.Selections.Add(New CellRange(Math.Min(anchorRow, row), -1, Math.Abs(anchorRow - row) + 1, -1))
                     End If
                 Case HitArea.ColumnHeader
-                    If e.Button = MouseButtons.Left AndAlso sheet.Columns(column).AllowAutoSort Then
-                        sheet.SortRows(column, sheet.Columns(column).SortIndicator <> SortIndicator.Ascending, True)
-                    ElseIf e.Button = MouseButtons.Left AndAlso (SelectionBlockOptions And SelectionBlockOptions.Columns) <> 0 AndAlso sheet.OperationMode = OperationMode.Normal Then
+                    If e.Button = MouseButtons.Left AndAlso (SelectionBlockOptions And SelectionBlockOptions.Columns) <> 0 AndAlso sheet.OperationMode = OperationMode.Normal Then
                         If Not add Then sheet.Selections.Clear()
                         sheet.Selections.Add(New CellRange(-1, column, -1, 1))
                     End If
             End Select
-            RaiseEvent CellClick(Me, New CellClickEventArgs(sheet, row, column, e.X, e.Y, e.Button, hit = HitArea.ColumnHeader OrElse hit = HitArea.Corner, hit = HitArea.RowHeader OrElse hit = HitArea.Corner))
+            RaiseEvent CellClick(Me, New CellClickEventArgs(row, column, e.X, e.Y, e.Button, hit = HitArea.ColumnHeader OrElse hit = HitArea.Corner, hit = HitArea.RowHeader OrElse hit = HitArea.Corner))
             If hit = HitArea.Data AndAlso e.Button = MouseButtons.Left Then ClickCellType(sheet, row, column)
             Invalidate()
         End Sub
@@ -421,19 +449,24 @@ Namespace FarPoint.Win.Spread
             If Not (TypeOf cellType Is CheckBoxCellType OrElse TypeOf cellType Is ButtonCellType) OrElse IsLockedFor(sheet, row, column) Then Return
             If TypeOf cellType Is CheckBoxCellType Then
                 sheet.SetValue(row, column, Not CheckBoxCellType.IsChecked(sheet.GetValue(row, column)))
-                RaiseEvent Change(Me, New ChangeEventArgs(sheet, row, column))
             End If
-            RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(sheet, Nothing, row, column))
+            RaiseEvent ButtonClicked(Me, New EditorNotifyEventArgs(Nothing, row, column))
         End Sub
 
         Private Shared Function IsLockedFor(sheet As SheetView, row As Integer, column As Integer) As Boolean
-            Return sheet.OperationMode = OperationMode.ReadOnly OrElse (sheet.Protect AndAlso sheet.Cells(row, column).Locked)
+            Return sheet.OperationMode = OperationMode.ReadOnly OrElse sheet.Cells(row, column).Locked
         End Function
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
             Dim sheet = ActiveSheet
             Dim row, column As Integer
+            If resizing IsNot Nothing Then
+                resizing.Width = Math.Max(0, e.X - resizeStart)
+                Invalidate()
+                Return
+            End If
+            Cursor = If(e.Button = MouseButtons.None AndAlso ColumnEdgeAt(e.X, e.Y) IsNot Nothing, Cursors.VSplit, Cursors.Default)
             If e.Button <> MouseButtons.Left OrElse editor IsNot Nothing OrElse sheet Is Nothing Then Return
             If HitTest(e.X, e.Y, row, column) = HitArea.Data AndAlso (row <> sheet.ActiveRowIndex OrElse column <> sheet.ActiveColumnIndex) AndAlso
                sheet.OperationMode <> OperationMode.RowMode AndAlso sheet.OperationMode <> OperationMode.SingleSelect AndAlso sheet.SelectionPolicy <> SelectionPolicy.Single Then
@@ -447,7 +480,7 @@ Namespace FarPoint.Win.Spread
             Dim row, column As Integer
             Dim hit = HitTest(e.X, e.Y, row, column)
             If hit = HitArea.None Then Return
-            Dim args As New CellClickEventArgs(sheet, row, column, e.X, e.Y, e.Button, hit = HitArea.ColumnHeader OrElse hit = HitArea.Corner, hit = HitArea.RowHeader OrElse hit = HitArea.Corner)
+            Dim args As New CellClickEventArgs(row, column, e.X, e.Y, e.Button, hit = HitArea.ColumnHeader OrElse hit = HitArea.Corner, hit = HitArea.RowHeader OrElse hit = HitArea.Corner)
             RaiseEvent CellDoubleClick(Me, args)
             If hit = HitArea.Data AndAlso Not args.Cancel AndAlso e.Button = MouseButtons.Left Then StartEditing()
         End Sub
@@ -458,7 +491,7 @@ Namespace FarPoint.Win.Spread
             If sheet Is Nothing Then Return
             If (ModifierKeys And Keys.Control) <> 0 AndAlso AllowUserZoom Then
                 Dim zoom = Math.Max(0.1F, Math.Min(4.0F, ZoomFactor + Math.Sign(e.Delta) * 0.1F))
-                RaiseEvent UserZooming(Me, New ZoomEventArgs(ZoomFactor, zoom))
+                RaiseEvent UserZooming(Me, New ZoomEventArgs(zoom))
                 ZoomFactor = zoom
                 Return
             End If
@@ -535,12 +568,8 @@ Namespace FarPoint.Win.Spread
                 Dim box As New FarPoint.Win.FpCombo With {.DropDownStyle = If(combo.Editable, ComboBoxStyle.DropDown, ComboBoxStyle.DropDownList), .MaxDropDownItems = Math.Max(1, combo.MaxDrop)}
                 box.Items.AddRange(combo.Items)
                 box.SelectedIndex = Array.IndexOf(combo.Items, sheet.GetText(editRow, editColumn))
-                AddHandler box.SelectedIndexChanged, Sub()
-                                                         RaiseEvent ComboSelChange(Me, New EditorNotifyEventArgs(sheet, box, editRow, editColumn))
-                                                         RaiseEvent EditChange(Me, New EditorNotifyEventArgs(sheet, box, editRow, editColumn))
-                                                     End Sub
+                AddHandler box.SelectedIndexChanged, Sub() RaiseEvent ComboSelChange(Me, New EditorNotifyEventArgs(box, editRow, editColumn))
                 AddHandler box.DropDownClosed, Sub()
-                                                   RaiseEvent ComboCloseUp(Me, New EditorNotifyEventArgs(sheet, box, editRow, editColumn))
                                                    If combo.StopEditingAfterDropDownItemSelected AndAlso box.SelectedIndex >= 0 Then BeginInvoke(New Action(AddressOf StopCellEditing))
                                                End Sub
                 editor = box
@@ -550,7 +579,6 @@ Namespace FarPoint.Win.Spread
                                              .Text = If(typed, sheet.GetText(editRow, editColumn))}
                 If text IsNot Nothing AndAlso text.MaxLength > 0 Then box.MaxLength = text.MaxLength
                 If text IsNot Nothing Then box.CharacterCasing = text.CharacterCasing
-                AddHandler box.TextChanged, Sub() RaiseEvent EditChange(Me, New EditorNotifyEventArgs(sheet, box, editRow, editColumn))
                 box.SelectionStart = box.Text.Length
                 editor = box
             End If
@@ -560,7 +588,6 @@ Namespace FarPoint.Win.Spread
             AddHandler editor.Leave, Sub() If editor IsNot Nothing AndAlso Not ContainsFocus Then StopCellEditing()
             Controls.Add(editor)
             editor.Focus()
-            RaiseEvent EditModeOn(Me, EventArgs.Empty)
         End Sub
 
         Private Sub EditorKeyDown(sender As Object, e As KeyEventArgs)
@@ -582,12 +609,11 @@ Namespace FarPoint.Win.Spread
             e.SuppressKeyPress = True
         End Sub
 
-        ''' <summary>Writes the editor's value into the cell (Change) and closes it.</summary>
+        ''' <summary>Writes the editor's value into the cell and closes it.</summary>
         Public Sub StopCellEditing()
             Dim sheet = ActiveSheet
             If editor Is Nothing Then Return
             If editRow < sheet.RowCount AndAlso editColumn < sheet.ColumnCount Then
-                Dim old = sheet.GetValue(editRow, editColumn)
                 Dim combo = TryCast(editor, ComboBox)
                 Dim comboType = TryCast(sheet.GetCellType(editRow, editColumn), ComboBoxCellType)
                 If combo IsNot Nothing AndAlso comboType IsNot Nothing AndAlso combo.SelectedIndex >= 0 Then
@@ -595,7 +621,6 @@ Namespace FarPoint.Win.Spread
                 Else
                     sheet.SetText(editRow, editColumn, editor.Text)
                 End If
-                If Not Equals(old, sheet.GetValue(editRow, editColumn)) Then RaiseEvent Change(Me, New ChangeEventArgs(sheet, editRow, editColumn))
             End If
             CloseEditor()
         End Sub
@@ -607,7 +632,6 @@ Namespace FarPoint.Win.Spread
             Controls.Remove(closing)
             closing.Dispose()
             Focus()
-            RaiseEvent EditModeOff(Me, EventArgs.Empty)
             Invalidate()
         End Sub
 

@@ -1,6 +1,7 @@
 ' Stand-in for the FarPoint Spread grid (FarPoint.Win.Spread and below): not served by any registry.
 ' FpSpread is a WinForms control showing its active sheet: it paints the headers and cells, and raises
-' CellClick, CellDoubleClick, ButtonClicked, LeaveCell, EditChange and the rest on the user's mouse and keys.
+' CellClick, CellDoubleClick, ButtonClicked, LeaveCell, ComboSelChange and UserZooming on the user's mouse and
+' keys (FpSpread.View.vb). Printing keeps its settings and prints nothing.
 Imports System.ComponentModel
 Imports FarPoint.Win.Spread.Model
 Imports FarPoint.Win.Spread.CellType
@@ -39,14 +40,8 @@ Namespace FarPoint.Win.Spread
         Public Event CellClick As CellClickEventHandler
         Public Event CellDoubleClick As CellClickEventHandler
         Public Event ButtonClicked As EditorNotifyEventHandler
-        Public Event EditChange As EditorNotifyEventHandler
-        Public Event ComboCloseUp As EditorNotifyEventHandler
         Public Event ComboSelChange As EditorNotifyEventHandler
         Public Event LeaveCell As LeaveCellEventHandler
-        Public Event Change As ChangeEventHandler
-        Public Event EditModeOn As EventHandler
-        Public Event EditModeOff As EventHandler
-        Public Event SelectionChanged As SelectionChangedEventHandler
         Public Event UserZooming As ZoomEventHandler
 
         Public Sub New()
@@ -56,23 +51,14 @@ Namespace FarPoint.Win.Spread
             InitView()
         End Sub
 
-        Public Property ActiveSheetIndex As Integer
-            Get
-                Return activeIndex
-            End Get
-            Set(value As Integer)
-                activeIndex = value
-                Invalidate()
-            End Set
-        End Property
-
         Public Property ActiveSheet As SheetView
             Get
                 Return If(activeIndex >= 0 AndAlso activeIndex < Sheets.Count, Sheets(activeIndex), Nothing)
             End Get
             Set(value As SheetView)
                 If Not Sheets.Contains(value) Then Sheets.Add(value)
-                ActiveSheetIndex = Sheets.IndexOf(value)
+                activeIndex = Sheets.IndexOf(value)
+                Invalidate()
             End Set
         End Property
 
@@ -90,13 +76,6 @@ Namespace FarPoint.Win.Spread
             firstRow = Math.Max(0, Math.Min(row, If(ActiveSheet?.RowCount, 1) - 1))
             Invalidate()
         End Sub
-        Public Function GetViewportTopRow(viewportIndex As Integer) As Integer
-            Return firstRow
-        End Function
-        Public Sub SetViewportLeftColumn(viewportIndex As Integer, column As Integer)
-            firstColumn = Math.Max(0, Math.Min(column, If(ActiveSheet?.ColumnCount, 1) - 1))
-            Invalidate()
-        End Sub
 
         ''' <summary>Scrolls so that the row shows.</summary>
         Public Sub ShowRow(viewportIndex As Integer, row As Integer, position As VerticalPosition)
@@ -106,11 +85,8 @@ Namespace FarPoint.Win.Spread
                 SetViewportTopRow(viewportIndex, row - Math.Max(VisibleRowCount() - 1, 0))
             End If
         End Sub
-        Public Sub ShowActiveCell(vertical As VerticalPosition, horizontal As HorizontalPosition)
-            If ActiveSheet IsNot Nothing Then ShowRow(0, ActiveSheet.ActiveRowIndex, vertical)
-        End Sub
 
-        ''' <summary>Finds the first cell from (startRow, startColumn) whose text (or note, or tag) matches; endRow -1 is the last row.</summary>
+        ''' <summary>Finds the first cell from (startRow, startColumn) whose text (or tag) matches; endRow -1 is the last row.</summary>
         Public Function Search(sheetIndex As Integer, searchString As String, matchCase As Boolean, exactMatch As Boolean, useRegex As Boolean,
                                searchNotes As Boolean, searchTags As Boolean, searchFormulas As Boolean, startRow As Integer, startColumn As Integer,
                                endRow As Integer, endColumn As Integer, ByRef rowFound As Integer, ByRef columnFound As Integer) As SearchFoundFlags
@@ -126,8 +102,7 @@ Namespace FarPoint.Win.Spread
             For r = startRow To endRow
                 For c = If(r = startRow, startColumn, 0) To endColumn
                     Dim found = If(matches(sheet.GetText(r, c)), SearchFoundFlags.CellText,
-                                If(searchNotes AndAlso matches(sheet.GetNote(r, c)), SearchFoundFlags.CellNote,
-                                If(searchTags AndAlso matches(Convert.ToString(sheet.GetTag(r, c))), SearchFoundFlags.CellTag, SearchFoundFlags.None)))
+                                If(searchTags AndAlso matches(Convert.ToString(sheet.GetTag(r, c))), SearchFoundFlags.CellTag, SearchFoundFlags.None))
                     If found <> SearchFoundFlags.None Then
                         rowFound = r : columnFound = c
                         Return found
@@ -189,13 +164,10 @@ Namespace FarPoint.Win.Spread
     Public Delegate Sub CellClickEventHandler(sender As Object, e As CellClickEventArgs)
     Public Delegate Sub EditorNotifyEventHandler(sender As Object, e As EditorNotifyEventArgs)
     Public Delegate Sub LeaveCellEventHandler(sender As Object, e As LeaveCellEventArgs)
-    Public Delegate Sub ChangeEventHandler(sender As Object, e As ChangeEventArgs)
-    Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
     Public Delegate Sub ZoomEventHandler(sender As Object, e As ZoomEventArgs)
 
     Public Class CellClickEventArgs
         Inherits EventArgs
-        Public ReadOnly Property View As SheetView
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
         Public ReadOnly Property X As Integer
@@ -204,60 +176,38 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property ColumnHeader As Boolean
         Public ReadOnly Property RowHeader As Boolean
         Public Property Cancel As Boolean
-        Public Sub New(view As SheetView, row As Integer, column As Integer, x As Integer, y As Integer, button As MouseButtons, columnHeader As Boolean, rowHeader As Boolean)
-            Me.View = view : Me.Row = row : Me.Column = column : Me.X = x : Me.Y = y : Me.Button = button : Me.ColumnHeader = columnHeader : Me.RowHeader = rowHeader
+        Public Sub New(row As Integer, column As Integer, x As Integer, y As Integer, button As MouseButtons, columnHeader As Boolean, rowHeader As Boolean)
+            Me.Row = row : Me.Column = column : Me.X = x : Me.Y = y : Me.Button = button : Me.ColumnHeader = columnHeader : Me.RowHeader = rowHeader
         End Sub
     End Class
 
     Public Class EditorNotifyEventArgs
         Inherits EventArgs
-        Public ReadOnly Property View As SheetView
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
         Public ReadOnly Property EditingControl As Control
-        Public Sub New(view As SheetView, editingControl As Control, row As Integer, column As Integer)
-            Me.View = view : Me.EditingControl = editingControl : Me.Row = row : Me.Column = column
+        Public Sub New(editingControl As Control, row As Integer, column As Integer)
+            Me.EditingControl = editingControl : Me.Row = row : Me.Column = column
         End Sub
     End Class
 
     Public Class LeaveCellEventArgs
         Inherits EventArgs
-        Public ReadOnly Property View As SheetView
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Column As Integer
         Public ReadOnly Property NewRow As Integer
         Public ReadOnly Property NewColumn As Integer
         Public Property Cancel As Boolean
-        Public Sub New(view As SheetView, row As Integer, column As Integer, newRow As Integer, newColumn As Integer)
-            Me.View = view : Me.Row = row : Me.Column = column : Me.NewRow = newRow : Me.NewColumn = newColumn
-        End Sub
-    End Class
-
-    Public Class ChangeEventArgs
-        Inherits EventArgs
-        Public ReadOnly Property View As SheetView
-        Public ReadOnly Property Row As Integer
-        Public ReadOnly Property Column As Integer
-        Public Sub New(view As SheetView, row As Integer, column As Integer)
-            Me.View = view : Me.Row = row : Me.Column = column
-        End Sub
-    End Class
-
-    Public Class SelectionChangedEventArgs
-        Inherits EventArgs
-        Public ReadOnly Property View As SheetView
-        Public ReadOnly Property Range As CellRange
-        Public Sub New(view As SheetView, range As CellRange)
-            Me.View = view : Me.Range = range
+        Public Sub New(row As Integer, column As Integer, newRow As Integer, newColumn As Integer)
+            Me.Row = row : Me.Column = column : Me.NewRow = newRow : Me.NewColumn = newColumn
         End Sub
     End Class
 
     Public Class ZoomEventArgs
         Inherits EventArgs
-        Public ReadOnly Property OldZoomFactor As Single
         Public ReadOnly Property NewZoomFactor As Single
-        Public Sub New(oldZoomFactor As Single, newZoomFactor As Single)
-            Me.OldZoomFactor = oldZoomFactor : Me.NewZoomFactor = newZoomFactor
+        Public Sub New(newZoomFactor As Single)
+            Me.NewZoomFactor = newZoomFactor
         End Sub
     End Class
 

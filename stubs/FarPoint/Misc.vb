@@ -36,13 +36,12 @@ Namespace FarPoint.Win
     Public Class LineBorder
         Implements IBorder
         Public ReadOnly Property Color As Color
-        Public ReadOnly Property Thickness As Integer
         Public ReadOnly Property Left As Boolean
         Public ReadOnly Property Top As Boolean
         Public ReadOnly Property Right As Boolean
         Public ReadOnly Property Bottom As Boolean
         Public Sub New(color As Color, thickness As Integer, left As Boolean, top As Boolean, right As Boolean, bottom As Boolean)
-            Me.Color = color : Me.Thickness = thickness : Me.Left = left : Me.Top = top : Me.Right = right : Me.Bottom = bottom
+            Me.Color = color : Me.Left = left : Me.Top = top : Me.Right = right : Me.Bottom = bottom
         End Sub
         Public Sub New(color As Color)
             Me.New(color, 1)

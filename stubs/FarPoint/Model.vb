@@ -79,7 +79,6 @@ Namespace FarPoint.Win.Spread
         End Property
         Public Property Border As FarPoint.Win.IBorder
         Public Property Renderer As Object
-        Public Property Editor As Object
         Public Property NoteIndicatorColor As Color
         Public Property Parent As String
         Public Property TabStop As Boolean = True
@@ -94,7 +93,6 @@ Namespace FarPoint.Win.Spread
         Inherits StyleInfo
         Public Value As Object
         Public Tag As Object
-        Public Note As String
         Public Formula As String
         Public ColumnSpan As Integer = 1
         Public RowSpan As Integer = 1
@@ -155,9 +153,6 @@ Namespace FarPoint.Win.Spread
                 End If
             End Set
         End Property
-        Public Function GetPreferredHeight() As Single
-            Return Height
-        End Function
         Friend Function GetData(column As Column, create As Boolean) As CellData
             Dim d As CellData = Nothing
             If Not Data.TryGetValue(column, d) AndAlso create Then
@@ -192,10 +187,6 @@ Namespace FarPoint.Win.Spread
         End Property
         Public Property Tag As Object
         Public Property Resizable As Boolean = True
-        Public Property DataField As String
-        Public Property SortIndicator As SortIndicator
-        Public Property AllowAutoSort As Boolean
-        Public Property AllowAutoFilter As Boolean
         Public Property MergePolicy As FarPoint.Win.Spread.Model.MergePolicy
         Public Property Formula As String
         Public ReadOnly Property Index As Integer
@@ -219,7 +210,7 @@ Namespace FarPoint.Win.Spread
                 End If
             End Set
         End Property
-        Public Function GetPreferredWidth() As Single
+        Friend Function GetPreferredWidth() As Single
             Dim w As Single = 20
             If Owner IsNot Nothing AndAlso Owner.Sheet IsNot Nothing AndAlso Owner Is Owner.Sheet.Columns Then
                 Dim f = If(Font, Owner.Sheet.DefaultFont)
@@ -231,11 +222,6 @@ Namespace FarPoint.Win.Spread
         End Function
     End Class
 
-    Public Enum SortIndicator
-        None
-        Ascending
-        Descending
-    End Enum
 
     Public Class Rows
         Friend Items As New List(Of Row)
@@ -308,7 +294,11 @@ Namespace FarPoint.Win.Spread
             Next
         End Sub
         Public Sub Remove(index As Integer, count As Integer)
-            Items.RemoveRange(index, Math.Min(count, Items.Count - index))
+            count = Math.Min(count, Items.Count - index)
+            For Each c In Items.GetRange(index, count)
+                c.Owner = Nothing
+            Next
+            Items.RemoveRange(index, count)
         End Sub
         Friend Sub SetCount(value As Integer)
             If value > Items.Count Then Add(Items.Count, value - Items.Count) Else If value < Items.Count Then Remove(value, Items.Count - value)
@@ -344,8 +334,8 @@ Namespace FarPoint.Win.Spread
         Public Function CellTypeOf(row As Integer, column As Integer) As ICellType
             Dim d = GetData(row, column, False)
             If d IsNot Nothing AndAlso d.CellType IsNot Nothing Then Return d.CellType
-            If InheritRows AndAlso row < Rows.Count AndAlso Rows.Items(row).CellType IsNot Nothing Then Return Rows.Items(row).CellType
-            If InheritColumns AndAlso column < Columns.Count AndAlso Columns.Items(column).CellType IsNot Nothing Then Return Columns.Items(column).CellType
+            If InheritRows AndAlso row >= 0 AndAlso row < Rows.Count AndAlso Rows.Items(row).CellType IsNot Nothing Then Return Rows.Items(row).CellType
+            If InheritColumns AndAlso column >= 0 AndAlso column < Columns.Count AndAlso Columns.Items(column).CellType IsNot Nothing Then Return Columns.Items(column).CellType
             If DefaultStyle.CellType IsNot Nothing Then Return DefaultStyle.CellType
             Return GeneralCellType.Shared
         End Function
@@ -353,15 +343,15 @@ Namespace FarPoint.Win.Spread
         Public Function Resolve(Of T)(row As Integer, column As Integer, pick As Func(Of StyleInfo, T), isSet As Func(Of T, Boolean), areaDefault As StyleInfo) As T
             Dim d = GetData(row, column, False)
             If d IsNot Nothing AndAlso isSet(pick(d)) Then Return pick(d)
-            If InheritRows AndAlso row < Rows.Count AndAlso isSet(pick(Rows.Items(row))) Then Return pick(Rows.Items(row))
-            If InheritColumns AndAlso column < Columns.Count AndAlso isSet(pick(Columns.Items(column))) Then Return pick(Columns.Items(column))
+            If InheritRows AndAlso row >= 0 AndAlso row < Rows.Count AndAlso isSet(pick(Rows.Items(row))) Then Return pick(Rows.Items(row))
+            If InheritColumns AndAlso column >= 0 AndAlso column < Columns.Count AndAlso isSet(pick(Columns.Items(column))) Then Return pick(Columns.Items(column))
             Return If(areaDefault Is Nothing, Nothing, pick(areaDefault))
         End Function
         Public Function IsLocked(row As Integer, column As Integer) As Boolean
             Dim d = GetData(row, column, False)
             If d IsNot Nothing AndAlso d.LockedValue.HasValue Then Return d.LockedValue.Value
-            If Rows.Items(row).LockedValue.HasValue Then Return Rows.Items(row).LockedValue.Value
-            If Columns.Items(column).LockedValue.HasValue Then Return Columns.Items(column).LockedValue.Value
+            If row >= 0 AndAlso row < Rows.Count AndAlso Rows.Items(row).LockedValue.HasValue Then Return Rows.Items(row).LockedValue.Value
+            If column >= 0 AndAlso column < Columns.Count AndAlso Columns.Items(column).LockedValue.HasValue Then Return Columns.Items(column).LockedValue.Value
             Return DefaultStyle.Locked
         End Function
     End Class
@@ -426,14 +416,6 @@ Namespace FarPoint.Win.Spread
                 SetAll(Sub(d) d.Tag = v)
             End Set
         End Property
-        Public Property Note As String
-            Get
-                Return Data()?.Note
-            End Get
-            Set(v As String)
-                SetAll(Sub(d) d.Note = v)
-            End Set
-        End Property
         Public Property Formula As String
             Get
                 Return Data()?.Formula
@@ -441,24 +423,6 @@ Namespace FarPoint.Win.Spread
             Set(v As String)
                 If Not String.IsNullOrEmpty(v) Then Area.Sheet.HasFormulas = True
                 SetAll(Sub(d) d.Formula = v)
-            End Set
-        End Property
-        Public Property ColumnSpan As Integer
-            Get
-                Return If(Data()?.ColumnSpan, 1)
-            End Get
-            Set(v As Integer)
-                Area.GetData(Row1, Column1, True).ColumnSpan = v
-                Area.Sheet.Changed()
-            End Set
-        End Property
-        Public Property RowSpan As Integer
-            Get
-                Return If(Data()?.RowSpan, 1)
-            End Get
-            Set(v As Integer)
-                Area.GetData(Row1, Column1, True).RowSpan = v
-                Area.Sheet.Changed()
             End Set
         End Property
         Public Property CellType As ICellType

@@ -20,18 +20,12 @@ Namespace FarPoint.Win.Spread
         Public Property PdfWriteTo As PdfWriteTo
         Public Property Header As String
         Public Property Footer As String
-        Public Property JobName As String
         Public Property Preview As Boolean
         Public Property FirstPageNumber As Integer = 1
         Public Property Opacity As Integer = 255
         Public Property ShowPrintDialog As Boolean
         Public Property ZoomFactor As Single = 1
         Public Property UseMax As Boolean = True
-        Public Property UseSmartPrint As Boolean
-        Public Property Printer As String
-        Public Property AbortMessage As String
-        Public Property BestFitCols As Boolean
-        Public Property BestFitRows As Boolean
     End Class
 
     Public Class PrintMargin

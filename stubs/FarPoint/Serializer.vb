@@ -33,7 +33,7 @@ Namespace FarPoint.Win
                             cellElement.SetAttributeValue("ValueType", kv.Value.Value.GetType().FullName)
                             cellElement.Add(New XElement("Value", ToText(kv.Value.Value)))
                         End If
-                        For Each f In {("Note", kv.Value.Note), ("Formula", kv.Value.Formula), ("Tag", TryCast(kv.Value.Tag, String))}
+                        For Each f In {("Formula", kv.Value.Formula), ("Tag", TryCast(kv.Value.Tag, String))}
                             If f.Item2 IsNot Nothing Then cellElement.SetAttributeValue(f.Item1, f.Item2)
                         Next
                         cellElement.SetAttributeValue("RowSpan", kv.Value.RowSpan)
@@ -78,7 +78,6 @@ Namespace FarPoint.Win
                         ReadProperties(cellElement, d)
                         Dim valueType = CStr(cellElement.Attribute("ValueType"))
                         If valueType IsNot Nothing Then d.Value = FromText(cellElement.Element("Value").Value, Type.GetType(valueType))
-                        d.Note = CStr(cellElement.Attribute("Note"))
                         d.Formula = CStr(cellElement.Attribute("Formula"))
                         If d.Formula IsNot Nothing Then sheet.HasFormulas = True
                         d.Tag = CStr(cellElement.Attribute("Tag"))

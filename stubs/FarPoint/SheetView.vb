@@ -23,9 +23,6 @@ Namespace FarPoint.Win.Spread
         Public Property SelectionPolicy As SelectionPolicy = SelectionPolicy.MultiRange
         Public Property SelectionUnit As SelectionUnit
         Public Property SelectionStyle As SelectionStyles = SelectionStyles.Both
-        Public Property SelectionBackColor As Color = Color.FromArgb(80, SystemColors.Highlight)
-        Public Property LockBackColor As Color
-        Public Property LockForeColor As Color
         Public Property ShowRowSelector As Boolean
         Private autoCalculationValue As Boolean = True
         Public Property AutoCalculation As Boolean
@@ -38,7 +35,6 @@ Namespace FarPoint.Win.Spread
             End Set
         End Property
         Public Property GrayAreaBackColor As Color = SystemColors.ControlDark
-        Public Property Protect As Boolean = True
         Public Property Visible As Boolean = True
         Public Property PrintInfo As New PrintInfo
         Public Property Tag As Object
@@ -128,7 +124,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As Integer)
                 activeRowIndexValue = value
-                Changed()
+                FpSpread?.Invalidate()
             End Set
         End Property
 
@@ -138,7 +134,7 @@ Namespace FarPoint.Win.Spread
             End Get
             Set(value As Integer)
                 activeColumnIndexValue = value
-                Changed()
+                FpSpread?.Invalidate()
             End Set
         End Property
 
@@ -169,7 +165,7 @@ Namespace FarPoint.Win.Spread
             activeRowIndexValue = row
             activeColumnIndexValue = column
             If clearSelection Then Me.ClearSelection()
-            Changed()
+            FpSpread?.Invalidate()
         End Sub
 
         ' ---- values ----
@@ -191,48 +187,13 @@ Namespace FarPoint.Win.Spread
         Public Sub SetTag(row As Integer, column As Integer, value As Object)
             Cells(row, column).Tag = value
         End Sub
-        Public Function GetNote(row As Integer, column As Integer) As String
-            Return Cells(row, column).Note
-        End Function
-        Public Sub SetNote(row As Integer, column As Integer, value As String)
-            Cells(row, column).Note = value
-        End Sub
-        Public Function GetFormula(row As Integer, column As Integer) As String
-            Return Cells(row, column).Formula
-        End Function
         Public Sub SetFormula(row As Integer, column As Integer, value As String)
             Cells(row, column).Formula = value
-        End Sub
-        Public Sub ClearRange(row As Integer, column As Integer, rowCount As Integer, columnCount As Integer, dataOnly As Boolean)
-            For r = row To Math.Min(row + rowCount, Me.RowCount) - 1
-                For c = column To Math.Min(column + columnCount, Me.ColumnCount) - 1
-                    Dim d = Cells.Area.GetData(r, c, False)
-                    If d Is Nothing Then Continue For
-                    If dataOnly Then d.Value = Nothing Else Rows(r).Data.Remove(Columns(c))
-                Next
-            Next
-            Changed()
         End Sub
 
         ' ---- rows and columns ----
         Public Sub AddRows(row As Integer, count As Integer)
             Rows.Add(row, count)
-            If activeRowIndexValue >= row AndAlso RowCount > count Then activeRowIndexValue += count
-            Changed()
-        End Sub
-        Public Sub RemoveRows(row As Integer, count As Integer)
-            Rows.Remove(row, count)
-            If activeRowIndexValue >= RowCount Then activeRowIndexValue = RowCount - 1
-            Selections.Clear()
-            Changed()
-        End Sub
-        Public Sub AddColumns(column As Integer, count As Integer)
-            Columns.Add(column, count)
-            Changed()
-        End Sub
-        Public Sub RemoveColumns(column As Integer, count As Integer)
-            Columns.Remove(column, count)
-            If activeColumnIndexValue >= ColumnCount Then activeColumnIndexValue = ColumnCount - 1
             Changed()
         End Sub
         Public Sub SetColumnWidth(column As Integer, value As Integer)
@@ -253,20 +214,18 @@ Namespace FarPoint.Win.Spread
             Columns(column).Visible = value
             Changed()
         End Sub
-        Public Function GetColumnVisible(column As Integer) As Boolean
-            Return Columns(column).Visible
-        End Function
         Public Sub SetRowVisible(row As Integer, value As Boolean)
             Rows(row).Visible = value
             Changed()
         End Sub
-        Public Function GetRowVisible(row As Integer) As Boolean
-            Return Rows(row).Visible
+        ''' <summary>The data cells a row holds (not its row header cells, nor those of removed columns).</summary>
+        Private Function DataCells(row As Integer) As IEnumerable(Of KeyValuePair(Of Column, CellData))
+            Return Rows(row).Data.Where(Function(kv) kv.Key.Owner Is Columns)
         End Function
         Public Function GetLastNonEmptyRow(flags As NonEmptyItemFlag) As Integer
             For r = RowCount - 1 To 0 Step -1
-                For Each d In Rows(r).Data.Values
-                    If IsNonEmpty(d, flags) Then Return r
+                For Each kv In DataCells(r)
+                    If IsNonEmpty(kv.Value, flags) Then Return r
                 Next
             Next
             Return -1
@@ -274,7 +233,7 @@ Namespace FarPoint.Win.Spread
         Public Function GetLastNonEmptyColumn(flags As NonEmptyItemFlag) As Integer
             Dim last = -1
             For r = 0 To RowCount - 1
-                For Each kv In Rows(r).Data
+                For Each kv In DataCells(r)
                     If IsNonEmpty(kv.Value, flags) Then last = Math.Max(last, kv.Key.Index)
                 Next
             Next
@@ -299,7 +258,7 @@ Namespace FarPoint.Win.Spread
         End Sub
         Public Function GetSpanCell(row As Integer, column As Integer) As CellRange
             For r = 0 To Math.Min(row, RowCount - 1)
-                For Each kv In Rows(r).Data
+                For Each kv In DataCells(r)
                     Dim c = kv.Key.Index
                     If (kv.Value.RowSpan > 1 OrElse kv.Value.ColumnSpan > 1) AndAlso c >= 0 AndAlso c <= column AndAlso
                        row < r + kv.Value.RowSpan AndAlso column < c + kv.Value.ColumnSpan Then Return New CellRange(r, c, kv.Value.RowSpan, kv.Value.ColumnSpan)
@@ -312,31 +271,23 @@ Namespace FarPoint.Win.Spread
         Public Sub AddSelection(row As Integer, column As Integer, rowCount As Integer, columnCount As Integer)
             If SelectionPolicy <> SelectionPolicy.MultiRange Then Selections.Clear()
             Selections.Add(New CellRange(row, column, rowCount, columnCount))
-            Changed()
+            FpSpread?.Invalidate()
         End Sub
         Public Sub ClearSelection()
             Selections.Clear()
-            Changed()
+            FpSpread?.Invalidate()
         End Sub
-        Public ReadOnly Property SelectionCount As Integer
-            Get
-                Return Selections.Count
-            End Get
-        End Property
         Public Function GetSelection(index As Integer) As CellRange
             Return If(index >= 0 AndAlso index < Selections.Count, Selections(index), Nothing)
         End Function
         Public Function GetSelections() As CellRange()
             Return Selections.ToArray()
         End Function
-        Public Function IsSelected(row As Integer, column As Integer) As Boolean
+        Friend Function IsSelected(row As Integer, column As Integer) As Boolean
             For Each s In Selections
                 If s.Contains(row, column) Then Return True
             Next
             Return False
-        End Function
-        Public Function GetRootSheet() As SheetView
-            Return Me
         End Function
 
         ' ---- sorting ----
@@ -359,7 +310,6 @@ Namespace FarPoint.Win.Spread
             For i = 0 To count - 1
                 Rows.Items(row + i) = sorted(i).Row
             Next
-            If sortInfo.Length > 0 Then Columns(sortInfo(0).Index).SortIndicator = If(sortInfo(0).Ascending, SortIndicator.Ascending, SortIndicator.Descending)
             Changed()
             Return True
         End Function

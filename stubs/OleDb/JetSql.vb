@@ -268,10 +268,14 @@ Namespace Global.System.Data.OleDb
                     tables.Last.Add(t(i))
                 End If
             Next
-            Dim iWhere As Integer = t.FindIndex(iSet, Function(x) IsWord(x, "where"))
-            If iWhere < 0 Then iWhere = t.Count
-            ' The column set: each name right before a "=" at the top level loses its qualifier.
-            Dim sTarget As String = "", iDepth As Integer = 0
+            ' The column set, up to the top level's where: each name right before a "=" loses its qualifier.
+            Dim sTarget As String = "", iDepth As Integer = 0, iWhere As Integer = iSet + 1
+            While iWhere < t.Count AndAlso Not (iDepth = 0 AndAlso IsWord(t(iWhere), "where"))
+                If t(iWhere).Kind = TokenKind.Open Then iDepth += 1
+                If t(iWhere).Kind = TokenKind.Close Then iDepth -= 1
+                iWhere += 1
+            End While
+            iDepth = 0
             For i As Integer = iSet + 1 To iWhere - 1
                 If t(i).Kind = TokenKind.Open Then iDepth += 1
                 If t(i).Kind = TokenKind.Close Then iDepth -= 1

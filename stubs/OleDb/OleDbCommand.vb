@@ -13,18 +13,6 @@ Namespace Global.System.Data.OleDb
         Public Property Connection As OleDbConnection
         Public Property Transaction As OleDbTransaction
 
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal cmdText As String)
-            CommandText = cmdText
-        End Sub
-
-        Public Sub New(ByVal cmdText As String, ByVal oConnection As OleDbConnection)
-            CommandText = cmdText
-            Connection = oConnection
-        End Sub
-
         Public Sub New(ByVal cmdText As String, ByVal oConnection As OleDbConnection, ByVal oTransaction As OleDbTransaction)
             CommandText = cmdText
             Connection = oConnection
@@ -43,7 +31,8 @@ Namespace Global.System.Data.OleDb
         Public Function ExecuteNonQuery() As Integer
             Try
                 Using cmd As SqliteCommand = NewCommand("")
-                    Return cmd.ExecuteNonQuery
+                    ExecuteNonQuery = cmd.ExecuteNonQuery
+                    If Not JetSql.IsQuery(CommandText) Then Connection.File.Written(Transaction, cmd.CommandText)
                 End Using
             Catch ex As SqliteException
                 Dim oError As OleDbException = OleDbException.FromSqlite(ex)
@@ -76,7 +65,8 @@ Namespace Global.System.Data.OleDb
 
         Public Function ExecuteReader() As OleDbDataReader
             Try
-                Return New OleDbDataReader(NewCommand("").ExecuteReader)
+                Dim cmd As SqliteCommand = NewCommand("")
+                Return New OleDbDataReader(cmd, cmd.ExecuteReader)
             Catch ex As SqliteException
                 Throw OleDbException.FromSqlite(ex)
             End Try

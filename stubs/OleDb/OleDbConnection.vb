@@ -1,7 +1,8 @@
 ' Stand-in for System.Data.OleDb.OleDbConnection (Mono's throws "OleDb is not implemented", and the Access
 ' ACE engine can't be had here): opens the SQLite file that Data Source names, through Mono.Data.Sqlite.
 ' SQLite lets one writer at a time, so all the connections of the program to one file share one SQLite
-' connection (OleDbDatabaseFile), and each OleDbTransaction is a SAVEPOINT on it.
+' connection (OleDbDatabaseFile), and each OleDbTransaction is a SAVEPOINT on it; a rollback plays again
+' what other connections committed inside that savepoint, so that it undoes only its own connection's work.
 Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.OleDb
@@ -12,13 +13,6 @@ Namespace Global.System.Data.OleDb
         Private msConnectionString As String = ""
         Friend File As OleDbDatabaseFile
         Friend Transaction As OleDbTransaction
-
-        Public Sub New()
-        End Sub
-
-        Public Sub New(ByVal connectionString As String)
-            msConnectionString = connectionString
-        End Sub
 
         Public Property ConnectionString As String
             Get
@@ -33,12 +27,6 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly Property State As ConnectionState
             Get
                 Return If(File Is Nothing, ConnectionState.Closed, ConnectionState.Open)
-            End Get
-        End Property
-
-        Public ReadOnly Property DataSource As String
-            Get
-                Return Setting("Data Source")
             End Get
         End Property
 
@@ -58,9 +46,9 @@ Namespace Global.System.Data.OleDb
             If Not OleDbEnumerator.PROVIDERS.Contains(sProvider, StringComparer.OrdinalIgnoreCase) Then
                 Throw New InvalidOperationException(String.Format("The '{0}' provider is not registered on the local machine.", sProvider))
             End If
-            Dim sPath As String = DataSource
+            Dim sPath As String = Setting("Data Source")
             If Not IO.File.Exists(sPath) Then sPath = sPath.Replace("\"c, "/"c)
-            If Not IO.File.Exists(sPath) Then Throw New OleDbException(String.Format("Could not find file '{0}'.", DataSource), "3044", 0, Nothing)
+            If Not IO.File.Exists(sPath) Then Throw New OleDbException(String.Format("Could not find file '{0}'.", Setting("Data Source")), "3044", 0, Nothing)
             File = OleDbDatabaseFile.Open(IO.Path.GetFullPath(sPath))
         End Sub
 
@@ -156,15 +144,46 @@ Namespace Global.System.Data.OleDb
             Return sName
         End Function
 
+        ''' <summary>Notes a statement that wrote: in its transaction's own list, and, when it ran inside
+        ''' another transaction's savepoint, in that one's list of the work of others.</summary>
+        Friend Sub Written(ByVal oTransaction As OleDbTransaction, ByVal sSql As String)
+            If oTransaction IsNot Nothing AndAlso oTransaction.Pending Then oTransaction.Own.Add(sSql)
+            If Savepoints.Count > 0 AndAlso Savepoints.Last IsNot oTransaction Then
+                Savepoints.Last.Others.Add(New KeyValuePair(Of OleDbTransaction, String)(oTransaction, sSql))
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Ends the savepoint of a transaction and of those opened after it. A rollback plays again the
+        ''' work of the other connections that it undid (a sequence moved on by connection 0 stays moved
+        ''' on); the enclosing transaction keeps the list of what is not its own, for its own rollback.
+        ''' </summary>
         Friend Sub Finish(ByVal oTransaction As OleDbTransaction, ByVal bCommit As Boolean)
             Dim iAt As Integer = Savepoints.IndexOf(oTransaction)
             If iAt < 0 Then Exit Sub
+            Dim oParent As OleDbTransaction = If(iAt > 0, Savepoints(iAt - 1), Nothing)
             If Not bCommit Then Execute("ROLLBACK TO " & oTransaction.Savepoint)
             Execute("RELEASE " & oTransaction.Savepoint)
-            For Each oLater As OleDbTransaction In Savepoints.Skip(iAt).ToList
-                oLater.Savepoint = Nothing
+            Dim ended As List(Of OleDbTransaction) = Savepoints.Skip(iAt).ToList
+            Dim others As New List(Of KeyValuePair(Of OleDbTransaction, String))
+            For Each oEnded As OleDbTransaction In ended
+                others.AddRange(oEnded.Others)
+                If bCommit Then others.AddRange(oEnded.Own.Select(Function(sSql) New KeyValuePair(Of OleDbTransaction, String)(oEnded, sSql)))
+                oEnded.Savepoint = Nothing
+                oEnded.Own.Clear()
+                oEnded.Others.Clear()
             Next
             Savepoints.RemoveRange(iAt, Savepoints.Count - iAt)
+            If Not bCommit Then
+                others.RemoveAll(Function(x) ended.Contains(x.Key))
+                For Each oWrite As KeyValuePair(Of OleDbTransaction, String) In others
+                    Try
+                        Execute(oWrite.Value)
+                    Catch ex As SqliteException
+                    End Try
+                Next
+            End If
+            If oParent IsNot Nothing Then oParent.Others.AddRange(others.Where(Function(x) x.Key IsNot oParent))
         End Sub
 
     End Class

@@ -9,21 +9,17 @@ Namespace Global.System.Data.OleDb
     Public Class OleDbDataReader
         Implements IDisposable
 
+        Private ReadOnly mCommand As SqliteCommand
         Private ReadOnly mReader As SqliteDataReader
 
-        Friend Sub New(ByVal reader As SqliteDataReader)
+        Friend Sub New(ByVal cmd As SqliteCommand, ByVal reader As SqliteDataReader)
+            mCommand = cmd
             mReader = reader
         End Sub
 
         Public ReadOnly Property FieldCount As Integer
             Get
                 Return mReader.FieldCount
-            End Get
-        End Property
-
-        Public ReadOnly Property IsClosed As Boolean
-            Get
-                Return mReader.IsClosed
             End Get
         End Property
 
@@ -41,13 +37,7 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal name As String) As Object
-            Get
-                Return GetValue(mReader.GetOrdinal(name))
-            End Get
-        End Property
-
-        Public Function GetValue(ByVal ordinal As Integer) As Object
+        Private Function GetValue(ByVal ordinal As Integer) As Object
             Dim v As Object
             Try
                 v = mReader.GetValue(ordinal)
@@ -112,10 +102,11 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Close()
             mReader.Close()
+            mCommand.Dispose()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            mReader.Close()
+            Close()
         End Sub
 
     End Class

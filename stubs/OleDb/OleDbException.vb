@@ -33,7 +33,6 @@ Namespace Global.System.Data.OleDb
     End Class
 
     Public NotInheritable Class OleDbErrorCollection
-        Implements IEnumerable
 
         Private ReadOnly mErrors As List(Of OleDbError)
 
@@ -53,10 +52,6 @@ Namespace Global.System.Data.OleDb
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return mErrors.GetEnumerator
-        End Function
-
     End Class
 
     <Serializable>
@@ -66,17 +61,11 @@ Namespace Global.System.Data.OleDb
             Message = sMessage
             SQLState = sSQLState
             NativeError = iNativeError
-            Source = "Microsoft Access Database Engine"
         End Sub
 
         Public ReadOnly Property Message As String
         Public ReadOnly Property NativeError As Integer
-        Public ReadOnly Property Source As String
         Public ReadOnly Property SQLState As String
-
-        Public Overrides Function ToString() As String
-            Return Message
-        End Function
 
     End Class
 

@@ -5,21 +5,17 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
 
     Public Class OleDbTransaction
-        Implements IDisposable
 
         Private ReadOnly mConnection As OleDbConnection
         Friend Savepoint As String
         Friend Completed As Boolean
+        ' The statements this transaction wrote, and those of others that ran inside its savepoint.
+        Friend ReadOnly Own As New List(Of String)
+        Friend ReadOnly Others As New List(Of KeyValuePair(Of OleDbTransaction, String))
 
         Friend Sub New(ByVal oConnection As OleDbConnection)
             mConnection = oConnection
         End Sub
-
-        Public ReadOnly Property Connection As OleDbConnection
-            Get
-                Return If(Completed, Nothing, mConnection)
-            End Get
-        End Property
 
         Friend ReadOnly Property Pending As Boolean
             Get
@@ -51,10 +47,6 @@ Namespace Global.System.Data.OleDb
                 Completed = True
                 Savepoint = Nothing
             End Try
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            If Not Completed Then Rollback()
         End Sub
 
     End Class

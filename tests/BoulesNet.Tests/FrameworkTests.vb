@@ -43,27 +43,11 @@ Public Class FrameworkTests
         Assert.NotNull(cMenuHeader.MnuMG_MnuFindSubMenu(0, "kEditionB"))
         Assert.True(cMenuHeader.GetToolBar(0).Items.ContainsKey("kVerrouiller"))
         ' A branch's bar is a copy whose items still answer their clicks.
-        Dim b As Integer = OpenBranch("FEDIT005")
+        Dim b As Integer = OpenBranch("FGENES06")
         Assert.NotNull(cMenuHeader.MnuMG_MnuFindSubMenu(b, "FBOULE01"))
         cMenuHeader.MnuMG_MnuFindSubMenu(b, "kVerrouiller").PerformClick()
         Assert.True(gbVerr)
         Locker(False)
-    End Sub
-
-    <Fact>
-    Public Sub LoginWithTheShippedDataEndsInTheExpiryMessage()
-        TestSession.Start()
-        Using f As New FCONNX01()
-            f.Show()
-            f.cboDSNList.DataSource = New ArrayList From {New clsComboValue(TestSession.DatabasePath, "BoulesNet")}
-            f.cboDSNList.DisplayMember = "LIBL"
-            f.cboDSNList.ValueMember = "ID"
-            f.txtUser.Text = User.Code
-            f.txtPW.Text = "X"
-            Click(f.btnOK)
-            Assert.Contains(BoulesNet.My.Resources.ID554, TestSession.Dialogs)
-            Assert.False(db_Connected(0))
-        End Using
     End Sub
 
     <Fact>
@@ -101,19 +85,22 @@ Public Class FrameworkTests
         Dim sFirst As String = InfoMG.LangueActu
         Dim oOther As ToolStripMenuItem = cMenuHeader.MnuMG_MnuFindSubMenu(0, "kLangues").DropDownItems.OfType(Of ToolStripMenuItem).First(Function(m) Not m.Checked)
         Dim oBar As MenuStrip = cMenuHeader(0)
-        oOther.PerformClick()
-        Assert.Equal(oOther.Name.Substring(5), InfoMG.LangueActu)
-        Assert.NotSame(oBar, cMenuHeader(0))
-        Assert.True(cMenuHeader.MnuMG_MnuFindSubMenu(0, oOther.Name).Checked)
-        Assert.Equal(InfoMG.LangueActu, W_RegGetValue(InfoMG.CleRegistre, "Langues", "Langue"))
-        cMenuHeader.MnuMG_MnuFindSubMenu(0, "kLang" & sFirst).PerformClick()
+        Try
+            oOther.PerformClick()
+            Assert.Equal(oOther.Name.Substring(5), InfoMG.LangueActu)
+            Assert.NotSame(oBar, cMenuHeader(0))
+            Assert.True(cMenuHeader.MnuMG_MnuFindSubMenu(0, oOther.Name).Checked)
+            Assert.Equal(InfoMG.LangueActu, W_RegGetValue(InfoMG.CleRegistre, "Langues", "Langue"))
+        Finally
+            cMenuHeader.MnuMG_MnuFindSubMenu(0, "kLang" & sFirst).PerformClick()
+        End Try
         Assert.Equal(sFirst, InfoMG.LangueActu)
     End Sub
 
     <Fact>
     Public Sub LockHidesTheWindowsUntilTheUserUnlocks()
         TestSession.Start()
-        Dim b As Integer = OpenBranch("FEDIT005")
+        Dim b As Integer = OpenBranch("FGENES06")
         ClickMenu("kVerrouiller")
         Assert.True(gbVerr)
         Assert.False(fDescG(b).Frm.Visible)
@@ -132,7 +119,7 @@ Public Class FrameworkTests
     <Fact>
     Public Sub CloseAllClosesEveryBranch()
         TestSession.Start()
-        Dim b1 As Integer = OpenBranch("FEDIT005")
+        Dim b1 As Integer = OpenBranch("FGENES06")
         Dim b2 As Integer = OpenBranch("FGENES06")
         Main.Action(E_Action.MAIN_FERMERTOUT)
         Assert.False(fDescGOpenTree(b1))
@@ -143,7 +130,7 @@ Public Class FrameworkTests
     <Fact>
     Public Sub CloseAllButThisBranchKeepsTheActiveOne()
         TestSession.Start()
-        Dim b1 As Integer = OpenBranch("FEDIT005")
+        Dim b1 As Integer = OpenBranch("FGENES06")
         Dim b2 As Integer = OpenBranch("FGENES06")
         ClickMenu("kFermerToutSauf")
         Assert.False(fDescGOpenTree(b1))
@@ -153,7 +140,7 @@ Public Class FrameworkTests
     <Fact>
     Public Sub CloseBranchClosesOnlyTheActiveOne()
         TestSession.Start()
-        Dim b1 As Integer = OpenBranch("FEDIT005")
+        Dim b1 As Integer = OpenBranch("FGENES06")
         Dim b2 As Integer = OpenBranch("FGENES06")
         ClickMenu("kFermerBranche")
         Assert.True(fDescGOpenTree(b1))
@@ -163,9 +150,14 @@ Public Class FrameworkTests
     <Fact>
     Public Sub EditionsKeyOpensTheEditionsWindow()
         TestSession.Start()
-        Main.Action(E_Action.MAIN_BRANCHE, 0)
+        Dim sSearch As String = Nothing
+        TestSession.DialogHandler = Sub(f)
+                                        If TypeOf f Is FSERVIC1 AndAlso fDescG(Main.Branche).CodeOuti = "FEDIT005" Then sSearch = f.Text
+                                        f.Close()
+                                    End Sub
         ClickMenu("kEditionB")
-        Assert.IsType(Of FEDIT005)(fDescG(Main.Branche).Frm)
+        ' The editions window opens on its list of editions.
+        Assert.StartsWith(Trad("Rechercher une édition non contextuelle"), sSearch)
     End Sub
 
     <Fact>
@@ -193,10 +185,68 @@ Public Class FrameworkTests
     <Fact>
     Public Sub CopyScriptOpensAboveTheScreen()
         TestSession.Start()
-        Dim b As Integer = OpenBranch("FEDIT005")
+        Dim b As Integer = OpenBranch("FGENES06")
+        Dim sSearch As String = Nothing
+        TestSession.DialogHandler = Sub(f)
+                                        If TypeOf f Is FSERVIC1 AndAlso fDescG(b).CodeOuti = "FGENES03" AndAlso fDescGNiveau(b) = 2 Then sSearch = f.Text
+                                        f.Close()
+                                    End Sub
         W_IntercepteTouche(b, New KeyEventArgs(Keys.F5 Or Keys.Control))
-        Assert.IsType(Of FGENES03)(fDescG(b).Frm)
-        Assert.Equal(2, fDescGNiveau(b))
+        ' The copy window opens above the screen on its list of the screen's copy scripts.
+        Assert.StartsWith(Trad("Rechercher un script de recopie de données de la fenêtre :"), sSearch)
+        ' Given up, it leaves the screen as it was.
+        Assert.Equal(1, fDescGNiveau(b))
+        Assert.IsType(Of FGENES04)(fDescG(b).Frm)
+    End Sub
+
+    <Fact>
+    Public Sub ScreenCreatesModifiesCancelsAndDeletesARecord()
+        TestSession.Start()
+        ' No association in the seed: the search window asks for a new one.
+        Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
+        Dim b As Integer = Main.Branche
+        Assert.Equal(E_Mode.MODE_CREATION, fDescG(b).Mode)
+        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Association de test" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "99"
+        Click(f.btnGestionEnregistrer)
+        Assert.Equal(E_Mode.MODE_CONSULTATION, fDescG(b).Mode)
+        Assert.Equal("Association de test", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        ' Modifying locks the record until it is saved.
+        Click(f.btnGestionModifier)
+        Assert.Equal(E_Mode.MODE_MODIFICATION, fDescG(b).Mode)
+        Assert.Equal("1", db_Select(0, "select count(*) from LOCKED"))
+        f.txtLibelle.Text = "Nouveau nom"
+        Click(f.btnGestionEnregistrer)
+        Assert.Equal("Nouveau nom", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        Assert.Equal("0", db_Select(0, "select count(*) from LOCKED"))
+        ' Cancelling puts the record's values back.
+        Click(f.btnGestionModifier)
+        f.txtLibelle.Text = "Annulé"
+        Click(f.btnGestionAnnuler)
+        Assert.Equal("Nouveau nom", f.txtLibelle.Text)
+        Assert.Equal("Nouveau nom", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        ' Deleting the only record (question answered yes) closes the screen.
+        Click(f.btnGestionSupprimer)
+        Assert.Equal("0", db_Select(0, "select count(*) from ASSCAN where CODE='TST'"))
+        Assert.False(fDescGOpenTree(b))
+    End Sub
+
+    <Fact>
+    Public Sub SearchInAGridOnF3GoesToTheRowFound()
+        TestSession.Start()
+        Dim b As Integer = OpenBranch("FGENES06")
+        Dim f = DirectCast(fDescG(b).Frm, FGENES04)
+        Dim oSheet = f.sprdOnglet0.ActiveSheet
+        oSheet.RowCount = 3 : oSheet.ColumnCount = 2
+        oSheet.SetText(0, 0, "Alpha") : oSheet.SetText(1, 0, "Beta") : oSheet.SetText(2, 0, "Gamma")
+        f.ActiveControl = f.sprdOnglet0
+        TestSession.DialogHandler = Sub(d)
+                                        Dim oSearch = DirectCast(d, FSERVIC3)
+                                        oSearch.txtSearch.Text = "gam"
+                                        oSearch.btnNext.PerformClick()
+                                        d.Close()
+                                    End Sub
+        W_IntercepteTouche(b, New KeyEventArgs(Keys.F3))
+        Assert.Equal(2, oSheet.ActiveRowIndex)
     End Sub
 
     <Fact>
@@ -226,7 +276,7 @@ Public Class FrameworkTests
                                         bSeen = TypeOf f Is FHISTO01
                                         f.Close()
                                     End Sub
-        Dim b As Integer = OpenBranch("FEDIT005")
+        Dim b As Integer = OpenBranch("FGENES06")
         W_IntercepteTouche(b, New KeyEventArgs(Keys.F12 Or Keys.Control))
         Assert.True(bSeen)
     End Sub

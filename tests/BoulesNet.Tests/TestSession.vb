@@ -12,6 +12,7 @@ Friend Module TestSession
     Private mbStarted As Boolean
     Private miDatabase As Integer
     Private WithEvents mTimer As Timer
+    Private mSeen As Form
 
     ''' <summary>Captions and messages of the modal windows seen since the last Start.</summary>
     Public ReadOnly Property Dialogs As New List(Of String)
@@ -37,11 +38,15 @@ Friend Module TestSession
     ''' </summary>
     Public Sub Start()
         ' The program reads and writes dates day first, as on the Swiss machines it is made for.
-        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("fr-CH")
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-CH")
         Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.DefaultThreadCurrentCulture
         Dialogs.Clear()
+        ' Errors queued and never shown by an earlier test would head the next message.
+        ErrClearQueue()
         DialogHandler = AddressOf CloseDialog
-        If mTimer Is Nothing Then mTimer = New Timer With {.Interval = 100, .Enabled = True}
+        ' The timer ticks in the message loop of the thread that made it: one per test's thread.
+        If mTimer IsNot Nothing Then mTimer.Dispose()
+        mTimer = New Timer With {.Interval = 100, .Enabled = True}
 
         Dim fMain As FMAIN001 = Main
         If mbStarted Then
@@ -57,6 +62,8 @@ Friend Module TestSession
         Else
             ' FMAIN001.Form_Load before the login.
             gCLEF_REGISTRE = BoulesNet.My.Resources.ID998
+            ' The program's own registry settings (language, window places...) start from nothing.
+            If W_RegTestKey("SOFTWARE\TorteVex\", gCLEF_REGISTRE) Then W_RegDeleteKey("SOFTWARE\TorteVex", gCLEF_REGISTRE)
             InfoMG.ExeDir = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
             InfoMG.LogFile = Path.Combine(Path.GetTempPath(), "BoulesNet.Tests.LOG")
             Dim unused = fMain.Handle
@@ -109,6 +116,8 @@ Friend Module TestSession
             fMain.Action(E_Action.MAIN_INIT_FORM)
             mbStarted = True
         End If
+        ' As when the main window is activated: no branch is the current one.
+        fMain.Action(E_Action.MAIN_ACTIVE_G, 0)
     End Sub
 
     ''' <summary>
@@ -140,23 +149,34 @@ Friend Module TestSession
         Return sDb
     End Function
 
+    ''' <summary>A modal window is handed on at the tick after the one that first saw it shown.</summary>
     Private Sub mTimer_Tick(sender As Object, e As EventArgs) Handles mTimer.Tick
-        For Each oFrm As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If oFrm.Modal AndAlso oFrm.Visible AndAlso Not oFrm.Disposing Then
-                mTimer.Enabled = False
-                Try
-                    DialogHandler.Invoke(oFrm)
-                Finally
-                    mTimer.Enabled = True
-                End Try
-                Exit For
-            End If
-        Next
+        Dim oForms As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList()
+        If mSeen IsNot Nothing AndAlso oForms.Contains(mSeen) AndAlso mSeen.Visible Then
+            Dim oFrm As Form = mSeen
+            mSeen = Nothing
+            ' The timer keeps ticking: a window that the handler opens in turn is handled too.
+            DialogHandler.Invoke(oFrm)
+        Else
+            mSeen = oForms.LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+        End If
     End Sub
 
-    ''' <summary>Keeps the window's text (FERROR01: its message, answered Yes) and closes it.</summary>
+    ''' <summary>
+    ''' Keeps the window's text (FERROR01: its message, answered Yes) and closes it; a search window
+    ''' (FSERVIC1) opened with a screen runs its search and selects the first row found, or else
+    ''' asks for a new record, as the user does to reach the screen (else it gives up).
+    ''' </summary>
     Private Sub CloseDialog(oFrm As Form)
-        If TypeOf oFrm Is FERROR01 Then
+        If TypeOf oFrm Is FSERVIC1 Then
+            Dim oSearch = DirectCast(oFrm, FSERVIC1)
+            Dialogs.Add(oFrm.Text)
+            oSearch.btnRechercher.PerformClick()
+            If oSearch.sprdListe.ActiveSheet.RowCount > 0 Then oSearch.btnSelectionner.PerformClick() Else oSearch.btnCreer.PerformClick()
+            ' Neither possible (no right to create): the search is given up.
+            If oSearch.Visible Then oSearch.Close()
+            Return
+        ElseIf TypeOf oFrm Is FERROR01 Then
             Dialogs.Add(ErrMsg.MainMsg)
             ErrMsg.ErrReponse = DialogResult.Yes
         Else

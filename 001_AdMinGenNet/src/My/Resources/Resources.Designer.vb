@@ -50,6 +50,19 @@ Namespace My.Resources
             End Get
         End Property
         
+        Friend ReadOnly Property BASE_DE_REGISTRE_DEFAUT() As String
+            Get
+                Return ResourceManager.GetString("BASE_DE_REGISTRE_DEFAUT", resourceCulture)
+            End Get
+        End Property
+        
+        Friend ReadOnly Property FABOUT01_SIDE() As System.Drawing.Bitmap
+            Get
+                Dim obj As Object = ResourceManager.GetObject("FABOUT01_SIDE", resourceCulture)
+                Return CType(obj,System.Drawing.Bitmap)
+            End Get
+        End Property
+        
         '''<summary>
         '''  Looks up a localized resource of type System.Drawing.Bitmap.
         '''</summary>

@@ -1,0 +1,85 @@
+Option Compare Text
+
+''' <summary>
+''' AdMinGenNet's screens for the MiniGene framework: mdlFenetres.Forms_Add hands every screen code it
+''' does not know itself (FEDIT005, FGENES03, FGENES04) to Forms_Add here, and mdlMiniGene calls the
+''' other members when the program starts, stops, closes a tree or exports a record's page.
+''' </summary>
+Module mdlMG
+
+    Private Const NOM_MODULE As String = "mdlMG"
+
+    ''' <summary>
+    ''' Maps a screen code to a new form; an unknown code returns Nothing, so callers must check.
+    ''' </summary>
+    Friend Function Forms_Add(DGTree As Integer, frm As String) As FBASE001
+
+        Select Case frm
+            Case "FACTEUR1" : Return New FACTEUR1(DGTree)
+            Case "FPROFIL1" : Return New FPROFIL1(DGTree)
+            Case "FLOCK010" : Return New FLOCK010(DGTree)
+            Case "FEDIT001" : Return New FEDIT001(DGTree)
+            Case "FXDA0001" : Return New FXDA0001(DGTree)
+            Case "FXDA0002" : Return New FXDA0002(DGTree)
+            Case "FMESSA01" : Return New FMESSA01(DGTree)
+            Case "FNOMENC1" : Return New FNOMENC1(DGTree)
+            Case "FNOMENC2" : Return New FNOMENC2(DGTree)
+            Case "FOUTILS1" : Return New FOUTILS1(DGTree)
+            Case "FPARGEN1" : Return New FPARGEN1(DGTree)
+            Case "FTABLE01" : Return New FTABLE01(DGTree)
+            Case "FTRAD001" : Return New FTRAD001(DGTree)
+            Case "FTRAD002" : Return New FTRAD002(DGTree)
+            Case "FTRAD003" : Return New FTRAD003(DGTree)
+            Case "FGENES02" : Return New FGENES02(DGTree)
+            Case "FGENES05" : Return New FGENES05(DGTree)
+            Case Else : Return Nothing
+        End Select
+
+    End Function
+
+    ''' <summary>
+    ''' The administration program keeps no variables of its own beside the framework's: nothing to set up.
+    ''' </summary>
+    Friend Sub InitVar()
+    End Sub
+
+    ''' <summary>
+    ''' Nothing to clear (see InitVar).
+    ''' </summary>
+    Friend Sub ExitVar()
+    End Sub
+
+    ''' <summary>
+    ''' No screen of the administration program keeps data per tree: nothing to clear.
+    ''' </summary>
+    Friend Sub Close_Tree_DescG(ByVal DGTree As Integer)
+    End Sub
+
+    ''' <summary>
+    ''' Excel export (Shift-F5) of a "P" tab, a record's page: the grid that has the focus, else the
+    ''' first visible grid of the window, is saved as mdlMiniGene.SpreadExcel saves a grid tab.
+    ''' </summary>
+    Friend Sub SpreadExcel(DGTree As Integer, DescG As T_ContexteG)
+
+        Dim fpS As FarPoint.Win.Spread.FpSpread = If(TryCast(DescG.Frm.ActiveControl, FarPoint.Win.Spread.FpSpread), FirstSpread(DescG.Frm))
+        If fpS Is Nothing Then Exit Sub
+        Using dlgF As New SaveFileDialog With {.Title = Trad("Exporter le Spread sous Excel"), .InitialDirectory = InfoMG.LastDirUsed,
+                                               .FileName = $"{DescG.CodeOuti}_{fpS.Name}.xls", .Filter = "Excel (*.xls)|*.xls"}
+            If dlgF.ShowDialog() = DialogResult.OK Then
+                fpS.SaveExcel(dlgF.FileName, FarPoint.Excel.ExcelSaveFlags.SaveCustomColumnHeaders)
+                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(dlgF.FileName)
+            End If
+        End Using
+
+    End Sub
+
+    Private Function FirstSpread(oParent As Control) As FarPoint.Win.Spread.FpSpread
+        For Each oCtl As Control In oParent.Controls
+            If oCtl.Visible AndAlso TypeOf oCtl Is FarPoint.Win.Spread.FpSpread Then Return DirectCast(oCtl, FarPoint.Win.Spread.FpSpread)
+            Dim fpS As FarPoint.Win.Spread.FpSpread = FirstSpread(oCtl)
+            If fpS IsNot Nothing Then Return fpS
+        Next
+        Return Nothing
+    End Function
+
+End Module
