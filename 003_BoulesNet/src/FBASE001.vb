@@ -1,5 +1,5 @@
 Public Class FBASE001
-    Inherits BoulesNet.MGZ_Functions
+    Inherits MGZ_Functions
 
 #Region " Declarations "
 

@@ -284,7 +284,7 @@ Partial Public NotInheritable Class FBASE002
         Me.d2Xxxx.SelStart = 0
         Me.d2Xxxx.Size = New System.Drawing.Size(82, 23)
         Me.d2Xxxx.TabIndex = 36
-        Me.d2Xxxx.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmLabel
+        Me.d2Xxxx.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmD2
         Me.d2Xxxx.ValeurDefaut = Nothing
         Me.d2Xxxx.Width = 82
         '

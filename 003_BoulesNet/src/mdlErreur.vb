@@ -327,7 +327,7 @@ Friend Module mdlErreur
 
         ErrClearErrMsg()
     End Sub
-    Private Sub ErrInclMess(ByRef sMess As String)
+    Friend Sub ErrInclMess(ByRef sMess As String)
 
         Dim SCode, sVal, sAff As String
         Dim PosDeb, IndexFin, iBoucle As Integer

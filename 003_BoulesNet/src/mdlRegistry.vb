@@ -210,19 +210,82 @@ Module mdlRegistry
 #Region "Ini Win32"
 
     ''' <summary>
-    ''' Auto binds the Unicode entry points, so strings are marshalled as UTF-16.
+    ''' The two profile functions of kernel32 done in managed code (no Windows DLL under Mono): "[Section]"
+    ''' and "Key=Value" lines, names compared without case, the file in the machines' ANSI code page
+    ''' (1252) and made when missing. A Nothing value deletes the key, a Nothing key the section.
     ''' </summary>
-    Private Declare Auto Function WritePrivateProfileString Lib "kernel32.dll" (ByVal lpApplicationName As String,
-                                                                                ByVal lpKeyName As String,
-                                                                                ByVal lpString As String,
-                                                                                ByVal lpFileName As String) As Int32
+    Private Function WritePrivateProfileString(ByVal lpApplicationName As String,
+                                               ByVal lpKeyName As String,
+                                               ByVal lpString As String,
+                                               ByVal lpFileName As String) As Int32
+        Dim lines As New List(Of String)
+        If IO.File.Exists(lpFileName) Then lines.AddRange(IO.File.ReadAllLines(lpFileName, Encoding.GetEncoding(1252)))
+        Dim iSec As Integer = IniSection(lines, lpApplicationName)
+        Dim iEnd As Integer = IniSectionEnd(lines, iSec)
+        If lpKeyName Is Nothing Then
+            If iSec >= 0 Then lines.RemoveRange(iSec, iEnd - iSec)
+        Else
+            If iSec < 0 Then
+                lines.Add($"[{lpApplicationName}]")
+                iSec = lines.Count - 1
+                iEnd = lines.Count
+            End If
+            Dim iKey As Integer = IniKey(lines, iSec, iEnd, lpKeyName)
+            If lpString Is Nothing Then
+                If iKey >= 0 Then lines.RemoveAt(iKey)
+            ElseIf iKey >= 0 Then
+                lines(iKey) = $"{lpKeyName}={lpString}"
+            Else
+                ' After the section's last line that is not blank.
+                Do While iEnd - 1 > iSec AndAlso lines(iEnd - 1).Trim().Length = 0
+                    iEnd -= 1
+                Loop
+                lines.Insert(iEnd, $"{lpKeyName}={lpString}")
+            End If
+        End If
+        IO.File.WriteAllLines(lpFileName, lines, Encoding.GetEncoding(1252))
+        Return 1
+    End Function
 
-    Private Declare Auto Function GetPrivateProfileString Lib "kernel32.dll" (ByVal lpAppName As String,
-                                                                              ByVal lpKeyName As String,
-                                                                              ByVal lpDefault As String,
-                                                                              ByVal lpReturnedString As StringBuilder,
-                                                                              ByVal nSize As Int32,
-                                                                              ByVal lpFileName As String) As Int32
+    Private Function GetPrivateProfileString(ByVal lpAppName As String,
+                                             ByVal lpKeyName As String,
+                                             ByVal lpDefault As String,
+                                             ByVal lpReturnedString As StringBuilder,
+                                             ByVal nSize As Int32,
+                                             ByVal lpFileName As String) As Int32
+        Dim sValue As String = lpDefault
+        If IO.File.Exists(lpFileName) Then
+            Dim lines As New List(Of String)(IO.File.ReadAllLines(lpFileName, Encoding.GetEncoding(1252)))
+            Dim iSec As Integer = IniSection(lines, lpAppName)
+            Dim iKey As Integer = If(iSec < 0, -1, IniKey(lines, iSec, IniSectionEnd(lines, iSec), lpKeyName))
+            If iKey >= 0 Then
+                sValue = lines(iKey).Substring(lines(iKey).IndexOf("="c) + 1).Trim()
+                ' As the API does, one pair of enclosing quotes is taken off.
+                If sValue.Length > 1 AndAlso sValue.StartsWith("""") AndAlso sValue.EndsWith("""") Then sValue = sValue.Substring(1, sValue.Length - 2)
+            End If
+        End If
+        If sValue Is Nothing Then sValue = ""
+        If sValue.Length > nSize - 1 Then sValue = sValue.Substring(0, nSize - 1)
+        lpReturnedString.Clear().Append(sValue)
+        Return sValue.Length
+    End Function
+
+    Private Function IniSection(lines As List(Of String), sSec As String) As Integer
+        Return lines.FindIndex(Function(l) l.Trim().Equals($"[{sSec}]", StringComparison.OrdinalIgnoreCase))
+    End Function
+
+    Private Function IniSectionEnd(lines As List(Of String), iSec As Integer) As Integer
+        If iSec < 0 Then Return lines.Count
+        Dim iEnd As Integer = lines.FindIndex(iSec + 1, Function(l) l.TrimStart().StartsWith("["))
+        Return If(iEnd < 0, lines.Count, iEnd)
+    End Function
+
+    Private Function IniKey(lines As List(Of String), iSec As Integer, iEnd As Integer, sKey As String) As Integer
+        For i As Integer = iSec + 1 To iEnd - 1
+            If lines(i).Contains("=") AndAlso lines(i).Substring(0, lines(i).IndexOf("="c)).Trim().Equals(sKey, StringComparison.OrdinalIgnoreCase) Then Return i
+        Next
+        Return -1
+    End Function
 
     Public Function W_INIGetValue(sINI As String, sSec As String, sKey As String, sDefault As String) As String
         'REM **** Lire un élément dans un fichier INI

@@ -247,13 +247,13 @@ Namespace Global.System.Data.OleDb
         End Function
     End Class
 
-    ''' <summary>&amp; : joins as text; Null counts as an empty text unless both sides are Null.</summary>
-    <SqliteFunction(Name:="JETCONCAT", Arguments:=2, FuncType:=FunctionType.Scalar)>
+    ''' <summary>&amp; : joins as text (a chain a &amp; b &amp; c in one call); Null counts as an empty text unless all are Null.</summary>
+    <SqliteFunction(Name:="JETCONCAT", Arguments:=-1, FuncType:=FunctionType.Scalar)>
     Friend NotInheritable Class JetConcat
         Inherits JetValue
         Protected Overrides Function Calculate(ByVal args() As Object) As Object
-            If IsNull(args(0)) AndAlso IsNull(args(1)) Then Return DBNull.Value
-            Return If(IsNull(args(0)), "", ToText(args(0))) & If(IsNull(args(1)), "", ToText(args(1)))
+            If args.All(Function(a) IsNull(a)) Then Return DBNull.Value
+            Return String.Concat(args.Select(Function(a) If(IsNull(a), "", ToText(a))))
         End Function
     End Class
 
@@ -377,6 +377,12 @@ Namespace Global.System.Data.OleDb
         Inherits JetValue
         Protected Overrides Function Calculate(ByVal args() As Object) As Object
             If AnyNull(args) Then Return DBNull.Value
+            ' Jet narrows a WHERE by its indexed conditions first, so CInt(NOME) never met the texts of
+            ' other typologies there; SQLite goes left to right, and a text that is no number gives Null.
+            Dim d As Double
+            If TypeOf args(0) Is String AndAlso Not IsDate(args(0)) AndAlso
+               Not Double.TryParse(CStr(args(0)), NumberStyles.Float, CultureInfo.CurrentCulture, d) AndAlso
+               Not Double.TryParse(CStr(args(0)), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return DBNull.Value
             Return CInt(ToNumber(args(0)))
         End Function
     End Class

@@ -376,8 +376,14 @@ Namespace Global.System.Data.OleDb
                 If IsBinary(t, i) AndAlso LEVELS(t(i).Value) = iLevel AndAlso CALLS.ContainsKey(t(i).Value) Then
                     Dim iStart As Integer = OperandStart(t, i - 1, iLevel), iEnd As Integer = OperandEnd(t, i + 1, iLevel)
                     If iStart >= 0 AndAlso iEnd >= 0 Then
-                        Dim jetCall As New List(Of Token) From {New Token(TokenKind.Name, CALLS(t(i).Value)), New Token(TokenKind.Open, "(")}
-                        jetCall.AddRange(t.GetRange(iStart, i - iStart))
+                        Dim jetCall As New List(Of Token)
+                        If t(i).Value = "&" AndAlso IsWord(t(iStart), CALLS("&")) AndAlso MatchClose(t, iStart + 1) = i - 1 Then
+                            ' a & b & c is one call JETCONCAT(a,b,c): a long chain of nested calls overflows SQLite's parser stack.
+                            jetCall.AddRange(t.GetRange(iStart, i - 1 - iStart))
+                        Else
+                            jetCall.AddRange({New Token(TokenKind.Name, CALLS(t(i).Value)), New Token(TokenKind.Open, "(")})
+                            jetCall.AddRange(t.GetRange(iStart, i - iStart))
+                        End If
                         jetCall.Add(New Token(TokenKind.Comma, ","))
                         jetCall.AddRange(t.GetRange(i + 1, iEnd - i))
                         jetCall.Add(New Token(TokenKind.Close, ")"))

@@ -82,6 +82,7 @@ Public Class CompetitionTests
                     If db_FormatID(r.sprdListe.ActiveSheet.GetText(i, 0)) = fDescG(Main.Branche).ID Then iRow = i
                 Next
                 r.sprdListe.ActiveSheet.SetActiveCell(iRow, 0)
+                r.sprdListe.ActiveSheet.AddSelection(iRow, -1, 1, -1)
                 Click(r.btnSelectionner)
                 ' A search that attaches rows (service D) stays open after its selection.
                 If Not r.IsDisposed AndAlso r.Visible Then Click(r.btnFermer)
@@ -142,7 +143,6 @@ Public Class CompetitionTests
         Assert.Same(f, fDescG(b).Frm)
         ' The licensed player found by the search joins the team, which takes his name.
         Click(f.btnOngletAjouter0)
-        Console.WriteLine(String.Join(" | ", TestSession.Dialogs))
         Assert.Equal("ALPHA Jean", db_Select(b, "select E.CHEFEQUI from EQUIPE E,JOUEQU Q where Q.ID_EQUI=E.ID"))
     End Sub
 

@@ -59,17 +59,18 @@ Public Class FrameworkTests
             f.txtPW1.Text = "NOUVEAU"
             Click(f.btnPW)
         End Using
-        Dim sExpected As Integer = CRC(cd2PW(User.Code, New TextBox With {.Text = "NOUVEAU"}))
-        Assert.Equal(sExpected.ToString(), db_Select(0, "select CRC from ACTEUR where ID=" & User.ID))
+        Dim iExpected As Integer = CRC(cd2PW(User.Code, New TextBox With {.Text = "NOUVEAU"}))
+        Assert.Equal(iExpected.ToString(), db_Select(0, "select CRC from ACTEUR where ID=" & User.ID))
     End Sub
 
     <Fact>
     Public Sub ConnectionConfigurationIsWrittenToTheRegistry()
         TestSession.Start()
         TestSession.DialogHandler = Sub(f)
-                                        Dim c = DirectCast(f, FCONNX02)
-                                        c.txtReg.Text = "[Recherche]" & vbCrLf & "NbreOccuRech=2500" & vbCrLf
-                                        Click(c.btnSave)
+                                        If TypeOf f Is FCONNX02 Then
+                                            DirectCast(f, FCONNX02).txtReg.Text = "[Recherche]" & vbCrLf & "NbreOccuRech=2500" & vbCrLf
+                                            Click(DirectCast(f, FCONNX02).btnSave)
+                                        End If
                                         f.Close()
                                     End Sub
         Using f As New FCONNX01()
@@ -87,6 +88,7 @@ Public Class FrameworkTests
         Dim oBar As MenuStrip = cMenuHeader(0)
         Try
             oOther.PerformClick()
+            Assert.Empty(TestSession.Dialogs)
             Assert.Equal(oOther.Name.Substring(5), InfoMG.LangueActu)
             Assert.NotSame(oBar, cMenuHeader(0))
             Assert.True(cMenuHeader.MnuMG_MnuFindSubMenu(0, oOther.Name).Checked)
@@ -178,7 +180,10 @@ Public Class FrameworkTests
         File.WriteAllText(sScript & ".crc", cd(ChecksumSHA256(sScript).ToString()))
         GetType(FGENES04).GetMethod("ChargFich", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {New String() {sScript}})
         Click(f.btnExecScript)
+        ' The progress gauge (FJAUGE01) follows the execution and goes with it.
+        Assert.Single(Application.OpenForms.OfType(Of FJAUGE01))
         WaitFor(Function() f.btnExecScript.Enabled)
+        Assert.Empty(Application.OpenForms.OfType(Of FJAUGE01))
         Assert.Equal("3", db_Select(0, "select BOUTCOUL from ACTEUR where ID=" & User.ID))
     End Sub
 
@@ -224,10 +229,30 @@ Public Class FrameworkTests
         Click(f.btnGestionAnnuler)
         Assert.Equal("Nouveau nom", f.txtLibelle.Text)
         Assert.Equal("Nouveau nom", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        ' A tab loads its rows when chosen (the association's clubs: none).
+        f.tabOnglet.SelectedIndex = 1
+        Assert.Equal(1, fDescG(b).OngletCourant)
+        Assert.Equal(0, f.sprdOnglet1.ActiveSheet.RowCount)
+        f.tabOnglet.SelectedIndex = 0
         ' Deleting the only record (question answered yes) closes the screen.
         Click(f.btnGestionSupprimer)
         Assert.Equal("0", db_Select(0, "select count(*) from ASSCAN where CODE='TST'"))
         Assert.False(fDescGOpenTree(b))
+    End Sub
+
+    <Fact>
+    Public Sub SearchWindowOpensTheScreenOnTheRecordFound()
+        TestSession.Start()
+        Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
+        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Association cherchée" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "98"
+        Click(f.btnGestionEnregistrer)
+        Dim sID As String = fDescG(Main.Branche).ID
+        Click(f.btnGestionFermer)
+        ' The search window (FSERVIC1) now lists the association; its first row is selected.
+        f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
+        Assert.Equal(E_Mode.MODE_CONSULTATION, fDescG(Main.Branche).Mode)
+        Assert.Equal(sID, fDescG(Main.Branche).ID)
+        Assert.Equal("Association cherchée", f.txtLibelle.Text)
     End Sub
 
     <Fact>

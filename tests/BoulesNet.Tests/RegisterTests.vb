@@ -11,6 +11,17 @@ Public Class RegisterTests
         GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
     End Sub
 
+    ''' <summary>A key pressed on a control, as the user raises it.</summary>
+    Private Shared Sub Press(oCtl As Control, eKey As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oCtl, {New KeyEventArgs(eKey)})
+    End Sub
+
+    ''' <summary>A left click in the middle of a grid cell, as the user makes it.</summary>
+    Private Shared Sub ClickCell(oSprd As FarPoint.Win.Spread.FpSpread, iRow As Integer, iCol As Integer)
+        Dim rc As Drawing.Rectangle = CType(GetType(FarPoint.Win.Spread.FpSpread).GetMethod("CellBounds", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSprd, {iRow, iCol}), Drawing.Rectangle)
+        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSprd, {New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0)})
+    End Sub
+
     ''' <summary>
     ''' Answers the modal windows: a search window (R or D2) with Créer when sID is Nothing, else by
     ''' searching sCritere in its first criterion and selecting the row of sID; a message with Yes.
@@ -26,12 +37,6 @@ Public Class RegisterTests
                                         Else
                                             If sCritere IsNot Nothing Then s.sprdCriteres.ActiveSheet.SetText(0, 1, sCritere)
                                             Click(s.btnRechercher)
-                                            Console.WriteLine("FSERVIC1 " & s.Text & " rows " & s.sprdListe.ActiveSheet.RowCount & " msg " & s.lblMsg.Text)
-                                            With s.sprdListe.ActiveSheet
-                                                For r As Integer = 0 To .RowCount - 1
-                                                    Console.WriteLine(.GetText(r, 0) & "|" & .GetText(r, 1) & "|" & .GetText(r, 2))
-                                                Next
-                                            End With
                                             With s.sprdListe.ActiveSheet
                                                 For r As Integer = 0 To .RowCount - 1
                                                     If db_FormatID(.GetText(r, 0)) = sID Then
@@ -79,10 +84,39 @@ Public Class RegisterTests
         Return sID
     End Function
 
+    ''' <summary>An official club of a new Swiss association.</summary>
+    Private Shared Function NewClub() As String
+        Dim sClub As String = db_NextID()
+        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{NewCant("GE", 1)},12,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        db_Commit(0)
+        Return sClub
+    End Function
+
+    ''' <summary>A player licensed by the club under number 01.012.iNume; returns the player's JOUCLU ID.</summary>
+    Private Shared Function NewPlayer(sClub As String, sNom As String, sPren As String, iNume As Integer) As String
+        Dim sJoue As String = db_NextID(), sJouclu As String = db_NextID()
+        db_Exec(0, $"insert into JOUEUR(ID,NOM,PREN,SEXE,ANNENAIS) values ({sJoue},'{sNom}','{sPren}','M',1980)")
+        db_Exec(0, $"insert into JOUCLU(ID,ID_JOUE,ID_CLUB,NUME,LICE,CATE,SUIS,CONG,DATEENTR,DATEVALIDEBU,DATEVALIFIN) values ({sJouclu},{sJoue},{sClub},{iNume},'01.012.{iNume:0000}','S','O','N',DateSerial(2000,1,1),DateSerial(2000,1,1),DateSerial(2299,12,31))")
+        db_Commit(0)
+        Return sJouclu
+    End Function
+
+    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
+        Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO='{sTypo}' and NOME='{sNome}'"))
+    End Function
+
+    ''' <summary>A competition of the club on the given date.</summary>
+    Private Shared Function NewConcours(sClub As String, sLibl As String, dDate As Date, Optional sNatu As String = "TRIPLETTE") As String
+        Dim sConc As String = db_NextID()
+        db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,STATPART,TOURFINAPOUL) values ({sConc},{db_Format(dDate.ToString(MASQUE_DATE))},'{sLibl}',{sClub},{Nomenc("TYPECONCOU", "POULES")},{Nomenc("GENRCONCOU", "A")},{Nomenc("CATECONCOU", "SENIORS")},{Nomenc("CLASCONCOU", "CANTONAL")},{Nomenc("NATUCONCOU", sNatu)},'O',0)")
+        db_Commit(0)
+        Return sConc
+    End Function
+
     <Fact>
     Public Sub FCLUBS01_ClubIsAddedChangedFoundAndDeleted()
         TestSession.Start()
-        NewCant("GE", 1)
+        NewClub()
         Dim f As FCLUBS01 = Open(Of FCLUBS01)("FCLUBS01")
         f.txtLibelle.Text = "La Boule Test"
         f.cboCant.SelectedIndex = 0
@@ -161,6 +195,7 @@ Public Class RegisterTests
     <Fact>
     Public Sub FTERRA01_TerrainsAreAddedChangedFoundAndDeleted()
         TestSession.Start()
+        db_Exec(0, $"insert into PISTES(ID,DATECONC,NBRE) values ({db_NextID()},DateSerial(2026,5,1),2)")
         Dim f As FTERRA01 = Open(Of FTERRA01)("FTERRA01")
         f.datConc.Text = "01.06.2026"
         f.txtNbre.Value = 4
@@ -186,6 +221,7 @@ Public Class RegisterTests
     Public Sub FJOUEU01_PlayerIsAddedChangedFoundAndDeleted()
         TestSession.Start()
         Dim sClub As String = NewClub()
+        NewPlayer(sClub, "MARTIN", "Paul", 4)
         Dim f As FJOUEU01 = Open(Of FJOUEU01)("FJOUEU01")
         f.txtNom.Text = "DUPONT"
         f.txtPrenom.Text = "Jean"
@@ -194,11 +230,7 @@ Public Class RegisterTests
         Assert.Equal("La Boule", f.d2Club.Text)
         f.txtNumeLice.Value = 5
         Click(f.btnGestionEnregistrer)
-        For Each x In TestSession.Dialogs
-            Console.WriteLine(x)
-        Next
         Dim sID As String = fDescG(Main.Branche).ID
-        Console.WriteLine(sID & " " & fDescG(Main.Branche).Mode.ToString)
         Assert.Equal("01.012.0005", db_Select(0, "select LICE from V_JOUEUR where NOM='DUPONT' and ID=" & sID))
         Modify(f, Sub() f.txtPrenom.Text = "Jacques")
         Assert.Equal("Jacques", db_Select(0, "select PREN from JOUEUR where ID=" & sID))
@@ -213,34 +245,6 @@ Public Class RegisterTests
         f.txtNom.Text = "DURAND"
         AssertRefused(f, "select count(1) from JOUEUR")
     End Sub
-
-    ''' <summary>A key pressed on a control, as the user raises it.</summary>
-    Private Shared Sub Press(oCtl As Control, eKey As Keys)
-        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oCtl, {New KeyEventArgs(eKey)})
-    End Sub
-
-    ''' <summary>A left click in the middle of a grid cell, as the user makes it.</summary>
-    Private Shared Sub ClickCell(oSprd As FarPoint.Win.Spread.FpSpread, iRow As Integer, iCol As Integer)
-        Dim rc As Drawing.Rectangle = CType(GetType(FarPoint.Win.Spread.FpSpread).GetMethod("CellBounds", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSprd, {iRow, iCol}), Drawing.Rectangle)
-        GetType(Control).GetMethod("OnMouseDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oSprd, {New MouseEventArgs(MouseButtons.Left, 1, rc.X + rc.Width \ 2, rc.Y + rc.Height \ 2, 0)})
-    End Sub
-
-    ''' <summary>An official club of a new Swiss association.</summary>
-    Private Shared Function NewClub() As String
-        Dim sClub As String = db_NextID()
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{NewCant("GE", 1)},12,'La Boule','O','O','N',DateSerial(2000,1,1))")
-        db_Commit(0)
-        Return sClub
-    End Function
-
-    ''' <summary>A player licensed by the club under number 01.012.iNume; returns the player's JOUCLU ID.</summary>
-    Private Shared Function NewPlayer(sClub As String, sNom As String, sPren As String, iNume As Integer) As String
-        Dim sJoue As String = db_NextID(), sJouclu As String = db_NextID()
-        db_Exec(0, $"insert into JOUEUR(ID,NOM,PREN,SEXE,ANNENAIS) values ({sJoue},'{sNom}','{sPren}','M',1980)")
-        db_Exec(0, $"insert into JOUCLU(ID,ID_JOUE,ID_CLUB,NUME,LICE,CATE,SUIS,CONG,DATEENTR,DATEVALIDEBU,DATEVALIFIN) values ({sJouclu},{sJoue},{sClub},{iNume},'01.012.{iNume:0000}','S','O','N',DateSerial(2000,1,1),DateSerial(2000,1,1),DateSerial(2299,12,31))")
-        db_Commit(0)
-        Return sJouclu
-    End Function
 
     <Fact>
     Public Sub FJOUEU02_WithdrawalIsAddedChangedFoundAndDeleted()
@@ -285,24 +289,19 @@ Public Class RegisterTests
         Click(f.btnOngletAnnuler0)
     End Sub
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO='{sTypo}' and NOME='{sNome}'"))
-    End Function
-
-    ''' <summary>A competition of the club on the given date.</summary>
-    Private Shared Function NewConcours(sClub As String, sLibl As String, dDate As Date, Optional sNatu As String = "TRIPLETTE") As String
-        Dim sConc As String = db_NextID()
-        db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,STATPART,TOURFINAPOUL) values ({sConc},{db_Format(dDate.ToString(MASQUE_DATE))},'{sLibl}',{sClub},{Nomenc("TYPECONCOU", "POULES")},{Nomenc("GENRCONCOU", "A")},{Nomenc("CATECONCOU", "SENIORS")},{Nomenc("CLASCONCOU", "CANTONAL")},{Nomenc("NATUCONCOU", sNatu)},'O',0)")
-        db_Commit(0)
-        Return sConc
-    End Function
-
     <Fact>
-    Public Sub FJOUEU05_CompetitionsAreAttachedFoundAndRemoved()
+    Public Sub FJOUEU05_CompetitionsAreAttachedAndTheirPointsCalculated()
         TestSession.Start()
         Dim sClub As String = NewClub()
         Dim sConc1 As String = NewConcours(sClub, "Coupe A", New Date(2026, 3, 7))
         Dim sConc2 As String = NewConcours(sClub, "Coupe B", New Date(2026, 4, 4))
+        ' Two teams of Coupe A, ranked 1 and 2, one player each.
+        For i As Integer = 1 To 2
+            Dim sEqui As String = db_NextID(), sJouclu As String = NewPlayer(sClub, If(i = 1, "ALPHA", "BRAVO"), "Jean", i)
+            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,ID_CLUB,DISQUALI,CLASSANSTOURFINA) values ({sEqui},{sConc1},'EQ{i}',{sClub},'N',{i})")
+            db_Exec(0, $"insert into JOUEQU(ID,ID_EQUI,ID_JOUE,ID_CONCOURS) values ({db_NextID()},{sEqui},(select ID_JOUE from JOUCLU where ID={sJouclu}),{sConc1})")
+        Next
+        db_Commit(0)
         Dim f As FJOUEU05 = Assert.IsType(Of FJOUEU05)(TestSession.OpenScreen("FJOUEU05"))
         Dim sh As FarPoint.Win.Spread.SheetView = f.sprdOnglet0.ActiveSheet
         Answer(sConc1)
@@ -318,6 +317,13 @@ Public Class RegisterTests
         ' Found in the season's list, latest first.
         Assert.Equal(2, sh.RowCount)
         Assert.Equal("Coupe B", sh.GetText(0, 4))
+        ' The AP points of the season: the winner's team gets more than the second.
+        f.tabOnglet.SelectedIndex = 1
+        Click(f.btnCalc)
+        Assert.Equal("ALPHA Jean", f.sprdOnglet1.ActiveSheet.GetText(10, 1))
+        Assert.Equal("4", f.sprdOnglet1.ActiveSheet.GetText(10, 4))
+        Assert.Equal("2", f.sprdOnglet1.ActiveSheet.GetText(11, 4))
+        f.tabOnglet.SelectedIndex = 0
         sh.SetActiveCell(0, 0)
         sh.ClearSelection()
         sh.AddSelection(0, -1, 1, -1)
@@ -415,108 +421,6 @@ Public Class RegisterTests
     End Sub
 
     <Fact>
-    Public Sub Explore()
-        TestSession.Start()
-        Dim sCantN As String = NewCant("FR", 33, "N")
-        Dim sClub As String = NewClub()
-        NewPlayer(sClub, "MARTIN", "Paul", 5)
-        ' FCLUBSE1: foreign club
-        Dim fc As FCLUBS01 = Open(Of FCLUBS01)("FCLUBSE1")
-        fc.txtLibelle.Text = "Club de Lyon"
-        fc.cboCant.SelectedIndex = 0
-        fc.txtNume.Value = 69
-        Click(fc.btnGestionEnregistrer)
-        Console.WriteLine("FCLUBSE1 " & fDescG(Main.Branche).Mode.ToString & " " & db_Select(0, "select count(1) from CLUBS where NOM='Club de Lyon' and SUIS='N'"))
-        Dim sClubN As String = fDescG(Main.Branche).ID
-        Click(fc.btnGestionFermer)
-        ' FJOUEUE1: foreign player
-        Dim fj As FJOUEU01 = Open(Of FJOUEU01)("FJOUEUE1")
-        fj.txtNom.Text = "LEBLANC"
-        fj.txtPrenom.Text = "Luc"
-        Answer(sClubN, "Club*")
-        fj.d2Club.PerformClick()
-        Console.WriteLine("d2 " & fj.d2Club.Text)
-        fj.txtLice.Text = "F123"
-        Click(fj.btnGestionEnregistrer)
-        Console.WriteLine("FJOUEUE1 " & fDescG(Main.Branche).Mode.ToString & " " & db_Select(0, "select count(1) from V_JOUEUR where NOM='LEBLANC' and SUIS='N'"))
-        Click(fj.btnGestionFermer)
-        ' FASSCAE1
-        Dim fa As FASSCA01 = Open(Of FASSCA01)("FASSCAE1")
-        fa.txtCode.Text = "BE"
-        fa.txtCant.Text = "BE"
-        fa.txtLibelle.Text = "Belgique"
-        fa.txtNume.Value = 3
-        Click(fa.btnGestionEnregistrer)
-        Console.WriteLine("FASSCAE1 " & fDescG(Main.Branche).Mode.ToString & " " & db_Select(0, "select count(1) from ASSCAN where CODE='BE' and SUIS='N'"))
-        Click(fa.btnGestionFermer)
-        ' FFEDSP01: Swiss federation
-        Dim ff As FFEDSP01 = Open(Of FFEDSP01)("FFEDSP01", db_FormatID(db_Select(0, "select ID from ASSCAN where CODE='FSP'")))
-        Console.WriteLine("FFEDSP01 " & fDescG(Main.Branche).Mode.ToString & " " & ff.txtLibelle.Text)
-        TestSession.Dialogs.Clear()
-        Click(ff.btnGestionModifier)
-        ff.txtMail.Text = "info@fsp.example"
-        Click(ff.btnGestionEnregistrer)
-        Console.WriteLine("mode " & fDescG(Main.Branche).Mode.ToString & " code " & ff.txtCode.Text & " cant " & ff.lblCant.Text & " lib " & ff.txtLibelle.Text & " ent " & ff.datEntr.Text)
-        For Each x In TestSession.Dialogs
-            Console.WriteLine(x)
-        Next
-        Click(ff.btnGestionAnnuler)
-        Console.WriteLine("FFEDSP01 mail " & db_Select(0, "select EMAI from ASSCAN where CODE='FSP'"))
-        Click(ff.btnGestionFermer)
-        ' FCLUBS01 tabs: players of the club
-        fc = Open(Of FCLUBS01)("FCLUBS01", sClub, "La Boule")
-        For i As Integer = 1 To 3
-            fc.tabOnglet.SelectedIndex = i
-            Console.WriteLine("tab " & i & " rows " & GetSprdOnglet(Main.Branche, i).ActiveSheet.RowCount)
-        Next
-        ' FJOUEUL1 through FJOUEU01's licences button
-        Dim sJoue As String = db_FormatID(db_Select(0, "select ID from JOUEUR where NOM='MARTIN'"))
-        fj = Open(Of FJOUEU01)("FJOUEU01", sJoue)
-        Console.WriteLine("FJOUEU01 " & fj.txtNom.Text & " lice " & fj.lblLiceNume.Text & " nbre " & fj.lblNbreLice.Text)
-        Click(fj.btnAffiValiLice)
-        Console.WriteLine("after licences: " & fDescG(Main.Branche).Frm.Text & " " & fDescG(Main.Branche).CodeOuti)
-        For Each x In TestSession.Dialogs
-            Console.WriteLine(x)
-        Next
-    End Sub
-
-    <Fact>
-    Public Sub Explore2()
-        TestSession.Start()
-        Dim sClub As String = NewClub()
-        Dim sClub2 As String = NewClub()
-        Dim sJouclu As String = NewPlayer(sClub2, "MARTIN", "Paul", 5)
-        Dim fc As FCLUBS01 = Open(Of FCLUBS01)("FCLUBS01", sClub, "La Boule")
-        fc.tabOnglet.SelectedIndex = 2
-        Dim inner = TestSession.DialogHandler
-        TestSession.DialogHandler = Sub(d)
-                                        Console.WriteLine("dlg " & d.GetType.Name & " " & d.Text)
-                                        If TypeOf d Is FSERVIC2 Then
-                                            Click(DirectCast(d, FSERVIC2).btnModifier)
-                                            If d.Visible Then d.Close()
-                                        Else
-                                            inner(d)
-                                        End If
-                                    End Sub
-        Answer(sJouclu)
-        Dim a = TestSession.DialogHandler
-        TestSession.DialogHandler = Sub(d)
-                                        Console.WriteLine("dlg " & d.GetType.Name & " " & d.Text)
-                                        If TypeOf d Is FSERVIC2 Then
-                                            Click(DirectCast(d, FSERVIC2).btnModifier)
-                                            If d.Visible Then d.Close()
-                                        Else
-                                            a(d)
-                                        End If
-                                    End Sub
-        Click(fc.btnOngletAjouter2)
-        Console.WriteLine("jouclu of club " & db_Select(0, "select count(1) from JOUCLU where ID_CLUB=" & sClub) & " tab id " & If(fDescG(Main.Branche).Onglets(2).ID, "(nothing)") & " rows " & GetSprdOnglet(Main.Branche, 2).ActiveSheet.RowCount)
-        For Each x In TestSession.Dialogs
-            Console.WriteLine(x)
-        Next
-    End Sub
-
-    <Fact>
     Public Sub FTERRA03_PoolsGetTheirTerrainsAndATerrainUsedTwiceIsRefused()
         TestSession.Start()
         Dim sConc As String = NewConcours(NewClub(), "Poules", Today)
@@ -532,24 +436,36 @@ Public Class RegisterTests
         Open(Of FBOULE01)("FBOULE01", sConc)
         EmpileFenetre(Main.Branche, "FBOULE03", E_Mode.MODE_CONSULTATION, sPoul1, "select ID from POULES", "ID_CONCOURS=" & sConc & " order by NUME", True)
         Dim f As FBOULE03 = Assert.IsType(Of FBOULE03)(fDescG(Main.Branche).Frm)
-        Dim bRefused As Boolean
+        ' Each step posts its OK click, so that the messages it raises are answered as they come.
+        Dim iStep As Integer, bRefused As Boolean
         TestSession.DialogHandler = Sub(d)
-                                        If TypeOf d Is FERROR01 Then
+                                        Dim t As FTERRA03 = TryCast(d, FTERRA03)
+                                        If t Is Nothing Then
                                             TestSession.Dialogs.Add(ErrMsg.MainMsg)
                                             ErrMsg.ErrReponse = DialogResult.Yes
                                             d.Close()
                                             Return
                                         End If
-                                        Dim t As FTERRA03 = DirectCast(d, FTERRA03)
-                                        t.sprTerrains.ActiveSheet.SetText(0, 2, "3")
-                                        t.sprTerrains.ActiveSheet.SetText(1, 2, "3")
-                                        Click(t.btnOK)
-                                        bRefused = t.Visible
-                                        ' The + button numbers the pools' terrains from the first free one.
-                                        Click(t.btnVider)
-                                        ClickCell(t.sprTerrains, 0, 4)
-                                        Click(t.btnOK)
-                                        If t.Visible Then t.Close()
+                                        iStep += 1
+                                        Select Case iStep
+                                            Case 1
+                                                t.sprTerrains.ActiveSheet.SetText(0, 2, "3")
+                                                t.sprTerrains.ActiveSheet.SetText(0, 3, "4")
+                                                t.sprTerrains.ActiveSheet.SetText(1, 2, "3")
+                                                t.sprTerrains.ActiveSheet.SetText(1, 3, "5")
+                                            Case 2
+                                                ' Still open: the terrain used twice was refused. The + button then
+                                                ' numbers the pools' terrains from the first free one.
+                                                bRefused = True
+                                                Click(t.btnVider)
+                                                ' The grid is wider than its frame: the user scrolls to the button.
+                                                t.sprTerrains.Width = 400
+                                                ClickCell(t.sprTerrains, 0, 4)
+                                            Case Else
+                                                t.Close()
+                                                Return
+                                        End Select
+                                        t.BeginInvoke(Sub() Click(t.btnOK))
                                     End Sub
         Click(f.btnAttrTerrains)
         Assert.True(bRefused)

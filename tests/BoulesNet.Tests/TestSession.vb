@@ -53,7 +53,14 @@ Friend Module TestSession
             ' Windows of the previous test are closed and every connection dropped.
             FermerTout(0)
             For Each oFrm As Form In Application.OpenForms.Cast(Of Form).ToList()
-                If oFrm IsNot fMain Then oFrm.Close()
+                If oFrm IsNot fMain Then
+                    ' A window left by a failed test may not close (its tree is gone): it is disposed.
+                    Try
+                        oFrm.Close()
+                    Catch
+                    End Try
+                    If Not oFrm.IsDisposed Then oFrm.Dispose()
+                End If
             Next
             InitDescGBase()
             For DGTree As Integer = 0 To 200
@@ -95,8 +102,10 @@ Friend Module TestSession
         ' FCONNX01.tryConnect after tryConnect_.
         InfoMG.DSN = "BoulesNet"
         InfoMG.DBQ = DatabasePath
-        ' The sequences' cache is loaded once a process, as at the program's only login.
-        If Not mbStarted Then db_NextIDInit()
+        ' The sequences' cache, which the program loads at its only login, starts again with the new file.
+        Dim oCache As Object = GetType(FMAIN001).Assembly.GetType("BoulesNet.mdlDBTools").GetField("tNextIDPos", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        oCache.Clear()
+        db_NextIDInit()
         User.LockID = New Dictionary(Of Integer, String) From {{0, db_NextID("LOCKED")}}
         db_Exec(0, $"insert into ACTLOG(ID,HDBC,ID_ACTR,CODE) values ({User.LockID.Item(0)},NULL,{User.ID},{db_Format(User.Code)})")
         If db_SelectCount(0, "DUAL") <> 1 Then
@@ -156,7 +165,13 @@ Friend Module TestSession
             Dim oFrm As Form = mSeen
             mSeen = Nothing
             ' The timer keeps ticking: a window that the handler opens in turn is handled too.
-            DialogHandler.Invoke(oFrm)
+            Try
+                DialogHandler.Invoke(oFrm)
+            Catch ex As Exception
+                ' A failing handler must not leave the window waiting: the test then fails on what it kept.
+                Dialogs.Add($"{oFrm.Name}: {ex.Message}")
+                oFrm.Close()
+            End Try
         Else
             mSeen = oForms.LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
         End If
