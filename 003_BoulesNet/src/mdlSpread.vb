@@ -6,7 +6,6 @@ Imports FarPoint.Win.Spread.CellType
 Imports FarPoint.Win.Spread.Model
 Imports MetaM
 Imports BoulesNet.mdlConstantes
-Imports BoulesNet.mdlConstantes.E_CellType
 Imports BoulesNet.mdlStruct
 
 ''' <summary>
@@ -479,18 +478,18 @@ Friend Module mdlSpread
                                     If Not (Context.Onglets.Item(Index).D Is Nothing) Then
                                         For i = 0 To JMax - 1
                                             Select Case Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule
-                                                Case CT_EDIT, CT_MEMO
+                                                Case E_CellType.CT_EDIT, E_CellType.CT_MEMO
                                                     .Columns.Item(i).CellType = New TextCellType With {
                                                         .MaxLength = CInt(Split(Context.Onglets.Item(Index).Tailles, ",")(i))
                                                     }
-                                                Case CT_DATE
+                                                Case E_CellType.CT_DATE
                                                     .Columns.Item(i).CellType = New DateTimeCellType With {
                                                         .DateTimeFormat = DateTimeFormat.ShortDate,
                                                         .MaximumDate = CDate(MAX_DATE),
                                                         .MinimumDate = CDate(MIN_DATE),
                                                         .DateSeparator = SEPARATEUR_DATE
                                                     }
-                                                Case CT_DATETIME
+                                                Case E_CellType.CT_DATETIME
                                                     .Columns.Item(i).CellType = New DateTimeCellType With {
                                                         .DateTimeFormat = DateTimeFormat.ShortDateWithTime,
                                                         .MaximumDate = CDate(MAX_DATE),
@@ -501,17 +500,17 @@ Friend Module mdlSpread
                                                 ' These ranges and formats are repeated per cell
                                                 ' below and again in K_Onglet_Modifier. Keep the
                                                 ' three lists in step.
-                                                Case CT_INT
+                                                Case E_CellType.CT_INT
                                                     .Columns.Item(i).CellType = New NumberCellType With {.MaximumValue = 32767D, .MinimumValue = -32767D, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                                Case CT_LONG
+                                                Case E_CellType.CT_LONG
                                                     .Columns.Item(i).CellType = New NumberCellType With {.MaximumValue = 2147483647, .MinimumValue = -2147483647, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                                Case CT_AMOUNT
+                                                Case E_CellType.CT_AMOUNT
                                                     .Columns.Item(i).CellType = New NumberCellType With {.MaximumValue = 9999999999.99, .MinimumValue = -9999999999.99, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 2}
-                                                Case CT_FLOAT
+                                                Case E_CellType.CT_FLOAT
                                                     .Columns.Item(i).CellType = New NumberCellType With {.MaximumValue = 9999999999.999998, .MinimumValue = -9999999999.999998, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 6}
                                                 ' Combos show as plain text here. Their item list is
                                                 ' built only in editing mode.
-                                                Case CT_COMBO
+                                                Case E_CellType.CT_COMBO
                                                     'don't care a ce moment
                                                     .Columns.Item(i).CellType = New TextCellType With {
                                                         .MaxLength = 255
@@ -539,7 +538,7 @@ Friend Module mdlSpread
                                         For i = 0 To JMax
                                             If i < JMax Then
                                                 Select Case Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule
-                                                    Case CT_BUTTON 'c'est un cas
+                                                    Case E_CellType.CT_BUTTON 'c'est un cas
                                                         'si je définis mon type cellule via D.DescChamps.Item(i).TypeCellule
                                                         'alors le tag et le text peuvent être stockés dans 2 cellules consécutives
                                                         'comme couramment utilisé avec MDTBS1,MDTBS2...
@@ -564,40 +563,40 @@ Friend Module mdlSpread
                                                         If y = 0 Then .SetColumnVisible(i, False)
                                                         'avec ma gestion des bind j'ai forcement une valeur de tag pointant sur une  ID
                                                         .SetTag(y, i, ArrayRes(i, y))
-                                                    Case CT_AMOUNT
+                                                    Case E_CellType.CT_AMOUNT
                                                         .Cells(y, i).CellType = New NumberCellType With {.MaximumValue = 9999999999.99, .MinimumValue = -9999999999.99, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 2}
-                                                    Case CT_FLOAT
+                                                    Case E_CellType.CT_FLOAT
                                                         .Cells(y, i).CellType = New NumberCellType With {.MaximumValue = 9999999999.999998, .MinimumValue = -9999999999.999998, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 6}
-                                                    Case CT_INT
+                                                    Case E_CellType.CT_INT
                                                         .Cells(y, i).CellType = New NumberCellType With {.MaximumValue = 32767D, .MinimumValue = -32767D, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                                    Case CT_LONG
+                                                    Case E_CellType.CT_LONG
                                                         .Cells(y, i).CellType = New NumberCellType With {.MaximumValue = 2147483647, .MinimumValue = -2147483647, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                                    Case CT_DATE
+                                                    Case E_CellType.CT_DATE
                                                         .Cells(y, i).CellType = New DateTimeCellType With {
                                                             .DateTimeFormat = DateTimeFormat.ShortDate,
                                                             .MaximumDate = CDate(MAX_DATE),
                                                             .MinimumDate = CDate(MIN_DATE),
                                                             .DateSeparator = SEPARATEUR_DATE
                                                         }
-                                                    Case CT_DATETIME
+                                                    Case E_CellType.CT_DATETIME
                                                         .Cells(y, i).CellType = New DateTimeCellType With {
                                                             .DateTimeFormat = DateTimeFormat.ShortDateWithTime,
                                                             .MaximumDate = CDate(MAX_DATE),
                                                             .MinimumDate = CDate(MIN_DATE),
                                                             .DateSeparator = SEPARATEUR_DATE
                                                         }
-                                                    Case CT_COMBO
+                                                    Case E_CellType.CT_COMBO
                                                         'don't care a ce moment
                                                         .Cells(y, i).CellType = New TextCellType With {
                                                             .MaxLength = 255
                                                         }
-                                                    Case CT_MEMO, CT_EDIT
+                                                    Case E_CellType.CT_MEMO, E_CellType.CT_EDIT
                                                         .Cells(y, i).CellType = New TextCellType With {
                                                             .MaxLength = CInt(Split(Context.Onglets.Item(Index).Tailles, ",")(i))
                                                         }
                                                     ' CT_CHECK cells keep the column type and only
                                                     ' receive the text.
-                                                    Case CT_CHECK 'don't care such a day
+                                                    Case E_CellType.CT_CHECK 'don't care such a day
                                                 End Select
                                                 .SetText(y, i, ArrayRes(i, y))
                                             Else
@@ -634,7 +633,7 @@ Friend Module mdlSpread
                                     ' With no rows on an editable tab, button pairs still get
                                     ' their width and hidden partner, so the layout matches a
                                     ' filled grid.
-                                    If Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule = CT_BUTTON Then
+                                    If Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule = E_CellType.CT_BUTTON Then
                                         CtlSprd.ActiveSheet.SetColumnWidth(i, CInt(Split(Context.Onglets.Item(Index).TaillesVisu, ",")(i)) * 8)
                                         i += 1
                                         CtlSprd.ActiveSheet.SetColumnVisible(i, False)
@@ -966,19 +965,19 @@ Friend Module mdlSpread
                         'Mise a jour de la matrice aVariant en vue de la sauvegarde
                         For i = 0 To (ncols - 1)
                             Select Case Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule
-                                Case CT_COMBO
+                                Case E_CellType.CT_COMBO
                                     'on ne peut pas transcoder une ID  avec l'information stockee en affectant
                                     'a un champ z. le nom d'une table, on cantonera les modifications et on ne fera
                                     'en gros que modifier ou imposer  la reference
                                     ' donc on ne fait rien
 
-                                Case CT_BUTTON 'dans ce cas la tag existe!
+                                Case E_CellType.CT_BUTTON 'dans ce cas la tag existe!
                                     'car son interet n'est pas uniquement RW
                                     For j = 0 To nrows
                                         Context.OngletSSaveSprdValueTag(j, i) = .GetTag(j, i)
                                     Next j
 
-                                Case CT_DATE, CT_DATETIME
+                                Case E_CellType.CT_DATE, E_CellType.CT_DATETIME
                                     'QUICK-HACK GESTION DATE
                                     'Cela veut dire que la colonne doit contenir de la donnee format US
                                     For j = 0 To nrows
@@ -1012,7 +1011,7 @@ Friend Module mdlSpread
                                 Select Case Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule
 
                                     'Definition For liaison to be used  <>keyPress.Clear 
-                                    Case CT_COMBO
+                                    Case E_CellType.CT_COMBO
 
                                         Dim CellTypeCombo As ComboBoxCellType = GetCellTypeCombo(20, EditorValue.ItemData)
                                         ' Like ignores case here, so a query in capitals also
@@ -1069,7 +1068,7 @@ Friend Module mdlSpread
                                             .CellType = CellTypeCombo
                                         End If
 
-                                    Case CT_BUTTON
+                                    Case E_CellType.CT_BUTTON
                                         ' The text column is static, and the next column becomes
                                         ' the "···" button. Together they keep the consultation
                                         ' width: a TaillesVisu entry of 12 gives (12-2)*8 = 80
@@ -1088,33 +1087,33 @@ Friend Module mdlSpread
                                             .Locked = False
                                         End With
 
-                                    Case CT_DATE
+                                    Case E_CellType.CT_DATE
                                         .CellType = New DateTimeCellType With {
                                             .DateTimeFormat = DateTimeFormat.ShortDate,
                                             .MaximumDate = CDate(MAX_DATE),
                                             .MinimumDate = CDate(MIN_DATE),
                                             .DateSeparator = SEPARATEUR_DATE
                                         }
-                                    Case CT_DATETIME
+                                    Case E_CellType.CT_DATETIME
                                         .CellType = New DateTimeCellType With {
                                             .DateTimeFormat = DateTimeFormat.ShortDateWithTime,
                                             .MaximumDate = CDate(MAX_DATE),
                                             .MinimumDate = CDate(MIN_DATE),
                                             .DateSeparator = SEPARATEUR_DATE
                                         }
-                                    Case CT_EDIT
+                                    Case E_CellType.CT_EDIT
                                         .CellType = New TextCellType With {.MaxLength = CInt(ListSpr(i))}
-                                    Case CT_AMOUNT
+                                    Case E_CellType.CT_AMOUNT
                                         .CellType = New NumberCellType With {.MaximumValue = 9999999999.99, .MinimumValue = -9999999999.99, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 2}
-                                    Case CT_FLOAT
+                                    Case E_CellType.CT_FLOAT
                                         .CellType = New NumberCellType With {.MaximumValue = 9999999999.999998, .MinimumValue = -9999999999.999998, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 6}
-                                    Case CT_INT
+                                    Case E_CellType.CT_INT
                                         .CellType = New NumberCellType With {.MaximumValue = 32767D, .MinimumValue = -32767D, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                    Case CT_LONG
+                                    Case E_CellType.CT_LONG
                                         .CellType = New NumberCellType With {.MaximumValue = 2147483647, .MinimumValue = -2147483647, .Separator = SEPARATEUR_MILLIERS, .DecimalPlaces = 0}
-                                    Case CT_CHECK
+                                    Case E_CellType.CT_CHECK
                                         .CellType = New CheckBoxCellType
-                                    Case CT_MEMO
+                                    Case E_CellType.CT_MEMO
                                         ' rien dans la litterature a ce jour
                                     Case Else
                                 End Select
@@ -1141,16 +1140,16 @@ Friend Module mdlSpread
                         '--------------------------------------------
                         For i = 0 To (ncols - 1)
                             Select Case Context.Onglets.Item(Index).D.DescChamps.Item(i).TypeCellule
-                                Case CT_COMBO
+                                Case E_CellType.CT_COMBO
 
-                                Case CT_BUTTON
+                                Case E_CellType.CT_BUTTON
 
                                     ' Tags are restored after the texts because SetText leaves
                                     ' them empty.
                                     For j = 0 To nrows
                                         .SetTag(j, i, Context.OngletSSaveSprdValueTag(j, i))
                                     Next j
-                                Case CT_DATE, CT_DATETIME
+                                Case E_CellType.CT_DATE, E_CellType.CT_DATETIME
 
                                     'QUICK-HACK GESTION DATE 
                                     'Cela veut dire que la colonne doit contenir de la donnee format US

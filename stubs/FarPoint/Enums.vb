@@ -199,12 +199,6 @@ Namespace FarPoint.Win.Spread
         Center
         Bottom
     End Enum
-    Public Enum HorizontalPosition
-        Nearest
-        Left
-        Center
-        Right
-    End Enum
 End Namespace
 
 Namespace FarPoint.Win.Spread.Model

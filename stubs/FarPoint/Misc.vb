@@ -1,5 +1,4 @@
-' Stand-in for FarPoint Spread (not served by any registry): borders, the formula bar, the combo editor
-' and the sheet serializer.
+' Stand-in for FarPoint Spread (not served by any registry): borders, the formula bar and the combo editor.
 Namespace FarPoint.Win
 
     Public Class ComplexBorderSide
@@ -60,10 +59,14 @@ End Namespace
 
 Namespace FarPoint.Win.Spread
 
-    ''' <summary>Formula bar: shows the active cell's formula or text.</summary>
+    ''' <summary>Formula bar: shows the formula, or else the text, of the cell the spread moves to.</summary>
     Public Class FormulaTextBox
         Inherits TextBox
         Public Sub Attach(spread As FpSpread)
+            AddHandler spread.LeaveCell, Sub(sender, e)
+                                             Dim cell = spread.ActiveSheet.Cells(e.NewRow, e.NewColumn)
+                                             Text = If(String.IsNullOrEmpty(cell.Formula), cell.Text, "=" & cell.Formula)
+                                         End Sub
         End Sub
     End Class
 

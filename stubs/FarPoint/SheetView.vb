@@ -16,7 +16,16 @@ Namespace FarPoint.Win.Spread
         Public ReadOnly Property RowHeader As Header
         Public ReadOnly Property SheetCorner As Header
         Public ReadOnly Property ColumnFooter As Header
-        Public Property DefaultStyle As New StyleInfo
+        Private _DefaultStyle As New StyleInfo
+        ''' <summary>Setting Nothing gives the sheet a new default style, as FarPoint does.</summary>
+        Public Property DefaultStyle As StyleInfo
+            Get
+                Return _DefaultStyle
+            End Get
+            Set(ByVal value As StyleInfo)
+                _DefaultStyle = If(value, New StyleInfo)
+            End Set
+        End Property
         Public Property SheetName As String = "Sheet1"
         Public Property ReferenceStyle As ReferenceStyle
         Public Property OperationMode As OperationMode

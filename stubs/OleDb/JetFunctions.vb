@@ -184,7 +184,7 @@ Namespace Global.System.Data.OleDb
 
     End Class
 
-#Region "Operators (JetSql rewrites + - / \ mod & into these calls)"
+#Region "Operators (JetSql rewrites ^ + - / \ mod & into these calls)"
 
     ''' <summary>+ : date plus days gives a date, two texts are joined, otherwise a sum.</summary>
     <SqliteFunction(Name:="JETADD", Arguments:=2, FuncType:=FunctionType.Scalar)>
@@ -212,6 +212,16 @@ Namespace Global.System.Data.OleDb
             If IsDate(args(0)) AndAlso Not IsDate(args(1)) Then Return FromDate(Date.FromOADate(CDbl(a) - CDbl(b)))
             If TypeOf a Is Long AndAlso TypeOf b Is Long Then Return CLng(a) - CLng(b)
             Return CDbl(a) - CDbl(b)
+        End Function
+    End Class
+
+    ''' <summary>^ : a power, always floating.</summary>
+    <SqliteFunction(Name:="JETPOWER", Arguments:=2, FuncType:=FunctionType.Scalar)>
+    Friend NotInheritable Class JetPower
+        Inherits JetValue
+        Protected Overrides Function Calculate(ByVal args() As Object) As Object
+            If AnyNull(args) Then Return DBNull.Value
+            Return Math.Pow(CDbl(ToNumber(args(0))), CDbl(ToNumber(args(1))))
         End Function
     End Class
 
@@ -477,13 +487,16 @@ Namespace Global.System.Data.OleDb
         End Function
     End Class
 
-    ''' <summary>Rnd([n]): a random number from 0 up to 1, drawn anew on each row.</summary>
+    ''' <summary>Rnd(n): a random number from 0 up to 1, drawn anew on each row (JetSql draws Rnd() once a statement).</summary>
     <SqliteFunction(Name:="RND", Arguments:=-1, FuncType:=FunctionType.Scalar)>
     Friend NotInheritable Class JetRnd
         Inherits JetValue
         Private Shared ReadOnly oRandom As New Random
-        Protected Overrides Function Calculate(ByVal args() As Object) As Object
+        Friend Shared Function Draw() As Double
             Return oRandom.NextDouble
+        End Function
+        Protected Overrides Function Calculate(ByVal args() As Object) As Object
+            Return Draw()
         End Function
     End Class
 

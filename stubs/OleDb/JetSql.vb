@@ -1,8 +1,8 @@
 ' Stand-in for the Jet SQL parser behind System.Data.OleDb (the Access ACE engine can't be had here): only
 ' the Jet syntax that SQLite reads otherwise is rewritten before the statement goes to SQLite: "text" and
-' #m/d/yyyy# literals, True/False, a bare now, distinctrow, left(), top n, update of several tables, an alias
+' #m/d/yyyy# literals, True/False, a bare now, Rnd(), distinctrow, left(), top n, update of several tables, an alias
 ' without "as" after update or delete from, an alias of the select list used further on in it, and the
-' operators + - / \ mod & (Jet's meaning on dates, texts and Nulls: see JetFunctions.vb).
+' operators ^ + - / \ mod & (Jet's meaning on dates, texts and Nulls: see JetFunctions.vb).
 Imports System.Globalization
 
 Namespace Global.System.Data.OleDb
@@ -37,9 +37,9 @@ Namespace Global.System.Data.OleDb
 
         ' Binary operators by binding, tightest first, and the SQLite function each becomes.
         Private Shared ReadOnly LEVELS As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase) From {
-            {"*", 5}, {"/", 5}, {"\", 4}, {"mod", 3}, {"+", 2}, {"-", 2}, {"&", 1}}
+            {"^", 6}, {"*", 5}, {"/", 5}, {"\", 4}, {"mod", 3}, {"+", 2}, {"-", 2}, {"&", 1}}
         Private Shared ReadOnly CALLS As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase) From {
-            {"/", "JETDIV"}, {"\", "JETINTDIV"}, {"mod", "JETMOD"}, {"+", "JETADD"}, {"-", "JETSUB"}, {"&", "JETCONCAT"}}
+            {"^", "JETPOWER"}, {"/", "JETDIV"}, {"\", "JETINTDIV"}, {"mod", "JETMOD"}, {"+", "JETADD"}, {"-", "JETSUB"}, {"&", "JETCONCAT"}}
 
         Friend Shared Function IsQuery(ByVal sSql As String) As Boolean
             Dim s As String = sSql.TrimStart(" "c, "("c, vbCr(0), vbLf(0), vbTab(0))
@@ -57,6 +57,12 @@ Namespace Global.System.Data.OleDb
                         Case "left"
                             ' left is a keyword to SQLite (left join): the function goes by another name.
                             If i + 1 < t.Count AndAlso t(i + 1).Kind = TokenKind.Open Then t(i).Value = "JETLEFT"
+                        Case "rnd"
+                            ' Jet draws Rnd() without an argument once for the whole statement.
+                            If i + 2 < t.Count AndAlso t(i + 1).Kind = TokenKind.Open AndAlso t(i + 2).Kind = TokenKind.Close Then
+                                t.RemoveRange(i + 1, 2)
+                                t(i) = New Token(TokenKind.Number, JetRnd.Draw.ToString("R", CultureInfo.InvariantCulture))
+                            End If
                         Case "now"
                             If i + 1 >= t.Count OrElse t(i + 1).Kind <> TokenKind.Open Then
                                 t.InsertRange(i + 1, {New Token(TokenKind.Open, "("), New Token(TokenKind.Close, ")")})
@@ -67,7 +73,7 @@ Namespace Global.System.Data.OleDb
             RewriteTop(t)
             RewriteAliases(t)
             RewriteUpdate(t)
-            For iLevel As Integer = 5 To 1 Step -1
+            For iLevel As Integer = 6 To 1 Step -1
                 RewriteOperators(t, iLevel)
             Next
             Return String.Join(" ", t.Select(Function(x) x.Value))
@@ -334,7 +340,8 @@ Namespace Global.System.Data.OleDb
                 ElseIf Not IsValue(t(j)) Then
                     Return -1
                 End If
-                While j > 0 AndAlso IsSign(t, j - 1)
+                ' -a^b is -(a^b): ^ takes no sign on its left.
+                While j > 0 AndAlso IsSign(t, j - 1) AndAlso iLevel < 6
                     j -= 1
                 End While
                 If j > 1 AndAlso IsBinary(t, j - 1) AndAlso LEVELS(t(j - 1).Value) >= iLevel Then

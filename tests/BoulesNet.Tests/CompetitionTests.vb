@@ -66,7 +66,7 @@ Public Class CompetitionTests
     End Function
 
     ''' <summary>
-    ''' Answers the modal windows: the search window (FSERVIC1) searches and takes its first row, or creates when
+    ''' Answers the modal windows: the search window (FSERVIC1) searches and takes the row asked for, or creates when
     ''' it finds none; the draw (FBOULE05) runs to its end; messages are kept and answered Yes (No for msNo).
     ''' </summary>
     Private Shared Sub Answer(oFrm As Form)
@@ -97,7 +97,6 @@ Public Class CompetitionTests
 
     Private Shared Sub Start()
         TestSession.Start()
-        db_Exec(0, "create index IX_NOMENC_TYPO on NOMENC(TYPO)") : db_Commit(0) ' TEMP
         msNo = ""
         TestSession.DialogHandler = AddressOf Answer
     End Sub
@@ -112,7 +111,6 @@ Public Class CompetitionTests
         Assert.Equal(E_Mode.MODE_CREATION, fDescG(b).Mode)
         f.txtLibl.Text = "Concours test"
         f.cboType.SelectedIndex = Champ(f, "cboType").IDCombo.IndexOf(Nomenc("TYPECONCOU", "POULES"))
-        f.cboTiraAuto.SelectedIndex = Champ(f, "cboTiraAuto").IDCombo.IndexOf("0")
         ClickPied(f, "btnGestionEnregistrer")
         Assert.Equal(E_Mode.MODE_CREATION, fDescG(b).Mode)
         Assert.Equal("0", db_Select(b, "select count(1) from CONCOU"))
@@ -235,12 +233,6 @@ Public Class CompetitionTests
     <Fact>
     Public Sub FBOULE06_ShowsAndSavesTheReport()
         Start()
-        For i As Integer = 1 To 6 ' TEMP
-            For Each c As String In {"ID_CONTBOULJOU{0}", "CONTBOULMAR{0}", "CONTBOULNUM{0}", "CONTBOULPOI{0}", "CONTBOULPOI{0}PESE", "CONTBOULTMP{0}"}
-                db_Exec(0, "alter table CONRAP add column " & String.Format(c, i) & " VARCHAR(255)")
-            Next
-        Next
-        db_Commit(0)
         Dim f1 As FBOULE01 = ValidatedPools(6)
         Dim b As Integer = Main.Branche
         Click(f1.btnRapp)

@@ -78,4 +78,15 @@ Public Class DBToolsTests
         Assert.Contains("SQLErr,1:insert into TDBTOOLS(NOCOLUMN)", File.ReadAllText(InfoMG.LogFile))
     End Sub
 
+    <Fact>
+    Public Sub LanguageMenu_ReadsTheButtonCaptionsInOneStatement()
+        ' TradBtnMG joins 22 captions with & in one select over 22 tables.
+        Try
+            cMenuHeader.MnuMG_MnuFindSubMenu(0, "kLangDEUT").PerformClick()
+            Assert.Equal(db_Select(0, "select LIBLDEUT from TRALBL where LIBLFRAN='Fermer'"), InfoMG.TradBtnMG.BTN_CAP_FERMER)
+        Finally
+            cMenuHeader.MnuMG_MnuFindSubMenu(0, "kLangFRAN").PerformClick()
+        End Try
+    End Sub
+
 End Class
