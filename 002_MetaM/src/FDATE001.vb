@@ -33,12 +33,12 @@ Public Class FDATE001
     End Sub
 
     Private Sub cal_DateSelected(ByVal sender As Object, ByVal e As DateRangeEventArgs) Handles cal.DateSelected
-        Hide()
+        DialogResult = DialogResult.OK
         RaiseEvent DateSelected(e.Start.ToShortDateString)
     End Sub
 
     Private Sub FDATE001_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then Hide()
+        If e.KeyCode = Keys.Escape Then DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

@@ -212,14 +212,14 @@ Module mdlRegistry
     ''' <summary>
     ''' The two profile functions of kernel32 done in managed code (no Windows DLL under Mono): "[Section]"
     ''' and "Key=Value" lines, names compared without case, the file in the machines' ANSI code page
-    ''' (1252) and made when missing. A Nothing value deletes the key, a Nothing key the section.
+    ''' (Encoding.Default, as FBOULE09 reads it back) and made when missing. A Nothing value deletes the key, a Nothing key the section.
     ''' </summary>
     Private Function WritePrivateProfileString(ByVal lpApplicationName As String,
                                                ByVal lpKeyName As String,
                                                ByVal lpString As String,
                                                ByVal lpFileName As String) As Int32
         Dim lines As New List(Of String)
-        If IO.File.Exists(lpFileName) Then lines.AddRange(IO.File.ReadAllLines(lpFileName, Encoding.GetEncoding(1252)))
+        If IO.File.Exists(lpFileName) Then lines.AddRange(IO.File.ReadAllLines(lpFileName, Encoding.Default))
         Dim iSec As Integer = IniSection(lines, lpApplicationName)
         Dim iEnd As Integer = IniSectionEnd(lines, iSec)
         If lpKeyName Is Nothing Then
@@ -243,7 +243,7 @@ Module mdlRegistry
                 lines.Insert(iEnd, $"{lpKeyName}={lpString}")
             End If
         End If
-        IO.File.WriteAllLines(lpFileName, lines, Encoding.GetEncoding(1252))
+        IO.File.WriteAllLines(lpFileName, lines, Encoding.Default)
         Return 1
     End Function
 
@@ -255,7 +255,7 @@ Module mdlRegistry
                                              ByVal lpFileName As String) As Int32
         Dim sValue As String = lpDefault
         If IO.File.Exists(lpFileName) Then
-            Dim lines As New List(Of String)(IO.File.ReadAllLines(lpFileName, Encoding.GetEncoding(1252)))
+            Dim lines As New List(Of String)(IO.File.ReadAllLines(lpFileName, Encoding.Default))
             Dim iSec As Integer = IniSection(lines, lpAppName)
             Dim iKey As Integer = If(iSec < 0, -1, IniKey(lines, iSec, IniSectionEnd(lines, iSec), lpKeyName))
             If iKey >= 0 Then

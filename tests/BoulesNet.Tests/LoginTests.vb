@@ -40,4 +40,20 @@ Public Class LoginTests
         Assert.Equal(CRC(cd2PW("ADMIN", New TextBox With {.Text = "petanque"})), User.CRC)
     End Sub
 
+    <Fact>
+    Public Sub SequencesNeverHandOutTheSameID()
+        ' One prefix a session, and the code copies IDs across tables (TIRSOR.ID = EQUIPE.ID...):
+        ' each sequence of the seed counts in its own range, past its cache too.
+        TestSession.Start()
+        Dim sSequ(,) As String = Nothing
+        Dim iNb As Integer = db_Select(0, "select SEQU from SEQUEN", sSequ)
+        Dim sIDs As New List(Of String)
+        For i As Integer = 0 To iNb - 1
+            For j As Integer = 1 To 25
+                sIDs.Add(sSequ(0, i) & "=" & db_NextID(sSequ(0, i)))
+            Next
+        Next
+        Assert.Empty(sIDs.GroupBy(Function(s) s.Substring(s.IndexOf("="c))).Where(Function(g) g.Count > 1).Select(Function(g) String.Join(",", g)))
+    End Sub
+
 End Class

@@ -34,6 +34,7 @@ Public Class cMetaMTests
         ctl.PerformClick()
         Assert.Equal("14.12.2026", ctl.Text)
         Assert.Equal(1, nChange)
+        Assert.True(frm.Enabled)
         frm.Dispose()
     End Sub
 
