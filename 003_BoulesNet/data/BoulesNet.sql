@@ -426,7 +426,7 @@ CREATE TABLE JOUNLI (
   DATEVALIFIN DATETIME,
   ID_CLUB VARCHAR(22) COLLATE NOCASE,
   ID_CONCOURS VARCHAR(22) COLLATE NOCASE,
-  ID_EQUI VARCHAR(22) COLLATE NOCASE REFERENCES EQUIPE(ID),
+  ID_EQUI VARCHAR(22) COLLATE NOCASE,
   ID_JOUE VARCHAR(22) COLLATE NOCASE,
   LICE VARCHAR(255) COLLATE NOCASE,
   NOM VARCHAR(50) COLLATE NOCASE,
@@ -1342,8 +1342,8 @@ INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005247',8105,'La fenêtre %1 ne peut pas être ouverte.','Das Fenster %1 kann nicht geöffnet werden.','MSG','BOULES');
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005248',8107,'Veuillez saisir un critère de recherche.','Bitte geben Sie ein Suchkriterium ein.','MSG','BOULES');
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005249',8108,'Aucune fiche ne correspond à la recherche.','Kein Datensatz entspricht der Suche.','MSG','BOULES');
-INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005250',8110,'Le mot de passe a été changé.','Das Passwort wurde geändert.','MSG','BOULES');
-INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005251',8111,'Les deux mots de passe ne sont pas identiques.','Die beiden Passwörter sind nicht gleich.','MSG','BOULES');
+INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005250',8110,'Les mots de passe diffèrent l''un de l''autre. Veuillez les resaisir.','Die Passwörter sind verschieden. Bitte geben Sie sie erneut ein.','MSG','BOULES');
+INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005251',8111,'Le mot de passe est obligatoire. Veuillez en saisir un.','Das Passwort ist obligatorisch. Bitte geben Sie eines ein.','MSG','BOULES');
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005252',8116,'Le fichier %1 est introuvable.','Die Datei %1 wurde nicht gefunden.','MSG','BOULES');
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005253',8123,'La date de fin est antérieure à la date de début.','Das Enddatum liegt vor dem Anfangsdatum.','MSG','BOULES');
 INSERT INTO MESERR(ID,MESS,LIBL,LIBLDEUT,TYPE,PROD_MG) VALUES ('K001A0000SEED000005254',8131,'Cette fiche est en cours de modification par %1 (table %2, depuis %3).','Dieser Datensatz wird von %1 bearbeitet (Tabelle %2, seit %3).','MSG','BOULES');

@@ -1444,15 +1444,15 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
 
             sStad = FBOULE15_TestToursComplets(DGTree, iNbEqui)
             ' "0" & sStad is compared as a number, so an empty result counts as 0, meaning every
-            ' round is complete. ii then takes the next round number (1 when no Swiss match
-            ' exists). That is never 0, so no match is created in this call.
+            ' round is complete. The matches of the next round (1 when no Swiss match exists) are
+            ' then created from its draw.
             If 0 & sStad = 0 Then
                 ' On vient de terminer le dernier tour
                 ' On regarde s'il y a deux équipes qui doivent être qualifiés
                 sSQL = String.Format("select max(STAD)+1 from MATCHS where TYPE='S' and ID_CONCOURS={0}", gtConcours(DGTree).sID)
                 sStad = db_Select(DGTree, sSQL)
                 If sStad.Length = 0 Then sStad = "1"
-                ii = 0 & sStad
+                ii = 0
             Else
                 sSQL = String.Format("EQUIPE E,MATCHS M where (M.ID_EQU1=E.ID or M.ID_EQU2=E.ID)
                      and M.TYPE='S' and M.ID_CONCOURS=E.ID_CONCOURS and E.ID_CONCOURS={0}
