@@ -7,10 +7,14 @@ need=()
 command -v mono >/dev/null || need+=(mono-complete)
 command -v xvfb-run >/dev/null || need+=(xvfb xauth)
 command -v sqlite3 >/dev/null || need+=(sqlite3)
+command -v localedef >/dev/null || need+=(locales)
 [ -e /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ] || need+=(mono-complete)
 if [ ${#need[@]} -gt 0 ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq "${need[@]}" >/dev/null || exit 1
 fi
+# The program runs in the de-CH culture; the C library needs the locale too, or Mono's Encoding.Default
+# (the ANSI code page of the INI files) falls back to US-ASCII.
+locale -a 2>/dev/null | grep -qi '^de_CH.utf8$' || localedef -i de_CH -f UTF-8 de_CH.UTF-8 || exit 1
 export MONO_IOMAP=all LANG=${TEST_LANG:-de_CH.UTF-8}
 dotnet build BoulesNet.sln -nologo -v q 2>&1 | grep -E "error|Build succeeded|Warn.*\(s\)|Error\(s\)" | sort -u
 [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }

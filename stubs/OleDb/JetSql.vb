@@ -196,7 +196,8 @@ Namespace Global.System.Data.OleDb
         End Function
 
         ''' <summary>select [distinct] top n ... becomes select [distinct] ... limit n; a member of a
-        ''' union is wrapped, select * from (select ... limit n), so that n applies to it alone.</summary>
+        ''' union is wrapped, select * from (select ... limit n), so that n applies to it alone; the
+        ''' order by after the last member stays outside: it sorts the whole union.</summary>
         Private Shared Sub RewriteTop(ByVal t As List(Of Token))
             For i As Integer = 0 To t.Count - 3
                 If Not IsWord(t(i), "select") Then Continue For
@@ -213,6 +214,7 @@ Namespace Global.System.Data.OleDb
                         iDepth -= 1
                     End If
                     If iDepth = 0 AndAlso IsWord(t(iEnd), "union") Then bUnion = True : Exit While
+                    If iDepth = 0 AndAlso bUnion AndAlso IsWord(t(iEnd), "order") Then Exit While
                     iEnd += 1
                 End While
                 t.InsertRange(iEnd, {New Token(TokenKind.Name, "limit"), New Token(TokenKind.Number, sCount)})

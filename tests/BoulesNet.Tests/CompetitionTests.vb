@@ -250,22 +250,6 @@ Public Class CompetitionTests
     End Sub
 
     <Fact>
-    Public Sub Explore()
-        Start()
-        Dim f As FBOULE01 = OpenConcours("SYSTSUIS", 8)
-        Dim b As Integer = Main.Branche
-        db_Exec(b, "update EQUIPE set TIRAPOUL=cint(mid(CHEFEQUI,8))") : db_Commit(b)
-        Click(f.btnValider)
-        FBOULE15_btnCreerMatch(b, False)
-        Console.WriteLine(db_Select(b, "select group_concat(TYPE||STAD) from MATCHS") & " / " & db_Select(b, "select group_concat(TYPE||STAD||':'||NUME) from TIRSOR"))
-        db_Exec(b, "update MATCHS set SCOR1=13,SCOR2=7") : db_Commit(b)
-        FBOULE15_ProcTour(b)
-        FBOULE15_btnCreerMatch(b, False)
-        Console.WriteLine(db_Select(b, "select group_concat(TYPE||STAD) from MATCHS") & " / " & db_Select(b, "select group_concat(TYPE||STAD||':'||NUME) from TIRSOR"))
-        Console.WriteLine(String.Join(" | ", TestSession.Dialogs.Skip(3)))
-    End Sub
-
-    <Fact>
     Public Sub Draw_SeedsMeetInTennisOrderAndARedrawReplacesTheNumber()
         Dim iNume(7) As Integer
         iNume(0) = 1

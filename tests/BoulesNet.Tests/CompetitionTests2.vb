@@ -368,6 +368,27 @@ Public Class CompetitionTests2
     End Sub
 
     <Fact>
+    Public Sub FBOULE17_RepechageRanksTheQualifiedThenTheSumOfBothRounds()
+        TestSession.Start()
+        Dim sConc As String = NewConcours(NewClub(), "TIR", "TETEATETE", 3)
+        Dim sPoul As String = db_NextID("POULES")
+        db_Exec(0, $"update CONCOU set VALI='O',BASE=8,NBREPOUL4=1,NBREPOUL3=2 where ID={sConc}")
+        db_Exec(0, $"insert into POULES(ID,ID_CONCOURS,NUME,TERM) values ({sPoul},{sConc},1,'N')")
+        db_Exec(0, $"insert into POUEQU(ID,ID_POUL,ID_EQUI,ID_CONCOURS) select ID,{sPoul},ID,ID_CONCOURS from EQUIPE where ID_CONCOURS={sConc}")
+        ' EQUIPE 3 qualifies in the first round; EQUIPE 1 and 2 shoot the repechage, EQUIPE 1 for the better sum.
+        For Each r In {(1, 1, 10), (2, 1, 20), (3, 1, 30), (1, 2, 25), (2, 2, 5)}
+            Dim sMatc As String = db_NextID("MATCHS"), sEqui As String = db_FormatID(db_Select(0, $"select ID from EQUIPE where CHEFEQUI='EQUIPE {r.Item1}' and ID_CONCOURS={sConc}"))
+            db_Exec(0, $"insert into MATCHS(ID,ID_CONCOURS,ID_EQU1,TYPE,STAD,SCOR1) values ({sMatc},{sConc},{sEqui},'T',{r.Item2},{r.Item3})")
+            db_Exec(0, $"insert into MATTIR(ID,ID_CONCOURS,ID_MATC,ID_EQUI,TOTA,NB5,NB3,NB5_BUTS,TIRASORT) values ({sMatc},{sConc},{sMatc},{sEqui},{r.Item3},0,0,0,{r.Item1})")
+        Next
+        Dim f As FBOULE17 = Assert.IsType(Of FBOULE17)(Open("FBOULE17", sConc, sPoul, "select ID from POULES"))
+        f.tabOnglet.SelectedIndex = 2
+        With f.sprdOnglet2.ActiveSheet
+            Assert.Equal({"EQUIPE 3", "EQUIPE 1", "EQUIPE 2"}, Enumerable.Range(0, .RowCount).Select(Function(i) .GetText(i, 1)))
+        End With
+    End Sub
+
+    <Fact>
     Public Sub FBOULE12_GeneratesACompetitionWithRandomTeams()
         TestSession.Start()
         Dim sClub As String = NewClub()
