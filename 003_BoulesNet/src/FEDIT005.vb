@@ -209,7 +209,7 @@ Partial Friend Class FEDIT005
         NOM_MODULE = "FEDIT005"                 'Nom de la fenêtre
         ONGLET_DEFAUT = 0                       'N° d'onglet par défaut
         TABLE_ONGLET = "MINGEN,MINGEN"          'Tables accessibles par les onglets
-        TYPE_ONGLET = "PP"                      'Types des onglets (Paramètrage, Période)
+        TYPE_ONGLET = "P"                       'Type de l'onglet des paramètres (le designer n'a que tabPage0)
         CHAMP_DEFAUT = ""                       'Champ par défaut
         mbParam = False
         mbXDA = False

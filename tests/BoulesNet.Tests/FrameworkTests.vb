@@ -130,6 +130,24 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
+    Public Sub CloseAllWaitsForAScreenInModification()
+        TestSession.Start()
+        Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
+        Dim b As Integer = Main.Branche
+        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Association" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "97"
+        Click(f.btnGestionEnregistrer)
+        Click(f.btnGestionModifier)
+        Main.Action(E_Action.MAIN_FERMERTOUT)
+        ' Closing all is refused while a record is edited.
+        Assert.Equal(E_Mode.MODE_MODIFICATION, fDescG(b).Mode)
+        ' The next start cancels the edit and closes the screen with its tree: a screen opens after it.
+        TestSession.Start()
+        Assert.True(f.IsDisposed)
+        OpenBranch("FGENES06")
+        Assert.Empty(TestSession.Dialogs)
+    End Sub
+
+    <Fact>
     Public Sub CloseAllButThisBranchKeepsTheActiveOne()
         TestSession.Start()
         Dim b1 As Integer = OpenBranch("FGENES06")
@@ -150,16 +168,27 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
-    Public Sub EditionsKeyOpensTheEditionsWindow()
+    Public Sub EditionsKeyDispatchesAnEditionOnItsTemplate()
         TestSession.Start()
-        Dim sSearch As String = Nothing
+        ' An edition of the login's profile: its query's first value fills the joker %12% of its template.
+        Dim sCour As String = db_NextID()
+        db_Exec(0, $"insert into COURRI(ID,LIBL,FICH,FORMJOKE,REQU2,CONTEXTU,TYPE,PROD_MG) values ({sCour},'Acteur','TESTEDIT','11',{db_Format("select 1,NOM from ACTEUR where ID=" & User.ID)},'N','E','BOULES')")
+        db_Exec(0, $"insert into PROCOU(ID,ID_COUR,ID_PROF) select {db_NextID()},{sCour},ID_PROF from ACTPRO where ID_ACTR={User.ID}")
+        db_Commit(0)
+        InfoMG.CheminEditions = Path.GetTempPath().TrimEnd("/"c)
+        Dim oTemplate As New FarPoint.Win.Spread.SheetView With {.RowCount = 1, .ColumnCount = 1}
+        oTemplate.SetText(0, 0, "%12%")
+        oTemplate.Save(Path.Combine(InfoMG.CheminEditions, "TESTEDIT.SP7"), False)
+        Dim fEdit As FEDIT005 = Nothing
+        Dim oDefault As Action(Of Form) = TestSession.DialogHandler
         TestSession.DialogHandler = Sub(f)
-                                        If TypeOf f Is FSERVIC1 AndAlso fDescG(Main.Branche).CodeOuti = "FEDIT005" Then sSearch = f.Text
-                                        f.Close()
+                                        ' The editions window's search lists the edition; the first row is chosen.
+                                        If TypeOf f Is FSERVIC1 Then fEdit = DirectCast(fDescG(Main.Branche).Frm, FEDIT005)
+                                        oDefault(f)
                                     End Sub
         ClickMenu("kEditionB")
-        ' The editions window opens on its list of editions.
-        Assert.StartsWith(Trad("Rechercher une édition non contextuelle"), sSearch)
+        Assert.Empty(TestSession.Dialogs.Where(Function(s) Not s.StartsWith(Trad("Rechercher une édition non contextuelle"))))
+        Assert.Equal(User.Nom, fEdit.sprdOnglet1.ActiveSheet.GetText(0, 0))
     End Sub
 
     <Fact>
@@ -188,20 +217,32 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
-    Public Sub CopyScriptOpensAboveTheScreen()
+    Public Sub CopyScriptWritesTheRecordOfTheScreen()
         TestSession.Start()
-        Dim b As Integer = OpenBranch("FGENES06")
-        Dim sSearch As String = Nothing
-        TestSession.DialogHandler = Sub(f)
-                                        If TypeOf f Is FSERVIC1 AndAlso fDescG(b).CodeOuti = "FGENES03" AndAlso fDescGNiveau(b) = 2 Then sSearch = f.Text
-                                        f.Close()
+        Dim sCant As String = db_NextID(), sCour As String = db_NextID()
+        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS,DATEENTR) values ({sCant},1,'GE','GE','Genève','O',DateSerial(2000,1,1))")
+        ' A copy script of the associations' screen, for the login's profile: the association itself (one table under the start).
+        db_Exec(0, $"insert into COURRI(ID,LIBL,TYPE,PROD_MG) values ({sCour},'Copie','C','BOULES')")
+        db_Exec(0, $"insert into COUOUT(ID,ID_COUR,ID_OUTI) select {db_NextID()},{sCour},ID from OUTILS where CODEOUTI='FASSCA01'")
+        db_Exec(0, $"insert into PROCOU(ID,ID_COUR,ID_PROF) select {db_NextID()},{sCour},ID_PROF from ACTPRO where ID_ACTR={User.ID}")
+        db_Exec(0, $"insert into COUREC(ID,ID_COUR,TABL,TYPETABL,TYPESQL,IDEN,IDENTABLPREC,LIBL,INFOVISI,REQU,COLO,TRI,DATEDEBU,DATEFIN) values ({db_NextID()},{sCour},' ASSCAN','V','I','ID','','Associations','O','ID=%ID%','ID,CODE,NOM',1,DateSerial(2000,1,1),DateSerial(2299,12,31))")
+        db_Commit(0)
+        Dim b As Integer = OpenBranch("FASSCA01")
+        InfoMG.LastDirUsed = Path.Combine(Path.GetTempPath(), "BoulesNet.Tests.copy")
+        If Directory.Exists(InfoMG.LastDirUsed) Then Directory.Delete(InfoMG.LastDirUsed, True)
+        Directory.CreateDirectory(InfoMG.LastDirUsed)
+        ' The copy window opens above the screen on its script; the script's file is saved as proposed.
+        Dim oDefault As Action(Of Form) = TestSession.DialogHandler
+        TestSession.DialogHandler = Sub(d)
+                                        If TypeOf d Is FSERVIC1 OrElse d.AcceptButton Is Nothing Then oDefault(d) Else DirectCast(d.AcceptButton, Button).PerformClick()
                                     End Sub
         W_IntercepteTouche(b, New KeyEventArgs(Keys.F5 Or Keys.Control))
-        ' The copy window opens above the screen on its list of the screen's copy scripts.
-        Assert.StartsWith(Trad("Rechercher un script de recopie de données de la fenêtre :"), sSearch)
-        ' Given up, it leaves the screen as it was.
-        Assert.Equal(1, fDescGNiveau(b))
-        Assert.IsType(Of FGENES04)(fDescG(b).Frm)
+        Dim f = Assert.IsType(Of FGENES03)(fDescG(b).Frm)
+        Assert.Equal(2, fDescGNiveau(b))
+        Click(f.btnStart)
+        WaitFor(Function() f.btnStart.Enabled)
+        Dim sScript As String = File.ReadAllText(Directory.GetFiles(InfoMG.LastDirUsed, "*.sql").Single())
+        Assert.Contains($"insert into ASSCAN(%A1%) values ({sCant},'GE','Genève');", sScript)
     End Sub
 
     <Fact>
@@ -253,6 +294,31 @@ Public Class FrameworkTests
         Assert.Equal(E_Mode.MODE_CONSULTATION, fDescG(Main.Branche).Mode)
         Assert.Equal(sID, fDescG(Main.Branche).ID)
         Assert.Equal("Association cherchée", f.txtLibelle.Text)
+    End Sub
+
+    <Fact>
+    Public Sub QuickBoxOfATabRowSavesItsFields()
+        TestSession.Start()
+        ' A club with one licensed player, shown in the club's tab of players by category.
+        Dim sCant As String = db_NextID(), sClub As String = db_NextID(), sJoue As String = db_NextID(), sJouclu As String = db_NextID()
+        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS,DATEENTR) values ({sCant},1,'GE','GE','Genève','O',DateSerial(2000,1,1))")
+        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},12,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        db_Exec(0, $"insert into JOUEUR(ID,NOM,PREN,SEXE,ANNENAIS) values ({sJoue},'MARTIN','Paul','M',1980)")
+        db_Exec(0, $"insert into JOUCLU(ID,ID_JOUE,ID_CLUB,NUME,LICE,CATE,SUIS,CONG,DATEENTR) values ({sJouclu},{sJoue},{sClub},4,'01.012.0004','S','O','N',DateSerial(2000,1,1))")
+        db_Commit(0)
+        Dim f = Assert.IsType(Of FCLUBS01)(TestSession.OpenScreen("FCLUBS01"))
+        f.tabOnglet.SelectedIndex = 2
+        Assert.Equal(1, f.sprdOnglet2.ActiveSheet.RowCount)
+        ' The quick box (FSERVIC2) shows the row's dates; Modifier opens them, Enregistrer saves.
+        TestSession.DialogHandler = Sub(d)
+                                        Dim q = DirectCast(d, FSERVIC2)
+                                        Assert.Equal("01.01.2000", q.sprdChamps.ActiveSheet.GetText(0, 0))
+                                        Click(q.btnModifier)
+                                        q.sprdChamps.ActiveSheet.SetText(1, 0, "31.12.2026")
+                                        Click(q.btnModifier)
+                                    End Sub
+        Click(f.btnOngletPreciser2)
+        Assert.Equal(New Date(2026, 12, 31), CDate(db_Select(0, "select DATESORT from JOUCLU where ID=" & sJouclu)))
     End Sub
 
     <Fact>

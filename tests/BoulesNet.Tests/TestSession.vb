@@ -50,7 +50,14 @@ Friend Module TestSession
 
         Dim fMain As FMAIN001 = Main
         If mbStarted Then
-            ' Windows of the previous test are closed and every connection dropped.
+            ' Windows of the previous test are closed and every connection dropped. Closing all is
+            ' refused while a record is edited: a screen left in creation or modification is first
+            ' cancelled, as the user does, so that its tree goes with its menus and windows entries.
+            For Each oScreen As FBASE001 In Application.OpenForms.OfType(Of FBASE001).ToList()
+                If fDescGOpenTree(oScreen.Branche) AndAlso fDescG(oScreen.Branche).Mode <> E_Mode.MODE_CONSULTATION Then
+                    GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oScreen.btnGestionAnnuler, {EventArgs.Empty})
+                End If
+            Next
             FermerTout(0)
             For Each oFrm As Form In Application.OpenForms.Cast(Of Form).ToList()
                 If oFrm IsNot fMain Then
