@@ -18,10 +18,10 @@ locale -a 2>/dev/null | grep -qi '^de_CH.utf8$' || localedef -i de_CH -f UTF-8 d
 export MONO_IOMAP=all LANG=${TEST_LANG:-de_CH.UTF-8}
 dotnet build BoulesNet.sln -nologo -v q 2>&1 | grep -E "error|Build succeeded|Warn.*\(s\)|Error\(s\)" | sort -u
 [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+runner=$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 passed=0; failed=0
 for dll in tests/*/bin/Debug/net48/*.Tests.dll; do
-  out=$(xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1)
+  out=$(timeout 1200 xvfb-run -a mono "$runner" "$dll" -noshadow 2>&1)
   echo "$out" | grep -E "\[FAIL\]|Total:" 
   line=$(echo "$out" | grep -E "Total: [0-9]+" | tail -1)
   if [ -z "$line" ]; then echo "$dll: runner gave no summary"; echo "$out" | tail -20; failed=$((failed+1)); continue; fi

@@ -47,6 +47,7 @@ Friend Module mdlSpread
         Try
             Return GetTabOnglet(DGTree).Controls.Item($"tabPage{idxOnglet}").Controls.Item($"sprdOnglet{idxOnglet}")
         Catch ex As Exception
+            IO.File.AppendAllText("/tmp/slipstmp/gso.log", $"==== {idxOnglet} {fDescG(DGTree).Mode} {fDescG(DGTree).CodeOuti}{vbLf}{Environment.StackTrace}{vbLf}") 'SLIPSTEMP
             ErrEmpile(NOM_MODULE, $"GetSprdOnglet({idxOnglet})", ex)
             Return Nothing
         End Try

@@ -250,6 +250,28 @@ Public Class CompetitionTests
     End Sub
 
     <Fact>
+    Public Sub FBOULE15_PlaysASwissSystemIntoItsSecondRound()
+        Start()
+        Dim f1 As FBOULE01 = OpenConcours("SYSTSUIS", 4)
+        Dim b As Integer = Main.Branche
+        db_Exec(b, "update EQUIPE set TIRAPOUL=cint(mid(CHEFEQUI,8))") : db_Commit(b)
+        Click(f1.btnValider)
+        f1.tabOnglet.SelectedIndex = 2
+        GetSprdOnglet(b, 2).ActiveSheet.SetActiveCell(0, 0)
+        Click(f1.btnOngletAfficher2)
+        Dim f As FBOULE15 = Assert.IsType(Of FBOULE15)(fDescG(b).Frm)
+        Click(f.btnCreerMatch)
+        ' Team 1 of each match wins; the next round is drawn, then its matches are created.
+        f.tabOnglet.SelectedIndex = 1
+        While f.sprdOnglet1.ActiveSheet.RowCount > 0
+            DoubleClick(f.sprdOnglet1, 0)
+        End While
+        Click(f.btnProcTour)
+        Click(f.btnCreerMatch)
+        Assert.Equal("S1:2,S2:2", db_Select(b, "select group_concat(TYPE||STAD||':'||N) from (select TYPE,STAD,count(1) N from MATCHS group by TYPE,STAD order by STAD)"))
+    End Sub
+
+    <Fact>
     Public Sub Draw_SeedsMeetInTennisOrderAndARedrawReplacesTheNumber()
         Dim iNume(7) As Integer
         iNume(0) = 1
