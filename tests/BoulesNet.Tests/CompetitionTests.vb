@@ -261,12 +261,18 @@ Public Class CompetitionTests
         Click(f1.btnOngletAfficher2)
         Dim f As FBOULE15 = Assert.IsType(Of FBOULE15)(fDescG(b).Frm)
         Click(f.btnCreerMatch)
-        ' Team 1 of each match wins; the next round is drawn, then its matches are created.
+        ' Both first-round matches are scored 13-7; the next round is drawn, then its matches are created.
         f.tabOnglet.SelectedIndex = 1
-        While f.sprdOnglet1.ActiveSheet.RowCount > 0
-            DoubleClick(f.sprdOnglet1, 0)
-        End While
+        Click(f.btnOngletModifier1)
+        For i As Integer = 0 To 1
+            f.sprdOnglet1.ActiveSheet.SetText(i, 5, "13")
+            f.sprdOnglet1.ActiveSheet.SetText(i, 6, "7")
+        Next
+        Click(f.btnOngletModifier1)
+        ' The ranking tab, which holds the draw button, saves the ranking the draw pairs by.
+        f.tabOnglet.SelectedIndex = 3
         Click(f.btnProcTour)
+        f.tabOnglet.SelectedIndex = 0
         Click(f.btnCreerMatch)
         Assert.Equal("S1:2,S2:2", db_Select(b, "select group_concat(TYPE||STAD||':'||N) from (select TYPE,STAD,count(1) N from MATCHS group by TYPE,STAD order by STAD)"))
     End Sub
