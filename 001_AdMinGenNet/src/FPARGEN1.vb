@@ -378,10 +378,10 @@ Public Class FPARGEN1
             bRes = False
 
             If (DescG.Mode = E_Mode.MODE_CREATION) Then
-                ' On creation the trimmed code must not already exist as a TYPO in TYPOLO. Focus
+                ' On creation the trimmed code must not already exist as a PARAGENE in PARGEN. Focus
                 ' then returns to the code so it can be corrected.
-                If CInt(db_Select(Branche, "select count(1) from TYPOLO where TYPO=" & db_Format(txtCode.Text.Trim))) > 0 Then
-                    Call ErrBox(ErrApp(8012, "typologie", txtCode.Text), E_IconErreur.ICON_EXCLAMATION)
+                If CInt(db_Select(Branche, "select count(1) from PARGEN where PARAGENE=" & db_Format(txtCode.Text.Trim))) > 0 Then
+                    Call ErrBox(ErrApp(8012, "paramètre", txtCode.Text), E_IconErreur.ICON_EXCLAMATION)
 
                     txtCode.Focus()
 

@@ -255,9 +255,8 @@ Partial Public Class FXDA0001
             If DescG.UnloadMe = False Then
                 GetBtnGestion(Branche, E_IdxButtonGestion.IDX_DUPLIQUER).Visible = True
                 Call InitColoSprd(sprdLog)
-                ' The grids themselves: a tab hidden in creation is no longer in tabOnglet, where GetSprdOnglet looks.
-                sprdOnglet2.ActiveSheet.RowHeader.Columns.Default.Width = 60
-                sprdOnglet3.ActiveSheet.RowHeader.Columns.Default.Width = 60
+                GetSprdOnglet(Branche, 2).ActiveSheet.RowHeader.Columns.Default.Width = 60
+                GetSprdOnglet(Branche, 3).ActiveSheet.RowHeader.Columns.Default.Width = 60
             End If
 
             mbUnloaded = False

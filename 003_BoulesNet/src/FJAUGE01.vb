@@ -125,7 +125,7 @@ Public Class FJAUGE01
             ' Removes from the highest key down, so the keys left are always 0 to liNbJaug - 1 and
             ' the next bars added continue from miNbJaug.
             For i = miNbJaug - 1 To liNbJaug Step -1
-                colJauge(i) = Nothing
+                colJauge(i).Dispose()
                 colJauge.Remove(i)
             Next
             ' ajustement de la hauteur de la fenetre

@@ -43,11 +43,11 @@ Friend Module mdlSpread
     ''' <summary>Retourne le Spread de l'onglet</summary>
     Friend Function GetSprdOnglet(ByVal DGTree As Integer, ByVal idxOnglet As Integer) As FpSpread
         ' The grid must be named "sprdOnglet{n}" on page "tabPage{n}". Otherwise the error is
-        ' logged and Nothing is returned.
+        ' logged and Nothing is returned. A page hidden by W_EtatOnglets is out of the tab control:
+        ' its descriptor still holds it.
         Try
-            Return GetTabOnglet(DGTree).Controls.Item($"tabPage{idxOnglet}").Controls.Item($"sprdOnglet{idxOnglet}")
+            Return If(GetTabOnglet(DGTree).Controls.Item($"tabPage{idxOnglet}"), fDescG(DGTree).Onglets(idxOnglet).TabPage).Controls.Item($"sprdOnglet{idxOnglet}")
         Catch ex As Exception
-            IO.File.AppendAllText("/tmp/slipstmp/gso.log", $"==== {idxOnglet} {fDescG(DGTree).Mode} {fDescG(DGTree).CodeOuti}{vbLf}{Environment.StackTrace}{vbLf}") 'SLIPSTEMP
             ErrEmpile(NOM_MODULE, $"GetSprdOnglet({idxOnglet})", ex)
             Return Nothing
         End Try

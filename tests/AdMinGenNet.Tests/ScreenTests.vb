@@ -108,10 +108,10 @@ Public Class ScreenTests
     End Sub
 
     <Fact>
-    Public Sub FPARGEN1_CreatesParametersAndRefusesOneWithoutLabel()
+    Public Sub FPARGEN1_CreatesParametersAndRefusesATakenCode()
         CreatesTwoThenRefusesOne(Of FPARGEN1)("FPARGEN1", Sub(f, c)
-                                                                 f.txtCode.Text = c : f.txtLibl.Text = If(c = "ZC", "", "Paramètre " & c) : f.cboProdMG.SelectedIndex = 0
-                                                             End Sub, "PARGEN", "PARAGENE", 8003, sTaken:="ZC")
+                                                                 f.txtCode.Text = c : f.txtLibl.Text = "Paramètre " & c : f.cboProdMG.SelectedIndex = 0
+                                                             End Sub, "PARGEN", "PARAGENE", 8012, "paramètre")
     End Sub
 
     <Fact>
@@ -361,6 +361,15 @@ Public Class ScreenTests
         Assert.NotEmpty(TestSession.Dialogs)
         Click(f.btnGestionAnnuler)
         Assert.Equal(0, db_SelectCount(0, "XDA where LIBL is null or LIBL=''"))
+    End Sub
+
+    <Fact>
+    Public Sub FXDA0001_ANewListReachesTheGridOfATabHiddenInCreation()
+        TestSession.Start()
+        Dim f = OpenNew(Of FXDA0001)("FXDA0001")
+        Dim oGrid = GetSprdOnglet(Main.Branche, 2)
+        Click(f.btnGestionAnnuler)
+        Assert.Same(f.sprdOnglet2, oGrid)
     End Sub
 
     <Fact>

@@ -372,4 +372,13 @@ Public Class FrameworkTests
         Assert.True(bSeen)
     End Sub
 
+    <Fact>
+    Public Sub ProgressGaugeKeepsOnlyTheBarsAsked()
+        TestSession.Start()
+        Using f As New FJAUGE01(0) With {.NbJauges = 3}
+            f.NbJauges = 1
+            Assert.Single(f.Controls.OfType(Of MetaM.cMetaM))
+        End Using
+    End Sub
+
 End Class
