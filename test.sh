@@ -15,6 +15,8 @@ fi
 # The program runs in the de-CH culture; the C library needs the locale too, or Mono's Encoding.Default
 # (the ANSI code page of the INI files) falls back to US-ASCII.
 locale -a 2>/dev/null | grep -qi '^de_CH.utf8$' || localedef -i de_CH -f UTF-8 de_CH.UTF-8 || exit 1
+# As on Windows, HKEY_CURRENT_USER\Software exists before the program runs (Mono keeps it as a folder).
+mkdir -p "$HOME/.mono/registry/CurrentUser/software"
 export MONO_IOMAP=all LANG=${TEST_LANG:-de_CH.UTF-8}
 dotnet build BoulesNet.sln -nologo -v q 2>&1 | grep -E "error|Build succeeded|Warn.*\(s\)|Error\(s\)" | sort -u
 [ "${PIPESTATUS[0]}" -eq 0 ] || { echo "build failed"; echo "0 passed, 1 failed"; exit 1; }
