@@ -1,41 +1,9 @@
 #!/bin/sh
-# Starts AdMinGenNet under Mono.
-# - Makes the SQLite database from data/AdMinGenNet.sql (Debian's sqlite3) when the file is missing.
-# - Registers it as the ODBC data source "AdMinGenNet" in Mono's registry files (HKCU
-#   Software\ODBC\ODBC.INI, kept under ~/.mono/registry), DBQ pointing at the local file: that is
-#   where FCONNX01 (GetDSN_ODBC) lists the data sources of the login.
-# - Runs the built program: ADMINGENNET_EXE overrides the path of AdMinGenNet.exe, ADMINGENNET_DB that of
-#   the database file. Extra arguments go to the program (/D:<source> /U:<user> /P:<password>).
-# - The program reads and writes dates day first (FMAIN001.InitVarCulture), as on the Swiss machines
-#   it is made for: it runs in the culture ADMINGENNET_LANG, de_CH.UTF-8 unless set (Mono's fr-CH shows the percent sign as U+066A).
-set -e
-
+# Starts AdMinGenNet under Mono, as 003_BoulesNet/start.sh starts BoulesNet: makes the SQLite database from
+# data/AdMinGenNet.sql when the file is missing, registers it as the ODBC data source "AdMinGenNet" in Mono's
+# registry files (DBQ pointing at the local file), and runs AdMinGenNet.exe with MONO_IOMAP=all in the
+# de-CH culture. ADMINGENNET_EXE, ADMINGENNET_DB and ADMINGENNET_LANG override the exe, the database file
+# and the culture. Extra arguments go to the program (/D:<source> /U:<user> /P:<password>).
 HERE=$(cd "$(dirname "$0")" && pwd)
-DSN=AdMinGenNet
-DB=${ADMINGENNET_DB:-$HERE/data/AdMinGenNet.db}
-EXE=${ADMINGENNET_EXE:-$HERE/src/bin/Debug/net48/AdMinGenNet.exe}
-
-if [ ! -f "$DB" ]; then
-    mkdir -p "$(dirname "$DB")"
-    sqlite3 "$DB" < "$HERE/data/AdMinGenNet.sql"
-fi
-DB=$(cd "$(dirname "$DB")" && pwd)/$(basename "$DB")
-
-ODBC="$HOME/.mono/registry/CurrentUser/software/odbc/odbc.ini"
-SOURCES="$ODBC/odbc data sources/values.xml"
-mkdir -p "$ODBC/odbc data sources" "$ODBC/$(echo "$DSN" | tr 'A-Z' 'a-z')"
-if [ ! -f "$SOURCES" ]; then
-    printf '<values>\n</values>\n' > "$SOURCES"
-fi
-if ! grep -q "name=\"$DSN\"" "$SOURCES"; then
-    sed -i "s|</values>|<value name=\"$DSN\"\ntype=\"string\">Microsoft Access Driver (*.mdb, *.accdb)</value>\n</values>|" "$SOURCES"
-fi
-DBQ=$(printf '%s' "$DB" | sed 's/&/\&amp;/g; s/</\&lt;/g; s/>/\&gt;/g')
-printf '<values>\n<value name="DBQ"\ntype="string">%s</value>\n</values>\n' "$DBQ" \
-    > "$ODBC/$(echo "$DSN" | tr 'A-Z' 'a-z')/values.xml"
-
-MONO_IOMAP=all
-LANG=${ADMINGENNET_LANG:-de_CH.UTF-8}
-LC_ALL=$LANG
-export MONO_IOMAP LANG LC_ALL
-exec mono "$EXE" "$@"
+MINIGENE_APP=AdMinGenNet MINIGENE_HOME=$HERE BOULESNET_EXE=$ADMINGENNET_EXE BOULESNET_DB=$ADMINGENNET_DB \
+    BOULESNET_LANG=$ADMINGENNET_LANG exec sh "$HERE/../003_BoulesNet/start.sh" "$@"

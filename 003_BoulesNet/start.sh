@@ -10,14 +10,15 @@
 #   it is made for: it runs in the culture BOULESNET_LANG, de_CH.UTF-8 unless set (Mono's fr-CH shows the percent sign as U+066A).
 set -e
 
-HERE=$(cd "$(dirname "$0")" && pwd)
-DSN=BoulesNet
-DB=${BOULESNET_DB:-$HERE/data/BoulesNet.db}
-EXE=${BOULESNET_EXE:-$HERE/src/bin/Debug/net48/BoulesNet.exe}
+# 001_AdMinGenNet/start.sh runs this script for AdMinGenNet (MINIGENE_APP, MINIGENE_HOME).
+HERE=${MINIGENE_HOME:-$(cd "$(dirname "$0")" && pwd)}
+DSN=${MINIGENE_APP:-BoulesNet}
+DB=${BOULESNET_DB:-$HERE/data/$DSN.db}
+EXE=${BOULESNET_EXE:-$HERE/src/bin/Debug/net48/$DSN.exe}
 
 if [ ! -f "$DB" ]; then
     mkdir -p "$(dirname "$DB")"
-    sqlite3 "$DB" < "$HERE/data/BoulesNet.sql"
+    sqlite3 "$DB" < "$HERE/data/$DSN.sql"
 fi
 DB=$(cd "$(dirname "$DB")" && pwd)/$(basename "$DB")
 
