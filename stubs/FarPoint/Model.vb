@@ -223,38 +223,38 @@ Namespace FarPoint.Win.Spread
     End Class
 
 
-    Public Class Rows
-        Friend Items As New List(Of Row)
+    ''' <summary>What Rows and Columns share: their items in order, counted, added, removed and sliced.</summary>
+    Public MustInherit Class HeaderItems(Of T)
+        Friend Items As New List(Of T)
         Friend Sheet As SheetView
-        Public ReadOnly Property [Default] As New Row
-        Friend Sub New(sheet As SheetView, count As Integer)
-            Me.Sheet = sheet
-            Add(0, count)
-        End Sub
+        ''' <summary>A new item with the settings of Default.</summary>
+        Protected MustOverride Function NewItem() As T
+        ''' <summary>An item that sets each of the given ones.</summary>
+        Protected MustOverride Function NewRange(members As List(Of StyleInfo)) As T
         Public ReadOnly Property Count As Integer
             Get
                 Return Items.Count
             End Get
         End Property
-        Default Public ReadOnly Property Item(index As Integer) As Row
+        Default Public ReadOnly Property Item(index As Integer) As T
             Get
                 Return Items(index)
             End Get
         End Property
-        Default Public ReadOnly Property Item(first As Integer, last As Integer) As Row
+        Default Public ReadOnly Property Item(first As Integer, last As Integer) As T
             Get
-                Return New Row With {.Owner = Me, .Members = Items.GetRange(first, last - first + 1).Cast(Of StyleInfo).ToList()}
+                Return NewRange(Items.GetRange(first, last - first + 1).Cast(Of StyleInfo).ToList())
             End Get
         End Property
-        Public Function [Get](index As Integer) As Row
+        Public Function [Get](index As Integer) As T
             Return Items(index)
         End Function
         Public Sub Add(index As Integer, count As Integer)
             For i = 1 To count
-                Items.Insert(Math.Min(index, Items.Count), New Row With {.Owner = Me, .Height = [Default].Height, .Visible = [Default].Visible})
+                Items.Insert(Math.Min(index, Items.Count), NewItem())
             Next
         End Sub
-        Public Sub Remove(index As Integer, count As Integer)
+        Public Overridable Sub Remove(index As Integer, count As Integer)
             Items.RemoveRange(index, Math.Min(count, Items.Count - index))
         End Sub
         Friend Sub SetCount(value As Integer)
@@ -262,46 +262,39 @@ Namespace FarPoint.Win.Spread
         End Sub
     End Class
 
+    Public Class Rows
+        Inherits HeaderItems(Of Row)
+        Public ReadOnly Property [Default] As New Row
+        Friend Sub New(sheet As SheetView, count As Integer)
+            Me.Sheet = sheet
+            Add(0, count)
+        End Sub
+        Protected Overrides Function NewItem() As Row
+            Return New Row With {.Owner = Me, .Height = [Default].Height, .Visible = [Default].Visible}
+        End Function
+        Protected Overrides Function NewRange(members As List(Of StyleInfo)) As Row
+            Return New Row With {.Owner = Me, .Members = members}
+        End Function
+    End Class
+
     Public Class Columns
-        Friend Items As New List(Of Column)
-        Friend Sheet As SheetView
+        Inherits HeaderItems(Of Column)
         Public ReadOnly Property [Default] As New Column
         Friend Sub New(sheet As SheetView, count As Integer)
             Me.Sheet = sheet
             Add(0, count)
         End Sub
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(index As Integer) As Column
-            Get
-                Return Items(index)
-            End Get
-        End Property
-        Default Public ReadOnly Property Item(first As Integer, last As Integer) As Column
-            Get
-                Return New Column With {.Owner = Me, .Members = Items.GetRange(first, last - first + 1).Cast(Of StyleInfo).ToList()}
-            End Get
-        End Property
-        Public Function [Get](index As Integer) As Column
-            Return Items(index)
+        Protected Overrides Function NewItem() As Column
+            Return New Column With {.Owner = Me, .Width = [Default].Width, .Visible = [Default].Visible}
         End Function
-        Public Sub Add(index As Integer, count As Integer)
-            For i = 1 To count
-                Items.Insert(Math.Min(index, Items.Count), New Column With {.Owner = Me, .Width = [Default].Width, .Visible = [Default].Visible})
-            Next
-        End Sub
-        Public Sub Remove(index As Integer, count As Integer)
-            count = Math.Min(count, Items.Count - index)
-            For Each c In Items.GetRange(index, count)
+        Protected Overrides Function NewRange(members As List(Of StyleInfo)) As Column
+            Return New Column With {.Owner = Me, .Members = members}
+        End Function
+        Public Overrides Sub Remove(index As Integer, count As Integer)
+            For Each c In Items.GetRange(index, Math.Min(count, Items.Count - index))
                 c.Owner = Nothing
             Next
-            Items.RemoveRange(index, count)
-        End Sub
-        Friend Sub SetCount(value As Integer)
-            If value > Items.Count Then Add(Items.Count, value - Items.Count) Else If value < Items.Count Then Remove(value, Items.Count - value)
+            MyBase.Remove(index, count)
         End Sub
     End Class
 
