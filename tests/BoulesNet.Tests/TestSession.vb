@@ -1,14 +1,18 @@
 Imports System.IO
 Imports System.Reflection
-Imports BoulesNet
 
 ''' <summary>
-''' Shared entry of the BoulesNet tests: a start behind FCONNX01's checks, then screens opened through
+''' Shared entry of the BoulesNet and AdMinGenNet tests (each tests project imports its program as App):
+''' a start behind FCONNX01's checks, then screens opened through
 ''' the program's own dispatch. Modal windows (FERROR01, message boxes, R dialogs) are handed to
 ''' DialogHandler while they run; by default their text is kept in Dialogs and they are closed.
 ''' </summary>
 Friend Module TestSession
 
+    ''' <summary>BoulesNet or AdMinGenNet: names its data folder, data source, namespace and files.</summary>
+    Private ReadOnly PROGRAM_NAME As String = GetType(FMAIN001).Assembly.GetName().Name
+    ''' <summary>The program's folder, 003_BoulesNet or 001_AdMinGenNet.</summary>
+    Private ReadOnly PROGRAM_FOLDER As String = If(PROGRAM_NAME = "BoulesNet", "003_BoulesNet", "001_AdMinGenNet")
     Private mbStarted As Boolean
     Private miDatabase As Integer
     Private WithEvents mTimer As Timer
@@ -26,13 +30,13 @@ Friend Module TestSession
     ''' <summary>The program's main window (My.Forms.FMAIN001, the default instance its code uses).</summary>
     Public ReadOnly Property Main As FMAIN001
         Get
-            Dim oForms As Object = GetType(FMAIN001).Assembly.GetType("BoulesNet.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+            Dim oForms As Object = GetType(FMAIN001).Assembly.GetType($"{PROGRAM_NAME}.My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
             Return DirectCast(oForms.GetType().GetProperty("FMAIN001").GetValue(oForms), FMAIN001)
         End Get
     End Property
 
     ''' <summary>
-    ''' Makes a fresh SQLite file from 003_BoulesNet/data/BoulesNet.sql (Debian's sqlite3), connects
+    ''' Makes a fresh SQLite file from the program's data/<program>.sql (Debian's sqlite3), connects
     ''' through the program's db_ConnXCreate, and fills User as FCONNX01.tryConnect does after its
     ''' checks. The first call also runs what FMAIN001.Form_Load does around the login.
     ''' </summary>
@@ -75,11 +79,11 @@ Friend Module TestSession
             Next
         Else
             ' FMAIN001.Form_Load before the login.
-            gCLEF_REGISTRE = BoulesNet.My.Resources.ID998
+            gCLEF_REGISTRE = App.My.Resources.ID998
             ' The program's own registry settings (language, window places...) start from nothing.
             If W_RegTestKey("SOFTWARE\TorteVex\", gCLEF_REGISTRE) Then W_RegDeleteKey("SOFTWARE\TorteVex", gCLEF_REGISTRE)
             InfoMG.ExeDir = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c)
-            InfoMG.LogFile = Path.Combine(Path.GetTempPath(), "BoulesNet.Tests.LOG")
+            InfoMG.LogFile = Path.Combine(Path.GetTempPath(), $"{PROGRAM_NAME}.Tests.LOG")
             Dim unused = fMain.Handle
             GetType(FMAIN001).GetMethod("InitVar", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(fMain, Nothing)
             ' FCONNX01_Load.
@@ -89,7 +93,7 @@ Friend Module TestSession
         DatabasePath = MakeDatabase()
 
         ' FCONNX01.tryConnect_, with the checks of MINGEN's expiry dates and of the password left out.
-        If Not db_ConnXCreate(0, "BoulesNet", DatabasePath, "Ÿ™‘’" & Chr(148), "´´²¾¼ª" & ChrW(173) & "£") Then
+        If Not db_ConnXCreate(0, PROGRAM_NAME, DatabasePath, "Ÿ™‘’" & Chr(148), "´´²¾¼ª" & ChrW(173) & "£") Then
             Throw New InvalidOperationException("db_ConnXCreate failed on " & DatabasePath)
         End If
         gdDateSyst = Format(Now, MASQUE_DATE)
@@ -107,10 +111,10 @@ Friend Module TestSession
         InfoMG.DBReadOnly = (db_Select(0, "select READONLY from MINGEN where ID=" & db_FormatID("1")) = "O")
 
         ' FCONNX01.tryConnect after tryConnect_.
-        InfoMG.DSN = "BoulesNet"
+        InfoMG.DSN = PROGRAM_NAME
         InfoMG.DBQ = DatabasePath
         ' The sequences' cache, which the program loads at its only login, starts again with the new file.
-        Dim oCache As Object = GetType(FMAIN001).Assembly.GetType("BoulesNet.mdlDBTools").GetField("tNextIDPos", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim oCache As Object = GetType(FMAIN001).Assembly.GetType($"{PROGRAM_NAME}.mdlDBTools").GetField("tNextIDPos", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         oCache.Clear()
         db_NextIDInit()
         User.LockID = New Dictionary(Of Integer, String) From {{0, db_NextID("LOCKED")}}
@@ -150,14 +154,14 @@ Friend Module TestSession
 
     Private Function MakeDatabase() As String
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
-        Do Until File.Exists(Path.Combine(sDir, "003_BoulesNet", "data", "BoulesNet.sql"))
+        Do Until File.Exists(Path.Combine(sDir, PROGRAM_FOLDER, "data", PROGRAM_NAME & ".sql"))
             sDir = Path.GetDirectoryName(sDir.TrimEnd("/"c, "\"c))
-            If sDir Is Nothing Then Throw New FileNotFoundException("003_BoulesNet/data/BoulesNet.sql")
+            If sDir Is Nothing Then Throw New FileNotFoundException($"{PROGRAM_FOLDER}/data/{PROGRAM_NAME}.sql")
         Loop
         miDatabase += 1
-        Dim sDb As String = Path.Combine(Path.GetTempPath(), $"BoulesNet.Tests.{Process.GetCurrentProcess().Id}.{miDatabase}.db")
+        Dim sDb As String = Path.Combine(Path.GetTempPath(), $"{PROGRAM_NAME}.Tests.{Process.GetCurrentProcess().Id}.{miDatabase}.db")
         If File.Exists(sDb) Then File.Delete(sDb)
-        Using p As Process = Process.Start(New ProcessStartInfo("sqlite3", $"""{sDb}"" "".read '{Path.Combine(sDir, "003_BoulesNet", "data", "BoulesNet.sql")}'""") With {.UseShellExecute = False, .RedirectStandardError = True})
+        Using p As Process = Process.Start(New ProcessStartInfo("sqlite3", $"""{sDb}"" "".read '{Path.Combine(sDir, PROGRAM_FOLDER, "data", PROGRAM_NAME & ".sql")}'""") With {.UseShellExecute = False, .RedirectStandardError = True})
             Dim sErr As String = p.StandardError.ReadToEnd()
             p.WaitForExit()
             If p.ExitCode <> 0 Then Throw New InvalidOperationException("sqlite3: " & sErr)
