@@ -387,12 +387,6 @@ Namespace Global.System.Data.OleDb
         Inherits JetValue
         Protected Overrides Function Calculate(ByVal args() As Object) As Object
             If AnyNull(args) Then Return DBNull.Value
-            ' Jet narrows a WHERE by its indexed conditions first, so CInt(NOME) never met the texts of
-            ' other typologies there; SQLite goes left to right, and a text that is no number gives Null.
-            Dim d As Double
-            If TypeOf args(0) Is String AndAlso Not IsDate(args(0)) AndAlso
-               Not Double.TryParse(CStr(args(0)), NumberStyles.Float, CultureInfo.CurrentCulture, d) AndAlso
-               Not Double.TryParse(CStr(args(0)), NumberStyles.Float, CultureInfo.InvariantCulture, d) Then Return DBNull.Value
             Return CInt(ToNumber(args(0)))
         End Function
     End Class
