@@ -319,8 +319,10 @@ Public Class ScreenTests
     <Fact>
     Public Sub FEDIT001_CreatesSpreadEditionsAndRefusesAContextJokerWithoutContext()
         TestSession.Start()
-        InfoMG.CheminEditions = IO.Path.Combine(IO.Path.GetTempPath(), "AdMinGenNet.Tests.Editions." & Process.GetCurrentProcess().Id)
-        IO.Directory.CreateDirectory(InfoMG.CheminEditions)
+        ' What an earlier run saved in the program's Editions folder goes first: a new edition may not take a taken file.
+        For Each sCode As String In {"ZA", "ZB"}
+            IO.File.Delete(IO.Path.Combine(InfoMG.CheminEditions, sCode & ".SP7"))
+        Next
         Dim f = OpenNew(Of FEDIT001)("FEDIT001")
         For Each sCode As String In {"ZA", "ZB", "ZC"}
             If fDescG(Main.Branche).Mode <> E_Mode.MODE_CREATION Then Click(f.btnGestionCreer)
