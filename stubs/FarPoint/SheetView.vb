@@ -401,8 +401,9 @@ Namespace FarPoint.Win.Spread
         Public Sub SetRowPageBreak(row As Integer, value As Boolean)
             Rows(row).PageBreak = value
         End Sub
+        ''' <summary>False for a row outside the sheet, such as the -1 of no active row.</summary>
         Public Function GetRowPageBreak(row As Integer) As Boolean
-            Return Rows(row).PageBreak
+            Return row >= 0 AndAlso row < RowCount AndAlso Rows(row).PageBreak
         End Function
         Public Function GetPreferredColumnWidth(column As Integer, ignoreHeaders As Boolean, ignoreSpans As Boolean, ignoreMerge As Boolean) As Single
             Dim w = Columns(column).GetPreferredWidth()
