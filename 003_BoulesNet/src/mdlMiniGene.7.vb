@@ -64,7 +64,7 @@ Partial Module mdlMiniGene
                       ' ValeurBase keeps the stored code, not the label looked up for display.
                       oChampEcran.Value.ValeurBase = db_Format(W_Tamps(i))
 
-                    Case E_TypeControle.TC_TEXT
+                    Case E_TypeControle.TC_TEXT, E_TypeControle.TC_CODEMAX
                       ctrlEcran.Text = W_Tamps(i)
                       oChampEcran.Value.ValeurBase = db_Format(W_Tamps(i))
 
