@@ -371,8 +371,11 @@ Module mdlRegistry
         For Each sKey As String In vRegKey.GetValueNames()
             If bTitre Then
                 ' The header uses the full key name, starting with HKEY_CURRENT_USER, and is
-                ' written only when the key holds at least one value.
-                lsReg = lsReg & String.Format("[{0}]{1}", vRegKey.Name, Environment.NewLine)
+                ' written only when the key holds at least one value. Mono's registry hands the
+                ' name back in lower case: the key W_RegToIni opened keeps the spelling it was
+                ' opened with, which FCONNX02.LoadReg takes off.
+                Dim sRoot As String = String.Format("{0}\SOFTWARE\TorteVex\{1}", Registry.CurrentUser.Name, gCLEF_REGISTRE)
+                lsReg = lsReg & String.Format("[{0}{1}]{2}", sRoot, vRegKey.Name.Substring(sRoot.Length), Environment.NewLine)
                 bTitre = False
             End If
 

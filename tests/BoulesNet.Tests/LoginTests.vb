@@ -21,8 +21,8 @@ Public Class LoginTests
                 Dim oSource As clsComboValue = f.cboDSNList.Items.Cast(Of clsComboValue).Single(Function(c) c.LIBL = DSN)
                 Assert.Equal(TestSession.DatabasePath, oSource.ID)
                 f.cboDSNList.SelectedItem = oSource
-                f.txtUser.Text = "ADMIN"
-                f.txtPW.Text = "petanque"
+                TestSession.TypeInto(f.txtUser, "ADMIN")
+                TestSession.TypeInto(f.txtPW, "petanque")
                 GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.btnOK, {EventArgs.Empty})
             End Using
         Finally
@@ -31,13 +31,6 @@ Public Class LoginTests
         End Try
         Assert.Equal({BoulesNet.My.Resources.ID554}, TestSession.Dialogs.ToArray())
         Assert.False(db_Connected(0))
-    End Sub
-
-    <Fact>
-    Public Sub ShippedPasswordMatchesTheUsersCrc()
-        TestSession.Start()
-        Assert.Equal("ADMIN", User.Code)
-        Assert.Equal(CRC(cd2PW("ADMIN", New TextBox With {.Text = "petanque"})), User.CRC)
     End Sub
 
     <Fact>

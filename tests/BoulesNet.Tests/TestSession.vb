@@ -152,6 +152,14 @@ Friend Module TestSession
         Return Nothing
     End Function
 
+    ''' <summary>Types the text into the box key by key (WM_CHAR), as the user does: the box's casing applies.</summary>
+    Public Sub TypeInto(oBox As TextBox, sText As String)
+        Dim oWndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each c As Char In sText
+            oWndProc.Invoke(oBox, {Message.Create(oBox.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
     Private Function MakeDatabase() As String
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(sDir, PROGRAM_FOLDER, "data", PROGRAM_NAME & ".sql"))
