@@ -99,6 +99,48 @@ Public Class DataSettingsTests
     End Sub
 
     <Fact>
+    Public Sub FBOULE10_GroupMatchQuestionsNameTheTeams()
+        ' A group of three whose first round is drawn (MATGRO) and not yet created: 1 meets 2, 3 has no opponent.
+        TestSession.Start()
+        Dim sCant As String = db_NextID("CONCOU"), sClub As String = db_NextID("CONCOU"), sConc As String = db_NextID("CONCOU"), sPoul As String = db_NextID("POULES")
+        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
+        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP,NBREPOUL3,NBREPOUL4)
+                     values ({sConc},{db_Format(gdDateSyst)},'Groupes',{sClub},16,'N',1,'N',{db_FormatID(Nomenc("TYPECONCOU", "GROUPES"))},{db_FormatID(Nomenc("GENRCONCOU", "A"))},
+                     {db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "PROPAGANDE"))},{db_FormatID(Nomenc("NATUCONCOU", "TRIPLETTE"))},'N',0,1,'O','N',0,3,0)")
+        db_Exec(0, $"insert into POULES(ID,ID_CONCOURS,NUME,TERM) values ({sPoul},{sConc},1,'N')")
+        For i As Integer = 1 To 3
+            Dim sEqui As String = db_NextID("EQUIPE")
+            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,MITI,DISQUALI,QUAL,TIRAPOUL) values ({sEqui},{sConc},'EQUIPE {i}','EQUIPE {i}',{sClub},'N','N','N',{i})")
+            db_Exec(0, $"insert into POUEQU(ID,ID_POUL,ID_EQUI,ID_CONCOURS) values ({sEqui},{sPoul},{sEqui},{sConc})")
+        Next
+        db_Exec(0, $"insert into MATGRO(ID,ID_CONCOURS,ID_POUL,STAD,ID_EQU1,ID_EQU2) select {db_NextID("MATCHS")},{sConc},{sPoul},1,E1.ID,E2.ID from EQUIPE E1,EQUIPE E2 where E1.CHEFEQUI='EQUIPE 1' and E2.CHEFEQUI='EQUIPE 2'")
+        db_Exec(0, $"insert into MATGRO(ID,ID_CONCOURS,ID_POUL,STAD,ID_EQU1) select {db_NextID("MATCHS")},{sConc},{sPoul},1,ID from EQUIPE where CHEFEQUI='EQUIPE 3'")
+        db_Commit(0)
+        cMenuHeader.DispatchMenu("FBOULE01", db_FormatID(sConc))
+        Dim b As Integer = Main.Branche
+        EmpileFenetre(b, "FBOULE10", E_Mode.MODE_CONSULTATION, sPoul, "select ID from POULES", "ID=" & sPoul, True)
+        Dim f As FBOULE10 = Assert.IsType(Of FBOULE10)(fDescG(b).Frm)
+        ' Each question is answered OK, as the user does (the round offered is the first one).
+        TestSession.Dialogs.Clear()
+        TestSession.DialogHandler = Sub(oFrm)
+                                        If TypeOf oFrm Is FERROR01 Then
+                                            TestSession.Dialogs.Add(ErrMsg.MainMsg)
+                                            Click(DirectCast(oFrm, FERROR01).btnOkYes)
+                                        Else
+                                            oFrm.Close()
+                                        End If
+                                    End Sub
+        Click(f.btnCreerMatch)
+        Assert.Equal(2, db_SelectCount(0, $"MATCHS where TYPE='G' and STAD=1 and ID_CONCOURS={sConc}"))
+        Dim sAsked As String = String.Join(" | ", TestSession.Dialogs)
+        ' The choice of the round names the group; the matches name their teams (the group's number is no team).
+        Assert.Contains("groupe 1", TestSession.Dialogs(0))
+        Assert.Contains("<strong>EQUIPE 1</strong> contre <strong>EQUIPE 2</strong>", sAsked)
+        Assert.Contains("<strong>EQUIPE 3</strong> n'a pas d'adversaire", sAsked)
+    End Sub
+
+    <Fact>
     Public Sub FFEDSP01_OpensOnTheFederation()
         TestSession.Start()
         Dim f As FFEDSP01 = Assert.IsType(Of FFEDSP01)(TestSession.OpenScreen("FFEDSP01"))
