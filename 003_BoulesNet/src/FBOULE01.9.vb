@@ -395,6 +395,7 @@ Partial Friend Class FBOULE01
 
         Dim sIDConc As String
 
+        Try
         '-----------------------------------------------------------------------
         ' Récupérer le(s) ID concours liés au concours d'origine
         '-----------------------------------------------------------------------
@@ -498,10 +499,8 @@ Partial Friend Class FBOULE01
             Next bv1
         End If
 
-
-        Try
-            DescG.Etat = False
         Catch ex As Exception
+            DescG.Etat = False
             ErrEmpile(NOM_MODULE, String.Format("DupliquerApres({0}/{1})", DescG.ID, sDuplicateID), ex)
         End Try
 
@@ -591,15 +590,61 @@ Partial Friend Class FBOULE01
 
     End Sub
 
+    ''' <summary>
+    ''' Copies a competition as it stands, VALI included, with its rows: teams and their players' entries,
+    ''' pools, matches, draws, terrain settings and reports. For the current competition the duplicate
+    ''' row already exists and only takes the copy of its link. Every copied row gets a new ID, added to
+    ''' cdID first, and an ID column whose value is in cdID takes the copy's ID, so the copies point at
+    ''' each other; other IDs (club, player, terrain) are kept. The terrains themselves (TERRAI) and the
+    ''' players stay with the original. The values are copied by insert ... select, only IDs are written.
+    ''' </summary>
     Private Sub DuplConc_Exact(ByVal sIDConcActuel As String, ByVal cdID As Dictionary(Of String, String))
 
         Dim sIDConcNew As String
+        Dim sSQL As String
+        Dim sValue As String
+        Dim vFields(,) As String
+        Dim vFields2() As String
+        Dim l As Integer
+        ' Each table with the condition that picks the competition's rows, a table before those pointing at it.
+        Dim vTabls(,) As String = {{"\A", "ID={0}"}, {"EQUIPE", "ID_CONCOURS={0}"}, {"JOUEQU", "ID_CONCOURS={0}"}, {"JOUNLI", "ID_CONCOURS={0}"},
+                                   {"LETTRE", "ID_JNLI in (select ID from JOUNLI where ID_CONCOURS={0})"}, {"POULES", "ID_CONCOURS={0}"},
+                                   {"POUEQU", "ID_CONCOURS={0}"}, {"MATCHS", "ID_CONCOURS={0}"}, {"MATGRO", "ID_CONCOURS={0}"},
+                                   {"MATTIR", "ID_CONCOURS={0}"}, {"TIRSOR", "ID_CONCOURS={0}"}, {"CONTER", "ID_CONCOURS={0}"},
+                                   {"CONPAP", "ID_CONCOURS={0}"}, {"CONRAP", "ID_CONCOURS={0}"}, {"CONRA2", "ID_CONCOURS={0}"}}
 
         sIDConcNew = cdID(sIDConcActuel)
 
         Try
             If sIDConcActuel = DescG.ID Then ' le concours original
+                sSQL = db_Select(Branche, String.Format("select ID_CONCLIEA from \A where ID={0}", sIDConcActuel))
+                sSQL = If(sSQL.Length = 0, "NULL", cdID(db_FormatID(sSQL)))
+                db_Exec(Branche, String.Format("update \A set ID_CONCLIEA={0} where ID={1}", sSQL, sIDConcNew))
             End If
+
+            ' The new IDs first, so that a row copied before the row it points at finds its copy. A row keyed by
+            ' its competition's ID (CONRAP) keeps that key: the copy's ID.
+            For t As Integer = 1 To vTabls.GetUpperBound(0)
+                l = db_Select(Branche, String.Format("select ID from {0} where {1}", vTabls(t, 0), String.Format(vTabls(t, 1), sIDConcActuel)), vFields)
+                For r As Integer = 0 To l - 1
+                    If Not cdID.ContainsKey(db_FormatID(vFields(0, r))) Then cdID.Add(db_FormatID(vFields(0, r)), db_NextID())
+                Next
+            Next
+
+            For t As Integer = If(sIDConcActuel = DescG.ID, 1, 0) To vTabls.GetUpperBound(0)
+                l = db_Select(Branche, String.Format("select * from {0} where {1}", vTabls(t, 0), String.Format(vTabls(t, 1), sIDConcActuel)), vFields, vFields2)
+                For r As Integer = 0 To l - 1
+                    sSQL = ""
+                    sValue = ""
+                    For c As Integer = 0 To vFields2.Length - 1
+                        If vFields2(c) <> "ACTRCREA" AndAlso vFields2(c) <> "DATECREA" Then
+                            sSQL &= "," & vFields2(c)
+                            sValue &= "," & If(vFields2(c).StartsWith("ID") AndAlso cdID.ContainsKey(db_FormatID(vFields(c, r))), cdID(db_FormatID(vFields(c, r))), vFields2(c))
+                        End If
+                    Next
+                    db_Exec(Branche, String.Format("insert into {0}({1}) select {2} from {0} where ID={3}", vTabls(t, 0), sSQL.Substring(1), sValue.Substring(1), db_FormatID(vFields(Array.IndexOf(vFields2, "ID"), r))))
+                Next
+            Next
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, String.Format("DuplConc_Exact({0}/{1})", sIDConcActuel, sIDConcNew), ex)

@@ -1131,7 +1131,7 @@ ExitZ:
                                 If mbStop Then Exit For
                             Next liCpt
                             ' S'il n'y a pas assez d'équipes:
-                            For liCpt = (liNbEquiSel + 1) To liExist
+                            For liCpt = liNbEquiSel To liExist - 1
                                 W_INISetValue(msFile, sCate, (liExist + liCpt + 1).ToString(), """" & (StrDup(9, msSEP) & tValEqui(liNumTour, 0)).Replace("""", """""") & """")
                             Next liCpt
                         End If
