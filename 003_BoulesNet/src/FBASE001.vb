@@ -95,8 +95,8 @@ Public Class FBASE001
                      E_Action.ACTI_QUITTER_OCCU
                     Select Case Action
                         Case E_Action.ACTI_DUPLIQUER_APRES
-                            ' After a duplication the hook receives the ID of the source record,
-                            ' not that of the new copy.
+                            ' After a duplication the hook receives the ID of the new copy (OldID,
+                            ' set by ZX_ObjetDupliquer), not that of the source record.
                             Z_Action(Action, DescG.OldID)
                         Case E_Action.ACTI_SS_INSERT_APRES, _
                              E_Action.ACTI_SS_UPDATE_AVANT, _
