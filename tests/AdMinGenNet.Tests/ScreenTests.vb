@@ -72,13 +72,14 @@ Public Class ScreenTests
     <Fact>
     Public Sub LoginWithTheShippedDataEndsInTheExpiryMessage()
         TestSession.Start()
+        InfoMG.DSN = ""
         Using f As New FCONNX01()
             f.Show()
             f.cboDSNList.DataSource = New ArrayList From {New clsComboValue(TestSession.DatabasePath, "AdMinGenNet")}
             f.cboDSNList.DisplayMember = "LIBL"
             f.cboDSNList.ValueMember = "ID"
-            f.txtUser.Text = "ADMIN"
-            f.txtPW.Text = "petanque"
+            TestSession.TypeInto(f.txtUser, "admin")
+            TestSession.TypeInto(f.txtPW, "petanque")
             Click(f.btnOK)
             Assert.Contains(AdMinGenNet.My.Resources.ID554, TestSession.Dialogs)
             Assert.False(db_Connected(0))
