@@ -947,7 +947,10 @@ Public Class cMetaM
             Case TypeOfControl.cpmTextBox, TypeOfControl.cpmD2, TypeOfControl.cpmTextBoxMulti
                 txt.SelectAll()
             Case TypeOfControl.cpmDate, TypeOfControl.cpmTime
+                ' A click places its caret after the focus is given: select again once it is handled,
+                ' as a full mask takes no typed digit at a caret.
                 msk.SelectAll()
+                msk.BeginInvoke(New MethodInvoker(AddressOf msk.SelectAll))
             Case TypeOfControl.cpmComboBox
                 cbo.SelectAll()
         End Select
