@@ -169,7 +169,7 @@ Public Class ScreenTests
     <Fact>
     Public Sub FGENES04_ExecutesAScriptAndStopsOnAFaultyStatement()
         TestSession.Start()
-        Dim f = Assert.IsType(Of FGENES04)(TestSession.OpenScreen("FGENES04"))
+        Dim f = Assert.IsType(Of FGENES04)(TestSession.OpenScreen("FGENES06"))
         f.txtRequ.Text = $"insert into TYPOLO(ID,TYPO,LIBL) values ({db_NextID("TYPOLO")},'ZA','A');" & vbCrLf &
                          $"insert into TYPOLO(ID,TYPO,LIBL) values ({db_NextID("TYPOLO")},'ZB','B');" & vbCrLf & "commit;"
         Click(f.btnExecScript)
