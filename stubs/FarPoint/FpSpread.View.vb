@@ -584,8 +584,11 @@ Namespace FarPoint.Win.Spread
             End If
             editor.Font = If(sheet.Cells(editRow, editColumn).Font, sheet.DefaultFont)
             editor.Bounds = Rectangle.Inflate(CellBounds(editRow, editColumn), -1, -1)
+            ' Enter and Tab reach EditorKeyDown, not the form's default button or its next control; the edit
+            ' ends when the focus has gone out of the grid (under Mono, Leave comes while the editor still has it).
+            AddHandler editor.PreviewKeyDown, Sub(s, e) If e.KeyCode = Keys.Enter OrElse e.KeyCode = Keys.Tab Then e.IsInputKey = True
             AddHandler editor.KeyDown, AddressOf EditorKeyDown
-            AddHandler editor.Leave, Sub() If editor IsNot Nothing AndAlso Not ContainsFocus Then StopCellEditing()
+            AddHandler editor.LostFocus, Sub() If editor IsNot Nothing AndAlso Not ContainsFocus Then StopCellEditing()
             Controls.Add(editor)
             editor.Focus()
         End Sub
@@ -629,9 +632,10 @@ Namespace FarPoint.Win.Spread
             Dim closing = editor
             If closing Is Nothing Then Return
             editor = Nothing
+            Dim hadFocus = closing.ContainsFocus
             Controls.Remove(closing)
             closing.Dispose()
-            Focus()
+            If hadFocus Then Focus()
             Invalidate()
         End Sub
 
