@@ -522,7 +522,7 @@ Namespace FarPoint.Win.Spread
                 Case Keys.Down, Keys.Enter : row += 1
                 Case Keys.Left : column -= 1
                 Case Keys.Right : column += 1
-                Case Keys.Tab : column += If(e.Shift, -1, 1)
+                Case Keys.Tab : If Not NextTabCell(sheet, row, column, If(e.Shift, -1, 1)) Then Return
                 Case Keys.PageUp : row -= VisibleRowCount()
                 Case Keys.PageDown : row += VisibleRowCount()
                 Case Keys.Home : column = 0 : If e.Control Then row = 0
@@ -537,6 +537,28 @@ Namespace FarPoint.Win.Spread
             MoveActiveCell(row, column, e.Shift AndAlso e.KeyCode <> Keys.Tab, False)
             e.Handled = True
         End Sub
+
+        ''' <summary>
+        ''' Where Tab goes: the next shown cell of the row, past a span, else the first (Shift+Tab: the last)
+        ''' of the next shown row; False at the sheet's end.
+        ''' </summary>
+        Private Shared Function NextTabCell(sheet As SheetView, ByRef row As Integer, ByRef column As Integer, direction As Integer) As Boolean
+            Dim r = row, c = column
+            Dim span As CellRange
+            Do
+                c += direction
+                If c < 0 OrElse c >= sheet.ColumnCount Then
+                    Do
+                        r += direction
+                        If r < 0 OrElse r >= sheet.RowCount Then Return False
+                    Loop Until sheet.Rows(r).Visible
+                    c = If(direction > 0, 0, sheet.ColumnCount - 1)
+                End If
+                span = sheet.GetSpanCell(r, c)
+            Loop Until sheet.Columns(c).Visible AndAlso (span Is Nothing OrElse (span.Row = r AndAlso span.Column = c))
+            row = r : column = c
+            Return True
+        End Function
 
         Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
             MyBase.OnKeyPress(e)
