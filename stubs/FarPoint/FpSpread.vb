@@ -1,7 +1,7 @@
 ' Stand-in for the FarPoint Spread grid (FarPoint.Win.Spread and below): not served by any registry.
 ' FpSpread is a WinForms control showing its active sheet: it paints the headers and cells, and raises
 ' CellClick, CellDoubleClick, ButtonClicked, LeaveCell, ComboSelChange and UserZooming on the user's mouse and
-' keys (FpSpread.View.vb). Printing keeps its settings and prints nothing.
+' keys (FpSpread.View.vb). Printing shows a preview or writes a PDF file (Printing.vb), and prints nothing.
 Imports System.ComponentModel
 Imports FarPoint.Win.Spread.Model
 Imports FarPoint.Win.Spread.CellType
@@ -113,22 +113,39 @@ Namespace FarPoint.Win.Spread
             Return SearchFoundFlags.None
         End Function
 
-        ' ---- printing: settings are kept, nothing is printed ----
+        ' ---- printing: a preview shows the sheet's pages, a PDF file holds them; nothing goes to a printer ----
+        Private printPreview As PrintPreviewDialog
         Public Sub SetPrintInfo(info As PrintInfo, sheetIndex As Integer)
             Sheets(sheetIndex).PrintInfo = info
         End Sub
+        ''' <summary>
+        ''' PrintToPdf writes the file PdfFileName; Preview shows the dialog given to SetPrintPreview, its pages
+        ''' in a plain view of the stand-in's own (Mono's preview control asks a printer for them).
+        ''' </summary>
         Public Sub PrintSheet(sheetIndex As Integer)
+            Dim sheet = Sheets(sheetIndex)
+            If sheet.PrintInfo.PrintToPdf Then
+                Call New SheetPages(sheet).SavePdf(sheet.PrintInfo.PdfFileName)
+            ElseIf sheet.PrintInfo.Preview AndAlso printPreview IsNot Nothing Then
+                printPreview.PrintPreviewControl.Visible = False
+                Dim view As New SheetPagesView(sheet) With {.Dock = DockStyle.Fill}
+                printPreview.Controls.Add(view)
+                view.BringToFront()
+                printPreview.ShowDialog()
+            End If
         End Sub
         Public Sub SafePrint(spread As FpSpread, sheetIndex As Integer)
+            spread.PrintSheet(sheetIndex)
         End Sub
-        Public Sub SetPrintPreview(dialog As Object)
+        Public Sub SetPrintPreview(dialog As PrintPreviewDialog)
+            printPreview = dialog
         End Sub
+        ''' <summary>The first row of each page after the first.</summary>
         Public Function GetRowPageBreaks(sheetIndex As Integer) As Integer()
             Return GetRowPageBreaks(sheetIndex, False)
         End Function
         Public Function GetRowPageBreaks(sheetIndex As Integer, recalculate As Boolean) As Integer()
-            Dim sheet = Sheets(sheetIndex)
-            Return Enumerable.Range(0, sheet.RowCount).Where(Function(r) sheet.Rows(r).PageBreak).ToArray()
+            Return New SheetPages(Sheets(sheetIndex)).FirstRows.Skip(1).ToArray()
         End Function
         Public Function GetColumnPageBreaks(sheetIndex As Integer) As Integer()
             Return {}

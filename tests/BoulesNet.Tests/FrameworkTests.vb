@@ -187,7 +187,8 @@ Public Class FrameworkTests
                                         oDefault(f)
                                     End Sub
         ClickMenu("kEditionB")
-        Assert.Empty(TestSession.Dialogs.Where(Function(s) Not s.StartsWith(Trad("Rechercher une édition non contextuelle"))))
+        ' No message besides the search and the edition's preview (titled by the edition).
+        Assert.Empty(TestSession.Dialogs.Where(Function(s) Not s.StartsWith(Trad("Rechercher une édition non contextuelle")) AndAlso s <> "Acteur"))
         Assert.Equal(User.Nom, fEdit.sprdOnglet1.ActiveSheet.GetText(0, 0))
     End Sub
 
