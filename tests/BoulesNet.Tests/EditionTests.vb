@@ -19,7 +19,6 @@ Public Class EditionTests
         db_Exec(0, $"insert into COUREP(ID,ID_COUR,REPE,LIG1,LIG2) values ({db_NextID()},{sCour},1,'2','2')")
         db_Exec(0, $"insert into PROCOU(ID,ID_COUR,ID_PROF) select {db_NextID()},{sCour},ID_PROF from ACTPRO where ID_ACTR={User.ID}")
         db_Commit(0)
-        InfoMG.CheminEditions = Path.GetTempPath().TrimEnd("/"c)
         Dim oTemplate As New FarPoint.Win.Spread.FpSpread
         oTemplate.Sheets.Add(New FarPoint.Win.Spread.SheetView With {.RowCount = 2, .ColumnCount = 1})
         oTemplate.ActiveSheet.Columns(0).Width = 250

@@ -175,7 +175,6 @@ Public Class FrameworkTests
         db_Exec(0, $"insert into COURRI(ID,LIBL,FICH,FORMJOKE,REQU2,CONTEXTU,TYPE,PROD_MG) values ({sCour},'Acteur','TESTEDIT','11',{db_Format("select 1,NOM from ACTEUR where ID=" & User.ID)},'N','E','BOULES')")
         db_Exec(0, $"insert into PROCOU(ID,ID_COUR,ID_PROF) select {db_NextID()},{sCour},ID_PROF from ACTPRO where ID_ACTR={User.ID}")
         db_Commit(0)
-        InfoMG.CheminEditions = Path.GetTempPath().TrimEnd("/"c)
         Dim oTemplate As New FarPoint.Win.Spread.SheetView With {.RowCount = 1, .ColumnCount = 1}
         oTemplate.SetText(0, 0, "%12%")
         oTemplate.Save(Path.Combine(InfoMG.CheminEditions, "TESTEDIT.SP7"), False)
