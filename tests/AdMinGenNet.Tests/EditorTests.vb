@@ -5,10 +5,6 @@ Imports AdMinGenNet
 ''' <summary>FEDIT001, the editions' editor, opened from the main window through the program's dispatch.</summary>
 Public Class EditorTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     <Fact>
     Public Sub FEDIT001_SavesAContextualEditionThenReloadsAndModifiesItsQuery()
         TestSession.Start()

@@ -7,10 +7,6 @@ Imports AdMinGenNet
 ''' </summary>
 Public Class ParamTimeTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Hands a window message to a control as the system does on user input.</summary>
     Private Shared Sub Send(oCtl As Control, iMsg As Integer, iWParam As Integer, iLParam As Integer)
         Dim m As Message = Message.Create(oCtl.Handle, iMsg, New IntPtr(iWParam), New IntPtr(iLParam))

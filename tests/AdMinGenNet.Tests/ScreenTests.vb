@@ -7,10 +7,6 @@ Imports AdMinGenNet
 ''' </summary>
 Public Class ScreenTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>Opens a screen with a new record (its search window answered with Créer).</summary>
     Private Shared Function OpenNew(Of T As FBASE001)(sCode As String) As T
         TestSession.DialogHandler = Sub(d)

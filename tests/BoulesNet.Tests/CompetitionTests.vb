@@ -11,24 +11,12 @@ Public Class CompetitionTests
     ''' <summary>Messages containing this text are answered No, the others Yes.</summary>
     Private Shared msNo As String = ""
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Sub ClickPied(f As FBASE001, sButton As String)
-        Click(DirectCast(f.Controls("pnlPied").Controls(sButton), Button))
-    End Sub
-
     ''' <summary>A double click on a row of a grid, as its CellDoubleClick handlers receive it.</summary>
     Private Shared Sub DoubleClick(oSpread As FarPoint.Win.Spread.FpSpread, iRow As Integer)
         oSpread.ActiveSheet.SetActiveCell(iRow, 0)
         Dim d As [Delegate] = DirectCast(GetType(FarPoint.Win.Spread.FpSpread).GetField("CellDoubleClickEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oSpread), [Delegate])
         d.DynamicInvoke(oSpread, New FarPoint.Win.Spread.CellClickEventArgs(iRow, 0, 0, 0, MouseButtons.Left, False, False))
     End Sub
-
-    Private Shared Function Champ(f As FBASE001, sTag As String) As T_ChampsEcran
-        Return DirectCast(GetType(FBASE001).GetField("ChampsEcran", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Dictionary(Of String, T_ChampsEcran))(sTag)
-    End Function
 
     Private Shared Function Nomenc(sTypo As String, sNome As String) As String
         Return db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}")

@@ -8,10 +8,6 @@ Imports BoulesNet
 ''' </summary>
 Public Class CompetitionTests2
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     Private Shared Function Nomenc(sTypo As String, sNome As String) As String
         Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}"))
     End Function

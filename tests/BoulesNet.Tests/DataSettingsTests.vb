@@ -7,14 +7,6 @@ Imports BoulesNet
 ''' </summary>
 Public Class DataSettingsTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function Champ(f As FBASE001, sTag As String) As T_ChampsEcran
-        Return DirectCast(GetType(FBASE001).GetField("ChampsEcran", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Dictionary(Of String, T_ChampsEcran))(sTag)
-    End Function
-
     Private Shared Function Nomenc(sTypo As String, sNome As String) As String
         Return db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}")
     End Function

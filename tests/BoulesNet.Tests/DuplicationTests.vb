@@ -7,14 +7,6 @@ Imports BoulesNet
 ''' </summary>
 Public Class DuplicationTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Sub ClickPied(f As FBASE001, sButton As String)
-        Click(DirectCast(f.Controls("pnlPied").Controls(sButton), Button))
-    End Sub
-
     Private Shared Function Nomenc(sTypo As String, sNome As String) As String
         Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}"))
     End Function

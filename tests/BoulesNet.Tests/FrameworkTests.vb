@@ -9,10 +9,6 @@ Imports BoulesNet
 Public Class FrameworkTests
 
     ''' <summary>A button's Click as the user raises it, also on a window that is not shown.</summary>
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     Private Shared Sub ClickMenu(sKey As String)
         cMenuHeader.MnuMG_MnuFindSubMenu(0, sKey).PerformClick()
     End Sub

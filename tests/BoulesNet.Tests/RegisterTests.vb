@@ -7,10 +7,6 @@ Imports BoulesNet
 ''' </summary>
 Public Class RegisterTests
 
-    Private Shared Sub Click(oButton As Button)
-        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
-    End Sub
-
     ''' <summary>A key pressed on a control, as the user raises it.</summary>
     Private Shared Sub Press(oCtl As Control, eKey As Keys)
         GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oCtl, {New KeyEventArgs(eKey)})

@@ -152,6 +152,21 @@ Friend Module TestSession
         Return Nothing
     End Function
 
+    ''' <summary>A click on the button, as its Click handlers receive it (enabled or not).</summary>
+    Public Sub Click(oButton As Button)
+        GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oButton, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>A click on a button of the screen's foot panel (pnlPied), named as in its designer.</summary>
+    Public Sub ClickPied(f As FBASE001, sButton As String)
+        Click(DirectCast(f.Controls("pnlPied").Controls(sButton), Button))
+    End Sub
+
+    ''' <summary>The framework's description of the screen's field whose tag is given.</summary>
+    Public Function Champ(f As FBASE001, sTag As String) As T_ChampsEcran
+        Return DirectCast(GetType(FBASE001).GetField("ChampsEcran", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Dictionary(Of String, T_ChampsEcran))(sTag)
+    End Function
+
     ''' <summary>Types the text into the box key by key (WM_CHAR), as the user does: the box's casing applies.</summary>
     Public Sub TypeInto(oBox As TextBox, sText As String)
         Dim oWndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
