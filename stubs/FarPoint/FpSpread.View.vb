@@ -66,6 +66,7 @@ Namespace FarPoint.Win.Spread
         Private Function LayoutRows(sheet As SheetView, start As Integer, limit As Integer) As List(Of Slot)
             Dim result As New List(Of Slot)
             Dim r = 0
+            firstRow = Math.Max(0, Math.Min(firstRow, LastTopRow(sheet)))
             While r < sheet.RowCount AndAlso start < limit
                 If r = sheet.FrozenRowCount AndAlso firstRow > r Then r = Math.Min(firstRow, sheet.RowCount - 1)
                 If sheet.Rows(r).Visible Then
@@ -75,6 +76,18 @@ Namespace FarPoint.Win.Spread
                 r += 1
             End While
             Return result
+        End Function
+
+        ''' <summary>The top row that brings the last row to the bottom edge: scrolling stops there, as the scroll bar does.</summary>
+        Private Function LastTopRow(sheet As SheetView) As Integer
+            Dim room = DataBounds().Bottom - [End](ColumnHeaderSlots(sheet)) - Enumerable.Range(0, Math.Min(sheet.FrozenRowCount, sheet.RowCount)).Where(Function(r) sheet.Rows(r).Visible).Sum(Function(r) CInt(sheet.Rows(r).Height))
+            Dim top = sheet.RowCount
+            Do While top > sheet.FrozenRowCount
+                If sheet.Rows(top - 1).Visible Then room -= CInt(sheet.Rows(top - 1).Height)
+                If room < 0 Then Exit Do
+                top -= 1
+            Loop
+            Return Math.Min(top, sheet.RowCount - 1)
         End Function
 
         Private Function LayoutColumns(sheet As SheetView, start As Integer, limit As Integer) As List(Of Slot)
