@@ -531,10 +531,8 @@ Namespace FarPoint.Win.Spread
             If e.Handled OrElse sheet Is Nothing Then Return
             Dim row = sheet.ActiveRowIndex, column = sheet.ActiveColumnIndex
             Select Case e.KeyCode
-                Case Keys.Up : row -= 1
-                Case Keys.Down, Keys.Enter : row += 1
-                Case Keys.Left : column -= 1
-                Case Keys.Right : column += 1
+                Case Keys.Up, Keys.Down, Keys.Enter : If Not NextShownRow(sheet, row, If(e.KeyCode = Keys.Up, -1, 1)) Then Return
+                Case Keys.Left, Keys.Right : If Not NextTabCell(sheet, row, column, If(e.KeyCode = Keys.Left, -1, 1)) OrElse row <> sheet.ActiveRowIndex Then Return
                 Case Keys.Tab : If Not NextTabCell(sheet, row, column, If(e.Shift, -1, 1)) Then Return
                 Case Keys.PageUp : row -= VisibleRowCount()
                 Case Keys.PageDown : row += VisibleRowCount()
@@ -553,7 +551,7 @@ Namespace FarPoint.Win.Spread
 
         ''' <summary>
         ''' Where Tab goes: the next shown cell of the row, past a span, else the first (Shift+Tab: the last)
-        ''' of the next shown row; False at the sheet's end.
+        ''' of the next shown row; False at the sheet's end. The arrows go where it goes within the row.
         ''' </summary>
         Private Shared Function NextTabCell(sheet As SheetView, ByRef row As Integer, ByRef column As Integer, direction As Integer) As Boolean
             Dim r = row, c = column
@@ -561,15 +559,23 @@ Namespace FarPoint.Win.Spread
             Do
                 c += direction
                 If c < 0 OrElse c >= sheet.ColumnCount Then
-                    Do
-                        r += direction
-                        If r < 0 OrElse r >= sheet.RowCount Then Return False
-                    Loop Until sheet.Rows(r).Visible
+                    If Not NextShownRow(sheet, r, direction) Then Return False
                     c = If(direction > 0, 0, sheet.ColumnCount - 1)
                 End If
                 span = sheet.GetSpanCell(r, c)
             Loop Until sheet.Columns(c).Visible AndAlso (span Is Nothing OrElse (span.Row = r AndAlso span.Column = c))
             row = r : column = c
+            Return True
+        End Function
+
+        ''' <summary>The next shown row up or down (Up, Down, Enter and Tab past the row's end); False at the sheet's end.</summary>
+        Private Shared Function NextShownRow(sheet As SheetView, ByRef row As Integer, direction As Integer) As Boolean
+            Dim r = row
+            Do
+                r += direction
+                If r < 0 OrElse r >= sheet.RowCount Then Return False
+            Loop Until sheet.Rows(r).Visible
+            row = r
             Return True
         End Function
 

@@ -52,4 +52,21 @@ Public Class GridViewTests
         Assert.Equal(0, oSheet.ActiveRowIndex)
     End Sub
 
+    <Fact>
+    Public Sub FSERVIC1_RightFromTheValueColumn_StaysOffTheHiddenColumn()
+        TestSession.Start()
+        Dim iColumn As Integer = -1
+        TestSession.DialogHandler = Sub(d)
+                                        Dim s As FSERVIC1 = TryCast(d, FSERVIC1)
+                                        If s IsNot Nothing AndAlso iColumn < 0 Then
+                                            ' The search window opens on the first criterion's value; Right has no shown column to go to.
+                                            Raise(s.sprdCriteres, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                                            iColumn = s.sprdCriteres.ActiveSheet.ActiveColumnIndex
+                                        End If
+                                        d.Close()
+                                    End Sub
+        TestSession.OpenScreen("FCLUBS01")
+        Assert.Equal(1, iColumn)
+    End Sub
+
 End Class
