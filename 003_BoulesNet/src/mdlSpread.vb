@@ -2040,4 +2040,32 @@ Friend Module mdlSpread
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Excel export (Shift-F5) of a "P" tab, a record's page: the grid that has the focus, else the
+    ''' first visible grid of the window, is saved as mdlMiniGene.SpreadExcel saves a grid tab. Both
+    ''' programs' mdlMG.SpreadExcel hand their "P" tabs here.
+    ''' </summary>
+    Friend Sub SpreadExcelPage(DescG As T_ContexteG)
+
+        Dim fpS As FarPoint.Win.Spread.FpSpread = If(TryCast(DescG.Frm.ActiveControl, FarPoint.Win.Spread.FpSpread), FirstSpread(DescG.Frm))
+        If fpS Is Nothing Then Exit Sub
+        Using dlgF As New SaveFileDialog With {.Title = Trad("Exporter le Spread sous Excel"), .InitialDirectory = InfoMG.LastDirUsed,
+                                               .FileName = $"{DescG.CodeOuti}_{fpS.Name}.xls", .Filter = "Excel (*.xls)|*.xls"}
+            If dlgF.ShowDialog() = DialogResult.OK Then
+                fpS.SaveExcel(dlgF.FileName, FarPoint.Excel.ExcelSaveFlags.SaveCustomColumnHeaders)
+                InfoMG.LastDirUsed = IO.Path.GetDirectoryName(dlgF.FileName)
+            End If
+        End Using
+
+    End Sub
+
+    Private Function FirstSpread(oParent As Control) As FarPoint.Win.Spread.FpSpread
+        For Each oCtl As Control In oParent.Controls
+            If oCtl.Visible AndAlso TypeOf oCtl Is FarPoint.Win.Spread.FpSpread Then Return DirectCast(oCtl, FarPoint.Win.Spread.FpSpread)
+            Dim fpS As FarPoint.Win.Spread.FpSpread = FirstSpread(oCtl)
+            If fpS IsNot Nothing Then Return fpS
+        Next
+        Return Nothing
+    End Function
+
 End Module
