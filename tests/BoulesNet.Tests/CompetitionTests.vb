@@ -18,19 +18,7 @@ Public Class CompetitionTests
         d.DynamicInvoke(oSpread, New FarPoint.Win.Spread.CellClickEventArgs(iRow, 0, 0, 0, MouseButtons.Left, False, False))
     End Sub
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}")
-    End Function
-
     ''' <summary>A Swiss association with one official club; returns the club's ID.</summary>
-    Private Shared Function NewClub() As String
-        Dim sCant As String = db_NextID(), sClub As String = db_NextID()
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
-        db_Commit(0)
-        Return sClub
-    End Function
-
     ''' <summary>FBOULE01 opened on a new seniors competition of today of type sType with iNbEqui teams not drawn.</summary>
     Private Shared Function OpenConcours(sType As String, iNbEqui As Integer) As FBOULE01
         Dim sClub As String = NewClub(), sConc As String = db_NextID()

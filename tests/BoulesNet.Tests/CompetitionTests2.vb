@@ -8,18 +8,7 @@ Imports BoulesNet
 ''' </summary>
 Public Class CompetitionTests2
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}"))
-    End Function
-
     ''' <summary>A Swiss association with one official club; returns the club's ID.</summary>
-    Private Shared Function NewClub() As String
-        Dim sCant As String = db_NextID("CONCOU"), sClub As String = db_NextID("CONCOU")
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
-        Return sClub
-    End Function
-
     ''' <summary>A licensed player of the club, valid from 2000 on.</summary>
     Private Shared Sub NewPlayer(sClub As String, sNom As String, sLice As String)
         Dim sJoue As String = db_NextID("JOUEUR")
@@ -31,8 +20,8 @@ Public Class CompetitionTests2
     Private Shared Function NewConcours(sClub As String, sType As String, sNatu As String, iNbEqui As Integer) As String
         Dim sConc As String = db_NextID("CONCOU")
         db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP)
-                     values ({sConc},{db_Format(gdDateSyst)},'Test',{sClub},16,'N',1,'N',{Nomenc("TYPECONCOU", sType)},{Nomenc("GENRCONCOU", "A")},
-                     {Nomenc("CATECONCOU", "SENIORS")},{Nomenc("CLASCONCOU", "PROPAGANDE")},{Nomenc("NATUCONCOU", sNatu)},'N',0,1,'N','N',0)")
+                     values ({sConc},{db_Format(gdDateSyst)},'Test',{sClub},16,'N',1,'N',{db_FormatID(Nomenc("TYPECONCOU", sType))},{db_FormatID(Nomenc("GENRCONCOU", "A"))},
+                     {db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "PROPAGANDE"))},{db_FormatID(Nomenc("NATUCONCOU", sNatu))},'N',0,1,'N','N',0)")
         For i As Integer = 1 To iNbEqui
             db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,MITI,DISQUALI,QUAL,TIRAPOUL) values ({db_NextID("EQUIPE")},{sConc},'EQUIPE {i}','EQUIPE {i}',{sClub},'N','N','N',{i})")
         Next

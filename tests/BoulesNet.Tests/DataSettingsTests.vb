@@ -7,10 +7,6 @@ Imports BoulesNet
 ''' </summary>
 Public Class DataSettingsTests
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}")
-    End Function
-
     ''' <summary>An item of the main window's menus or tool bars, found by its key (Tag).</summary>
     Private Shared Function MenuItem(oItems As ToolStripItemCollection, sKey As String) As ToolStripItem
         For Each oItem As ToolStripItem In oItems
@@ -38,10 +34,7 @@ Public Class DataSettingsTests
     <Fact>
     Public Sub FBOULE01_KeepsTheBuchholzTickOfASwissCompetition()
         TestSession.Start()
-        Dim sCant As String = db_NextID(), sClub As String = db_NextID()
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
-        db_Commit(0)
+        Dim sClub As String = NewClub()
         Dim f As FBOULE01 = Assert.IsType(Of FBOULE01)(TestSession.OpenScreen("FBOULE01"))
         f.txtLibl.Text = "Suisse"
         f.cboType.SelectedIndex = Champ(f, "cboType").IDCombo.IndexOf(Nomenc("TYPECONCOU", "SYSTSUIS"))
@@ -63,9 +56,7 @@ Public Class DataSettingsTests
         ' Round 1: 1 beats 2 13-12, 3 beats 4 13-0; round 2: 2 beats 3 13-12, 1 beats 4 13-0. Teams 2 and 3 have
         ' one win each; 3 leads on goals (+12 against 0), 2 on Buchholz (its opponents won 3 against 1).
         TestSession.Start()
-        Dim sCant As String = db_NextID("CONCOU"), sClub As String = db_NextID("CONCOU"), sConc As String = db_NextID("CONCOU"), sPoul As String = db_NextID("POULES")
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        Dim sClub As String = NewClub(), sConc As String = db_NextID("CONCOU"), sPoul As String = db_NextID("POULES")
         db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP,TOURSYSTSUIS,BUCHHOLZ)
                      values ({sConc},{db_Format(gdDateSyst)},'Test',{sClub},16,'N',1,'N',{db_FormatID(Nomenc("TYPECONCOU", "SYSTSUIS"))},{db_FormatID(Nomenc("GENRCONCOU", "A"))},
                      {db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "PROPAGANDE"))},{db_FormatID(Nomenc("NATUCONCOU", "TRIPLETTE"))},'N',0,1,'O','N',0,2,'O')")
@@ -94,9 +85,7 @@ Public Class DataSettingsTests
     Public Sub FBOULE10_GroupMatchQuestionsNameTheTeams()
         ' A group of three whose first round is drawn (MATGRO) and not yet created: 1 meets 2, 3 has no opponent.
         TestSession.Start()
-        Dim sCant As String = db_NextID("CONCOU"), sClub As String = db_NextID("CONCOU"), sConc As String = db_NextID("CONCOU"), sPoul As String = db_NextID("POULES")
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        Dim sClub As String = NewClub(), sConc As String = db_NextID("CONCOU"), sPoul As String = db_NextID("POULES")
         db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP,NBREPOUL3,NBREPOUL4)
                      values ({sConc},{db_Format(gdDateSyst)},'Groupes',{sClub},16,'N',1,'N',{db_FormatID(Nomenc("TYPECONCOU", "GROUPES"))},{db_FormatID(Nomenc("GENRCONCOU", "A"))},
                      {db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "PROPAGANDE"))},{db_FormatID(Nomenc("NATUCONCOU", "TRIPLETTE"))},'N',0,1,'O','N',0,3,0)")

@@ -7,20 +7,14 @@ Imports BoulesNet
 ''' </summary>
 Public Class DuplicationTests
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}"))
-    End Function
-
     ''' <summary>A pool competition of today, genre sGenr, linked to sLiee (or NULL), with iNbEqui teams drawn 1 to n.</summary>
     Private Shared Function NewConcours(sGenr As String, sLiee As String, iNbEqui As Integer) As String
-        Dim sCant As String = db_NextID(), sClub As String = db_NextID(), sConc As String = db_NextID()
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        Dim sClub As String = NewClub(), sConc As String = db_NextID()
         db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,QUALBASE,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP,ID_CONCLIEA)
-                     values ({sConc},{db_Format(gdDateSyst)},'Test {sGenr}',{sClub},4,'N',0,'N','N',{Nomenc("TYPECONCOU", "POULES")},{Nomenc("GENRCONCOU", sGenr)},
-                     {Nomenc("CATECONCOU", "SENIORS")},{Nomenc("CLASCONCOU", "PROPAGANDE")},{Nomenc("NATUCONCOU", "DOUBLETTE")},'N',0,1,'N','N',0,{sLiee})")
+                     values ({sConc},{db_Format(gdDateSyst)},'Test {sGenr}',{sClub},4,'N',0,'N','N',{db_FormatID(Nomenc("TYPECONCOU", "POULES"))},{db_FormatID(Nomenc("GENRCONCOU", sGenr))},
+                     {db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "PROPAGANDE"))},{db_FormatID(Nomenc("NATUCONCOU", "DOUBLETTE"))},'N',0,1,'N','N',0,{sLiee})")
         For i As Integer = 1 To iNbEqui
-            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,ID_CANT,MITI,DISQUALI,QUAL,TIRAPOUL) values ({db_NextID()},{sConc},'EQUIPE {i}','EQUIPE {i}',{sClub},{sCant},'N','N','N',{i})")
+            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,ID_CANT,MITI,DISQUALI,QUAL,TIRAPOUL) select {db_NextID()},{sConc},'EQUIPE {i}','EQUIPE {i}',ID,ID_CANT,'N','N','N',{i} from CLUBS where ID={sClub}")
         Next
         Return sConc
     End Function

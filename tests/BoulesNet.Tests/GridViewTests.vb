@@ -11,14 +11,12 @@ Public Class GridViewTests
     <Fact>
     Public Sub FBOULE01_BackFromANewTeam_TheEquipesGridShowsItsFirstTeamAtTheTop()
         TestSession.Start()
-        Dim sCant As String = db_NextID(), sClub As String = db_NextID(), sConc As String = db_NextID()
-        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Geneve','O')")
-        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        Dim sClub As String = NewClub(), sConc As String = db_NextID()
         db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,BASE,MITI,TIRAAUTO,SCOR13,QUALBASE,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,RECUPERDPOUL,TOURFINAPOUL,ELIMTOURCADR,VALI,TERM,GESTTEMP)
                      select {sConc},{db_Format(gdDateSyst)},'Test',{sClub},4,'O',0,'N','N',T.ID,G.ID,C.ID,K.ID,N.ID,'N',0,1,'N','N',0 from NOMENC T,NOMENC G,NOMENC C,NOMENC K,NOMENC N
                      where T.NOME='POULES' and G.NOME='A' and G.TYPO='GENRCONCOU' and C.NOME='SENIORS' and K.NOME='PROPAGANDE' and N.NOME='DOUBLETTE'")
         For i As Integer = 1 To 3
-            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,ID_CANT,MITI,DISQUALI,QUAL) values ({db_NextID()},{sConc},'EQUIPE {i}','EQUIPE {i}',{sClub},{sCant},'N','N','N')")
+            db_Exec(0, $"insert into EQUIPE(ID,ID_CONCOURS,CHEFEQUI,NOM_JOUE,ID_CLUB,ID_CANT,MITI,DISQUALI,QUAL) select {db_NextID()},{sConc},'EQUIPE {i}','EQUIPE {i}',ID,ID_CANT,'N','N','N' from CLUBS where ID={sClub}")
         Next
         db_Exec(0, $"insert into JOUEUR(ID,NOM,PREN,SEXE,ANNENAIS) values ({db_NextID()},'ZULU','Jean','M',1980)")
         db_Exec(0, $"insert into JOUCLU(ID,ID_JOUE,ID_CLUB,NUME,LICE,CATE,SUIS,CONG,DATEENTR,DATEVALIDEBU,DATEVALIFIN)

@@ -97,14 +97,10 @@ Public Class RegisterTests
         Return sJouclu
     End Function
 
-    Private Shared Function Nomenc(sTypo As String, sNome As String) As String
-        Return db_FormatID(db_Select(0, $"select ID from NOMENC where TYPO='{sTypo}' and NOME='{sNome}'"))
-    End Function
-
     ''' <summary>A competition of the club on the given date.</summary>
     Private Shared Function NewConcours(sClub As String, sLibl As String, dDate As Date, Optional sNatu As String = "TRIPLETTE") As String
         Dim sConc As String = db_NextID()
-        db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,STATPART,TOURFINAPOUL) values ({sConc},{db_Format(dDate.ToString(MASQUE_DATE))},'{sLibl}',{sClub},{Nomenc("TYPECONCOU", "POULES")},{Nomenc("GENRCONCOU", "A")},{Nomenc("CATECONCOU", "SENIORS")},{Nomenc("CLASCONCOU", "CANTONAL")},{Nomenc("NATUCONCOU", sNatu)},'O',0)")
+        db_Exec(0, $"insert into CONCOU(ID,DATECONC,LIBL,ID_CLUB,ID_TYPE,ID_GENR,ID_CATE,ID_CLAS,ID_NATU,STATPART,TOURFINAPOUL) values ({sConc},{db_Format(dDate.ToString(MASQUE_DATE))},'{sLibl}',{sClub},{db_FormatID(Nomenc("TYPECONCOU", "POULES"))},{db_FormatID(Nomenc("GENRCONCOU", "A"))},{db_FormatID(Nomenc("CATECONCOU", "SENIORS"))},{db_FormatID(Nomenc("CLASCONCOU", "CANTONAL"))},{db_FormatID(Nomenc("NATUCONCOU", sNatu))},'O',0)")
         db_Commit(0)
         Return sConc
     End Function

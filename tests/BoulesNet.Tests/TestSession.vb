@@ -167,6 +167,20 @@ Friend Module TestSession
         Return DirectCast(GetType(FBASE001).GetField("ChampsEcran", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Dictionary(Of String, T_ChampsEcran))(sTag)
     End Function
 
+    ''' <summary>The ID of a nomenclature's entry (NOMENC), as the screens' combos hold it.</summary>
+    Public Function Nomenc(sTypo As String, sNome As String) As String
+        Return db_Select(0, $"select ID from NOMENC where TYPO={db_Format(sTypo)} and NOME={db_Format(sNome)}")
+    End Function
+
+    ''' <summary>A Swiss association (GE) with one official club, La Boule, committed; returns the club's ID.</summary>
+    Public Function NewClub() As String
+        Dim sCant As String = db_NextID(), sClub As String = db_NextID()
+        db_Exec(0, $"insert into ASSCAN(ID,NUME,CODE,CANT,NOM,SUIS) values ({sCant},1,'GE','GE','Genève','O')")
+        db_Exec(0, $"insert into CLUBS(ID,ID_CANT,NUME,NOM,SUIS,OFFICIEL,CONG,DATEENTR) values ({sClub},{sCant},1,'La Boule','O','O','N',DateSerial(2000,1,1))")
+        db_Commit(0)
+        Return sClub
+    End Function
+
     ''' <summary>Types the text into the box key by key (WM_CHAR), as the user does: the box's casing applies.</summary>
     Public Sub TypeInto(oBox As TextBox, sText As String)
         Dim oWndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
