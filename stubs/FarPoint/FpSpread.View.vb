@@ -68,7 +68,7 @@ Namespace FarPoint.Win.Spread
             Dim r = 0
             firstRow = Math.Max(0, Math.Min(firstRow, LastTopRow(sheet)))
             While r < sheet.RowCount AndAlso start < limit
-                If r = sheet.FrozenRowCount AndAlso firstRow > r Then r = Math.Min(firstRow, sheet.RowCount - 1)
+                If r = sheet.FrozenRowCount AndAlso firstRow > r Then r = firstRow
                 If sheet.Rows(r).Visible Then
                     result.Add(New Slot With {.Index = r, .Start = start, .Size = CInt(sheet.Rows(r).Height)})
                     start += CInt(sheet.Rows(r).Height)
