@@ -413,7 +413,7 @@ Friend Class FGENES04
                         .AppendText(System.IO.File.ReadAllText(Files(i), System.Text.Encoding.UTF7))
                     End If
                     ' Remembers the folder of the first file even when its extension was rejected.
-                    If (i = 0) Then InfoMG.LastDirUsed = Files(0).Substring(0, Files(0).LastIndexOf("\"))
+                    If (i = 0) Then InfoMG.LastDirUsed = IO.Path.GetDirectoryName(Files(0))
                 Next
             End With
             If (txtRequ.Visible) Then txtRequ.Focus()

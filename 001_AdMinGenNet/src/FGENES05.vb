@@ -494,7 +494,7 @@ Public Class FGENES05
                         File.AppendAllText(InfoMG.LastDirUsed & ".crc", cd(ckfile.ToString))
 
                         ' Keeps only the folder, so the next save dialog opens there.
-                        InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+                        InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
                     End If
                 End With
                 sciScript.Focus()

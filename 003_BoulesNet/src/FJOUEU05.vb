@@ -486,7 +486,7 @@ Friend Class FJOUEU05
             ' saving, so the next dialog opens there.
             InfoMG.LastDirUsed = dlgSave.FileName
             GetSprdOnglet(Branche, ID_ONGLEXCL).SaveExcel(InfoMG.LastDirUsed, ExcelSaveFlags.SaveCustomRowHeaders)
-            InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+            InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
         End If
     End Sub
 
@@ -512,7 +512,7 @@ Friend Class FJOUEU05
                 .Sheets(0).PrintInfo = w_PrintInfo
                 .PrintSheet(0)
             End With
-            InfoMG.LastDirUsed = InfoMG.LastDirUsed.Substring(0, InfoMG.LastDirUsed.LastIndexOf("\"))
+            InfoMG.LastDirUsed = IO.Path.GetDirectoryName(InfoMG.LastDirUsed)
         End If
     End Sub
 

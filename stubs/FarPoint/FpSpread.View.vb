@@ -525,6 +525,11 @@ Namespace FarPoint.Win.Spread
             Return MyBase.IsInputKey(keyData)
         End Function
 
+        ''' <summary>A typed character is the active cell's input, not a menu's access key.</summary>
+        Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+            Return Not Char.IsControl(charCode) OrElse MyBase.IsInputChar(charCode)
+        End Function
+
         Protected Overrides Sub OnKeyDown(e As KeyEventArgs)
             MyBase.OnKeyDown(e)
             Dim sheet = ActiveSheet

@@ -115,6 +115,23 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
+    Public Sub LockAndUnlockAfterAClosedSearch_BringBackTheMenusAndTheOpenWindow()
+        TestSession.Start()
+        Dim b As Integer = OpenBranch("FGENES06")
+        ' Clubs > Gérer un club, its search closed with Fermer: the club screen's branch is closed.
+        TestSession.DialogHandler = Sub(d) If TypeOf d Is FSERVIC1 Then Click(DirectCast(d, FSERVIC1).btnFermer) Else TestSession.Dialogs.Add(d.Text) : d.Close()
+        ClickMenu("FCLUBS01")
+        ClickMenu("kVerrouiller")
+        TestSession.TypeInto(Main.txtUser, "ADMIN")
+        TestSession.TypeInto(Main.txtPW, "petanque")
+        Click(Main.btnUnlock)
+        Assert.False(gbVerr)
+        Assert.True(cMenuHeader.MnuMG_MnuFindSubMenu(0, "kVerrouiller").Enabled)
+        Assert.True(fDescG(b).Frm.Visible)
+        Assert.Empty(TestSession.Dialogs)
+    End Sub
+
+    <Fact>
     Public Sub CloseAllClosesEveryBranch()
         TestSession.Start()
         Dim b1 As Integer = OpenBranch("FGENES06")

@@ -36,4 +36,22 @@ Public Class GridEditTests
         Assert.Equal({"Boule des Paquis"}, sFound)
     End Sub
 
+    <Fact>
+    Public Sub FJOUEU02_CommentTypedFromItsAccessKeyLetter_LandsInTheCellAndOpensNoMenu()
+        TestSession.Start()
+        db_Exec(0, $"insert into RETLIC(ID,NOM,PREN,DATEDEBU) values ({db_NextID()},'BERNARD','Luc',DateSerial(2020,1,1))")
+        db_Commit(0)
+        Dim f As FJOUEU02 = Assert.IsType(Of FJOUEU02)(TestSession.OpenScreen("FJOUEU02"))
+        Click(f.btnOngletModifier0)
+        ' "Cotisation" typed in the comment cell with no editor open: C is the access key of Commandes.
+        f.sprdOnglet0.ActiveSheet.SetActiveCell(0, 7)
+        f.sprdOnglet0.Focus()
+        TestSession.TypeInto(f.sprdOnglet0, "C")
+        TestSession.TypeInto(f.sprdOnglet0.Controls.OfType(Of TextBox).Single(), "otisation")
+        Assert.DoesNotContain(Main.pnlHeaderMenu.Controls.OfType(Of MenuStrip).SelectMany(Function(m) m.Items.OfType(Of ToolStripMenuItem)), Function(i) i.DropDown.Visible)
+        f.btnOngletModifier0.Focus()
+        Click(f.btnOngletModifier0)
+        Assert.Equal("Cotisation", db_Select(0, "select COMM from RETLIC where NOM='BERNARD'"))
+    End Sub
+
 End Class

@@ -181,11 +181,15 @@ Friend Module TestSession
         Return sClub
     End Function
 
-    ''' <summary>Types the text into the box key by key (WM_CHAR), as the user does: the box's casing applies.</summary>
-    Public Sub TypeInto(oBox As TextBox, sText As String)
-        Dim oWndProc As MethodInfo = GetType(TextBox).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+    ''' <summary>
+    ''' Types the text into the control key by key (WM_CHAR) as the message loop hands it on: what its
+    ''' preprocessing (a menu's access key) does not take goes to the control; the box's casing applies.
+    ''' </summary>
+    Public Sub TypeInto(oBox As Control, sText As String)
+        Dim oWndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
         For Each c As Char In sText
-            oWndProc.Invoke(oBox, {Message.Create(oBox.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+            Dim m As Message = Message.Create(oBox.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)
+            If oBox.PreProcessControlMessage(m) <> PreProcessControlState.MessageProcessed Then oWndProc.Invoke(oBox, {m})
         Next
     End Sub
 
