@@ -441,7 +441,7 @@ Module mdlFenetres
                 db_ConnXClose(DGTree)
                 K_LanceActionMain(E_Action.MAIN_WINDOWS_REMOVE_BAR, DGTree)
                 dDescG.Remove(DGTree)
-                ' The main window's Activated, which Mono does not raise once a modal window closes, leaves the closed branch.
+                ' The main window's Activated leaves the closed branch; Mono does not raise it once a modal window closes.
                 If FMAIN001.Branche = DGTree Then K_LanceActionMain(E_Action.MAIN_ACTIVE_G, 0)
                 K_LanceActionMain(E_Action.MAIN_MENU, 0)
                 FMAIN001.BringToFront()
