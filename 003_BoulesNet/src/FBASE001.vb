@@ -61,6 +61,15 @@ Public Class FBASE001
         End Get
     End Property
 
+    ' Mono ignores CS_NOCLOSE: its close box and Alt+F4 send WM_SYSCOMMAND SC_CLOSE, then WM_CLOSE. Both
+    ' are dropped, so they do nothing, as on Windows; Close() sends WM_CLOSE alone and still closes.
+    Private mbCloseBox As Boolean
+    Protected Overrides Sub WndProc(ByRef m As Message)
+        If m.Msg = &H112 AndAlso (m.WParam.ToInt64() And &HFFF0) = &HF060 Then mbCloseBox = True : Exit Sub
+        If m.Msg = &H10 AndAlso mbCloseBox Then mbCloseBox = False : Exit Sub
+        MyBase.WndProc(m)
+    End Sub
+
 #Region " Actions "
 
     ''' <summary>

@@ -622,7 +622,7 @@ Namespace FarPoint.Win.Spread
             Else
                 Dim text = TryCast(cellType, TextCellType)
                 Dim box As New TextBox With {.BorderStyle = BorderStyle.None, .Multiline = text IsNot Nothing AndAlso text.Multiline,
-                                             .Text = If(typed, sheet.GetText(editRow, editColumn))}
+                                             .Text = If(typed, If(AllowUserFormulas AndAlso Not String.IsNullOrEmpty(sheet.Cells(editRow, editColumn).Formula), "=" & sheet.Cells(editRow, editColumn).Formula, sheet.GetText(editRow, editColumn)))}
                 If text IsNot Nothing AndAlso text.MaxLength > 0 Then box.MaxLength = text.MaxLength
                 If text IsNot Nothing Then box.CharacterCasing = text.CharacterCasing
                 box.SelectionStart = box.Text.Length
@@ -667,7 +667,11 @@ Namespace FarPoint.Win.Spread
                 Dim comboType = TryCast(sheet.GetCellType(editRow, editColumn), ComboBoxCellType)
                 If combo IsNot Nothing AndAlso comboType IsNot Nothing AndAlso combo.SelectedIndex >= 0 Then
                     sheet.SetValue(editRow, editColumn, comboType.Parse(combo.Items(combo.SelectedIndex).ToString()))
+                ElseIf AllowUserFormulas AndAlso editor.Text.StartsWith("=") Then
+                    sheet.SetFormula(editRow, editColumn, editor.Text.Substring(1))
                 Else
+                    ' A typed value takes the place of the cell's formula.
+                    sheet.SetFormula(editRow, editColumn, Nothing)
                     sheet.SetText(editRow, editColumn, editor.Text)
                 End If
             End If

@@ -62,6 +62,8 @@ Namespace FarPoint.Win
                 area.Item2.Rows.SetCount(CInt(el.Attribute("RowCount"))) : area.Item2.Columns.SetCount(CInt(el.Attribute("ColumnCount")))
             Next
             ReadProperties(root, sheet)
+            ' The file's default style takes the place of the sheet's, as its cells take the place of the old ones.
+            sheet.DefaultStyle = Nothing
             ReadProperties(root.Element("DefaultStyle"), sheet.DefaultStyle)
             For Each area In {("Data", sheet.Cells.Area), ("ColumnHeader", sheet.ColumnHeader.Area), ("RowHeader", sheet.RowHeader.Area), ("SheetCorner", sheet.SheetCorner.Area)}
                 Dim el = root.Element(area.Item1)

@@ -132,6 +132,28 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
+    Public Sub ScreenCloseBoxDoesNothing_FermerClosesIt_ThenLockAndUnlockWork()
+        TestSession.Start()
+        Dim b As Integer = OpenBranch("FGENES06")
+        Dim f As FBASE001 = fDescG(b).Frm
+        ' Mono's close box and Alt+F4: WM_SYSCOMMAND SC_CLOSE, then WM_CLOSE.
+        Dim oWndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
+        For Each m As Message In {Message.Create(f.Handle, &H112, New IntPtr(&HF060), IntPtr.Zero), Message.Create(f.Handle, &H10, IntPtr.Zero, IntPtr.Zero)}
+            oWndProc.Invoke(f, {m})
+        Next
+        Assert.False(f.IsDisposed)
+        Click(f.btnGestionFermer)
+        Assert.False(fDescGOpenTree(b))
+        ClickMenu("kVerrouiller")
+        TestSession.TypeInto(Main.txtUser, "ADMIN")
+        TestSession.TypeInto(Main.txtPW, "petanque")
+        Click(Main.btnUnlock)
+        Assert.False(gbVerr)
+        OpenBranch("FGENES06")
+        Assert.Empty(TestSession.Dialogs)
+    End Sub
+
+    <Fact>
     Public Sub CloseAllClosesEveryBranch()
         TestSession.Start()
         Dim b1 As Integer = OpenBranch("FGENES06")
