@@ -226,7 +226,7 @@ Partial Public Class FEDIT001
                             tbButtonChecked(ID_TB_WORDWRAP, False)
                         End If
                         'Mise à jour de la statusbar
-                        lblCoor.Text = GetCellCoor(Row, Col)
+                        lblCoor.Text = GetCellCoor(Col + 1, Row + 1)
                         ' The zoom is shown as a whole percentage. For example, a ZoomFactor of
                         ' 1.5 gives "150%".
                         lblZoom.Text = (Me.sprd.ZoomFactor * 100).ToString & "%"
