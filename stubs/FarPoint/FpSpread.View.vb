@@ -621,8 +621,9 @@ Namespace FarPoint.Win.Spread
                 editor = box
             Else
                 Dim text = TryCast(cellType, TextCellType)
+                Dim formula = sheet.Cells(editRow, editColumn).Formula
                 Dim box As New TextBox With {.BorderStyle = BorderStyle.None, .Multiline = text IsNot Nothing AndAlso text.Multiline,
-                                             .Text = If(typed, If(AllowUserFormulas AndAlso Not String.IsNullOrEmpty(sheet.Cells(editRow, editColumn).Formula), "=" & sheet.Cells(editRow, editColumn).Formula, sheet.GetText(editRow, editColumn)))}
+                                             .Text = If(typed, If(AllowUserFormulas AndAlso Not String.IsNullOrEmpty(formula), "=" & formula, sheet.GetText(editRow, editColumn)))}
                 If text IsNot Nothing AndAlso text.MaxLength > 0 Then box.MaxLength = text.MaxLength
                 If text IsNot Nothing Then box.CharacterCasing = text.CharacterCasing
                 box.SelectionStart = box.Text.Length

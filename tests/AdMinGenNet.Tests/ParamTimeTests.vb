@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports AdMinGenNet
 
 ''' <summary>
@@ -6,12 +5,6 @@ Imports AdMinGenNet
 ''' seed database plus the rows each test adds.
 ''' </summary>
 Public Class ParamTimeTests
-
-    ''' <summary>Hands a window message to a control as the system does on user input.</summary>
-    Private Shared Sub Send(oCtl As Control, iMsg As Integer, iWParam As Integer, iLParam As Integer)
-        Dim m As Message = Message.Create(oCtl.Handle, iMsg, New IntPtr(iWParam), New IntPtr(iLParam))
-        GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oCtl, {m})
-    End Sub
 
     <Fact>
     Public Sub FXDA0001_SavesAnExecutionHourTypedAfterAClick()
@@ -27,11 +20,11 @@ Public Class ParamTimeTests
         Assert.Equal("01:00", f.mskHeurExec.Text)
         ' The user clicks into the hour, between its digits, and types a new one.
         Dim oBox As Control = f.mskHeurExec.Controls(0)
-        Send(oBox, &H201, 1, 8 Or (8 << 16))
-        Send(oBox, &H202, 0, 8 Or (8 << 16))
+        TestSession.Send(oBox, &H201, 1, 8 Or (8 << 16))
+        TestSession.Send(oBox, &H202, 0, 8 Or (8 << 16))
         Application.DoEvents()
         For Each c As Char In "1430"
-            Send(oBox, &H102, AscW(c), 0)
+            TestSession.Send(oBox, &H102, AscW(c), 0)
         Next
         Assert.Equal("14:30", f.mskHeurExec.Text)
         TestSession.Dialogs.Clear()

@@ -18,6 +18,14 @@ Public Class FrameworkTests
         Return Main.Branche
     End Function
 
+    ''' <summary>Verrouiller, then the seed's user and password typed into the main window and its unlock button clicked.</summary>
+    Private Shared Sub LockThenUnlockAsAdmin()
+        ClickMenu("kVerrouiller")
+        TestSession.TypeInto(Main.txtUser, "ADMIN")
+        TestSession.TypeInto(Main.txtPW, "petanque")
+        Click(Main.btnUnlock)
+    End Sub
+
     Private Shared Sub WaitFor(bDone As Func(Of Boolean))
         Dim dEnd As Date = Now.AddSeconds(30)
         Do Until bDone() OrElse Now > dEnd
@@ -121,10 +129,7 @@ Public Class FrameworkTests
         ' Clubs > Gérer un club, its search closed with Fermer: the club screen's branch is closed.
         TestSession.DialogHandler = Sub(d) If TypeOf d Is FSERVIC1 Then Click(DirectCast(d, FSERVIC1).btnFermer) Else TestSession.Dialogs.Add(d.Text) : d.Close()
         ClickMenu("FCLUBS01")
-        ClickMenu("kVerrouiller")
-        TestSession.TypeInto(Main.txtUser, "ADMIN")
-        TestSession.TypeInto(Main.txtPW, "petanque")
-        Click(Main.btnUnlock)
+        LockThenUnlockAsAdmin()
         Assert.False(gbVerr)
         Assert.True(cMenuHeader.MnuMG_MnuFindSubMenu(0, "kVerrouiller").Enabled)
         Assert.True(fDescG(b).Frm.Visible)
@@ -137,17 +142,12 @@ Public Class FrameworkTests
         Dim b As Integer = OpenBranch("FGENES06")
         Dim f As FBASE001 = fDescG(b).Frm
         ' Mono's close box and Alt+F4: WM_SYSCOMMAND SC_CLOSE, then WM_CLOSE.
-        Dim oWndProc As MethodInfo = GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic)
-        For Each m As Message In {Message.Create(f.Handle, &H112, New IntPtr(&HF060), IntPtr.Zero), Message.Create(f.Handle, &H10, IntPtr.Zero, IntPtr.Zero)}
-            oWndProc.Invoke(f, {m})
-        Next
+        TestSession.Send(f, &H112, &HF060, 0)
+        TestSession.Send(f, &H10, 0, 0)
         Assert.False(f.IsDisposed)
         Click(f.btnGestionFermer)
         Assert.False(fDescGOpenTree(b))
-        ClickMenu("kVerrouiller")
-        TestSession.TypeInto(Main.txtUser, "ADMIN")
-        TestSession.TypeInto(Main.txtPW, "petanque")
-        Click(Main.btnUnlock)
+        LockThenUnlockAsAdmin()
         Assert.False(gbVerr)
         OpenBranch("FGENES06")
         Assert.Empty(TestSession.Dialogs)

@@ -193,6 +193,12 @@ Friend Module TestSession
         Next
     End Sub
 
+    ''' <summary>Hands a window message to a control as the system does on user input.</summary>
+    Public Sub Send(oCtl As Control, iMsg As Integer, iWParam As Integer, iLParam As Integer)
+        Dim m As Message = Message.Create(oCtl.Handle, iMsg, New IntPtr(iWParam), New IntPtr(iLParam))
+        GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(oCtl, {m})
+    End Sub
+
     Private Function MakeDatabase() As String
         Dim sDir As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until File.Exists(Path.Combine(sDir, PROGRAM_FOLDER, "data", PROGRAM_NAME & ".sql"))
