@@ -117,8 +117,9 @@ Public Class FACTEUR1
     ' Saisie des profils
     '------------------------------------------------------------------------------------
     Private Sub btnPW_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPW.Click
-        Dim FPASSW01 As FPASSW01 = New FPASSW01(Branche)
-        FPASSW01.ShowDialog(FMAIN001)
+        Using FPASSW01 As FPASSW01 = New FPASSW01(Branche)
+            FPASSW01.ShowDialog(FMAIN001)
+        End Using
     End Sub
 
     Protected Overrides Sub Z_OngletCharger()
