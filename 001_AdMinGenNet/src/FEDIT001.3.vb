@@ -90,7 +90,7 @@ Partial Public Class FEDIT001
                 Select Case mlF4LastAction
                 Case ID_TB_PAGESETUP
                     Dim oPrintInfo As FarPoint.Win.Spread.PrintInfo = sprd.ActiveSheet.PrintInfo
-                    Using oSheet As FarPoint.Win.Spread.SheetView = DescG.Onglets(1).D.QB.frm.sprdChamps.ActiveSheet
+                    Dim oSheet As FarPoint.Win.Spread.SheetView = DescG.Onglets(1).D.QB.frm.sprdChamps.ActiveSheet
                         ' Rows are read in Champs order: row 0 is HAUT (top), 1 is BAS (bottom), 2
                         ' is GAUCHE (left) and 3 is DROITE (right). Val turns blank or non-numeric
                         ' text into 0, which gives a zero margin. CInt rounds the product, so an
@@ -104,7 +104,6 @@ Partial Public Class FEDIT001
                             .Header = 0,
                             .Footer = 0
                         }
-                    End Using
                     sprd.ActiveSheet.PrintInfo = oPrintInfo
                 ' This list must stay the same as the cell-type case in ParamQB, including the
                 ' literal 14.
@@ -533,12 +532,11 @@ Partial Public Class FEDIT001
                         ' Empty cells are skipped, so their orientation does not change.
                         If Not .GetText(r, c).Length > 0 Then Continue For
 
-                        ' This assignment converts the cell type to TextCellType. A cell whose
-                        ' type is some other kind cannot be converted, and this method has no
-                        ' handler for that. The same applies in Multiline and WordWrap.
-                        cell = .Cells(r, c).CellType
-                        ' A cell with no type of its own starts at VerticalFarEast, the first step
-                        ' of the cycle.
+                        ' A cell whose type is some other kind gives Nothing here, as in Multiline
+                        ' and WordWrap.
+                        cell = TryCast(.Cells(r, c).CellType, TextCellType)
+                        ' A cell with no text type of its own starts at VerticalFarEast, the first
+                        ' step of the cycle.
                         If cell Is Nothing Then
                             cell = New TextCellType() With {
                                 .TextOrientation = FarPoint.Win.TextOrientation.VerticalFarEast
@@ -591,7 +589,7 @@ Partial Public Class FEDIT001
                 For r = Selection.Row To Selection.Row + Selection.RowCount - 1
                     For c = Selection.Column To Selection.Column + Selection.ColumnCount - 1
                         If Not .GetText(r, c).Length > 0 Then Continue For
-                        cell = .Cells(r, c).CellType
+                        cell = TryCast(.Cells(r, c).CellType, TextCellType)
                         ' A new text type turns on both Multiline and WordWrap. An existing one
                         ' only toggles Multiline.
                         If cell Is Nothing Then
@@ -632,7 +630,7 @@ Partial Public Class FEDIT001
                 For r = Selection.Row To Selection.Row + Selection.RowCount - 1
                     For c = Selection.Column To Selection.Column + Selection.ColumnCount - 1
                         If Not .GetText(r, c).Length > 0 Then Continue For
-                        cell = .Cells(r, c).CellType
+                        cell = TryCast(.Cells(r, c).CellType, TextCellType)
                         ' A new text type turns on WordWrap with Multiline off. An existing one
                         ' only toggles WordWrap.
                         If cell Is Nothing Then
