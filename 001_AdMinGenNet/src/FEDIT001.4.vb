@@ -72,7 +72,11 @@ Partial Public Class FEDIT001
 									FormatPainter(New CellRange(0,cr.Column + 1, 1, cr.ColumnCount), False)
 								Case System.Windows.Forms.DialogResult.No 'Inserer à gauche
 									sheet.Columns.Add(cr.Column, cr.ColumnCount)
-									FormatPainter(cr,false)
+									If cr.Column = 0 Then
+										Clear(cr, False)
+									Else
+										FormatPainter(cr,false)
+									End If
 							End Select
 						Else
 							'Sinon on rentre dans le flot direct
@@ -112,7 +116,11 @@ Partial Public Class FEDIT001
 									FormatPainter(New CellRange(cr.Row + 1, 0, cr.RowCount, 1), True)
 								Case System.Windows.Forms.DialogResult.No 'Inserer au-dessus
 									sheet.Rows.Add(cr.Row, cr.RowCount)
-									FormatPainter(cr,True)
+									If cr.Row = 0 Then
+										Clear(cr, True)
+									Else
+										FormatPainter(cr,True)
+									End If
 							End Select
 						Else
 							'Sinon on rentre dans le flot direct
@@ -504,7 +512,7 @@ Partial Public Class FEDIT001
 										.HorizontalAlignment = formatpaint.HAlign
 										.VerticalAlignment = formatpaint.VAlign
 										cellTypeDate = Nothing
-									ElseIf formatpaint.CellTypeGeneral IsNot Nothing Then
+									ElseIf TypeOf formatpaint.CellTypeGeneral Is FarPoint.Win.Spread.CellType.GeneralCellType Then
 										cellTypeGeneral = formatpaint.CellTypeGeneral
 										cellTypeGeneral.IsDateFormat = formatpaint.IsDateFormat
 										cellTypeGeneral.TextOrientation = formatpaint.TextOrient
@@ -531,11 +539,15 @@ Partial Public Class FEDIT001
 										.VerticalAlignment = formatpaint.VAlign
 										cellTypeNumber = Nothing
 									Else
-										' Picture cells get their cell type only, because font,
-										' colours and alignment were not captured for them. When a
-										' source cell had no cell type, all five type fields are
-										' Nothing and the target's cell type is set to Nothing.
-										.CellType = formatpaint.CellTypePicture
+										' Picture cells, and cells of other kinds (kept in the
+										' general slot), get their cell type only. When a source
+										' cell had no cell type, all five type fields are Nothing
+										' and the target's cell type is set to Nothing.
+										If formatpaint.CellTypeGeneral IsNot Nothing Then
+											.CellType = formatpaint.CellTypeGeneral
+										Else
+											.CellType = formatpaint.CellTypePicture
+										End If
 									End If
 
 									' A pattern cell with no border sides clears the target's

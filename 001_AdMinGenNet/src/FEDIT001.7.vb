@@ -43,7 +43,7 @@ Partial Public Class FEDIT001
         Public CellTypePicture As ImageCellType
         Public CellTypeNumber As NumberCellType
         Public CellTypeDate As DateTimeCellType
-        Public CellTypeGeneral As GeneralCellType
+        Public CellTypeGeneral As ICellType
         Public Font As Font
         Public ForeColor As Color
         Public BackColor As Color
