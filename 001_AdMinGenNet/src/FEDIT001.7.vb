@@ -319,7 +319,7 @@ Partial Public Class FEDIT001
         cboFont.Font = New Font("Microsoft Sans Serif, 11.25pt", 11.25!)
         ' Items are 20 pixels high, the value of ID_TB_BORDERLEFT, to hold the 14-point previews.
         cboFont.ItemHeight = ID_TB_BORDERLEFT
-        Dim MyFonts As New Drawing.Text.InstalledFontCollection
+        Using MyFonts As New Drawing.Text.InstalledFontCollection
         For Each ff As FontFamily In MyFonts.Families
             ' Families without a regular style fall back to bold, then italic. Creating a Font in
             ' a style the family lacks throws, and families with none of these three are left out.
@@ -331,6 +331,7 @@ Partial Public Class FEDIT001
                 cboFont.Items.Add(New Font(ff, 14, FontStyle.Italic))
             End If
         Next
+        End Using
     End Sub
 
     Private Sub cboFont_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles cboFont.DrawItem
