@@ -527,7 +527,7 @@ Public Class FGENES02
 
             Dim coSheet As FarPoint.Win.Spread.SheetView
             coSheet = mdlSpread.GetSprdOnglet(Branche, 0).ActiveSheet
-            Using coSheet
+            With coSheet
                Dim IdxRow As Integer = coSheet.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data)
                ' With no data row at all, neither the checks nor the period rebuild below run.
                If IdxRow >= 0 Then
@@ -597,7 +597,7 @@ Public Class FGENES02
                   End If
 
                End If
-            End Using
+            End With
          End If
       Catch ex As Exception
          DescG.Etat = False
