@@ -58,11 +58,10 @@ Friend Class FGENES04
                     e.SuppressKeyPress = True
                     Dim titrecolonne As String = ""
                     Dim stringclipboard As String = Clipboard.GetText
-                    Using s As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
+                    Dim s As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
                         ' Prepends the headers of the columns in the first selection range to the
                         ' text already on the clipboard.
                         titrecolonne = s.ColumnHeader.GetClipValue(0, s.GetSelection(0).Column, 1, s.GetSelection(0).ColumnCount)
-                    End Using
                     Clipboard.SetText(String.Format("{0}{1}", titrecolonne, stringclipboard))
                 End If
             End If
@@ -191,6 +190,7 @@ Friend Class FGENES04
             ' The worker reads cqSQL and mSQL_AVANCE_JAUGE, so both must be set before this call.
             thdExecScript.RunWorkerAsync()
         Catch ex As System.Exception
+            EnableBtn(True) : mbExecScript = False
             If (txtRequ.Visible) Then txtRequ.Focus()
             SprdStatut(Trad("Erreur lors de l'exécution du script !"))
             ErrAffiche(NOM_MODULE, "btnExecScript_Click", ex)
@@ -209,26 +209,26 @@ Friend Class FGENES04
             mbStop = False
             sSql = db_SuppCommSQL(sSql)
             If (mbStatSprd) Then SprdActiveSheet.ColumnCount = 0 : SprdActiveSheet.RowCount = 0
-            ' Keywords are searched anywhere in the text and the first case that matches wins, so
-            ' the order of the cases counts. "UPDATE T SET A = 1" runs as an update, not as a
-            ' variable assignment.
+            ' Keywords are searched anywhere in the text (INSERT, UPDATE, DELETE and SET as whole
+            ' words) and the first case that matches wins, so the order of the cases counts.
+            ' "UPDATE T SET A = 1" runs as an update, not as a variable assignment.
             Select Case True
                 Case (sSql.IndexOf("MERGE", System.StringComparison.InvariantCultureIgnoreCase) >= 0)
                     sSql = RemplVariable(sSql)
                     db_Exec(Branche, sSql)
                     If (Not mbExecScript) Then SprdStatut(Trad("Merge effectué."))
 
-                Case (sSql.IndexOf("INSERT", System.StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case (System.Text.RegularExpressions.Regex.IsMatch(sSql, "\bINSERT\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                     sSql = RemplVariable(sSql)
                     db_Exec(Branche, sSql)
                     If (Not mbExecScript) Then SprdStatut(Trad("Insertion réussie."))
 
-                Case (sSql.IndexOf("UPDATE", System.StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case (System.Text.RegularExpressions.Regex.IsMatch(sSql, "\bUPDATE\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                     sSql = RemplVariable(sSql)
                     db_Exec(Branche, sSql)
                     If (Not mbExecScript) Then SprdStatut(Trad("Mise à jour réussie."))
 
-                Case (sSql.IndexOf("DELETE", System.StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case (System.Text.RegularExpressions.Regex.IsMatch(sSql, "\bDELETE\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                     sSql = RemplVariable(sSql)
                     db_Exec(Branche, sSql)
                     If (Not mbExecScript) Then SprdStatut(Trad("Suppression réussie."))
@@ -241,7 +241,7 @@ Friend Class FGENES04
                     db_Rollback(Branche)
                     If (Not mbExecScript) Then SprdStatut("Rollback transaction OK.")
 
-                Case (sSql.IndexOf("SET", System.StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case (System.Text.RegularExpressions.Regex.IsMatch(sSql, "\bSETF?\b", System.Text.RegularExpressions.RegexOptions.IgnoreCase))
                     SetVar(sSql)
                     If (Not mbExecScript) Then SprdStatut("Set variable OK.")
 
@@ -410,7 +410,7 @@ Friend Class FGENES04
                         .AppendText("/*-----------------------------------" & vbNewLine)
                         .AppendText(Files(i) & vbNewLine)
                         .AppendText("-----------------------------------*/" & vbNewLine)
-                        .AppendText(System.IO.File.ReadAllText(Files(i), System.Text.Encoding.UTF7))
+                        .AppendText(System.IO.File.ReadAllText(Files(i), System.Text.Encoding.Default))
                     End If
                     ' Remembers the folder of the first file even when its extension was rejected.
                     If (i = 0) Then InfoMG.LastDirUsed = IO.Path.GetDirectoryName(Files(0))
@@ -577,10 +577,9 @@ Friend Class FGENES04
     Private Sub sprdOnglet_CellDoubleClick(sender As Object, e As FarPoint.Win.Spread.CellClickEventArgs) Handles sprdOnglet0.CellDoubleClick
         If (e.Column >= 0 And e.Row >= 0) Then
             Dim s As String
-            Using s1 As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
+            Dim s1 As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
                 s = s1.GetText(e.Row, e.Column)
                 If (IsID(s)) Then s = s & GetDataFromHeader(s, s1.ActiveColumn.Label, "")
-            End Using
             ErrBox(s, E_IconErreur.ICON_INFORMATION)
         End If
     End Sub
