@@ -259,15 +259,15 @@ Public Class FGENES05
                 ' "union" nor " TOP ". A maximum of 0 means no cap.
                 If txtMax.Value > 0 And lsSql.IndexOf("union", StringComparison.InvariantCultureIgnoreCase) = -1 AndAlso lsSql.IndexOf(" TOP ", StringComparison.InvariantCultureIgnoreCase) = -1 Then
                     If lsSql.IndexOf(" DISTINCT ", StringComparison.InvariantCultureIgnoreCase) = -1 Then
-                        ' Replace with start 1 and count -1 changes every SELECT, in any case,
-                        ' including any inside the typed filter. For example, with a maximum of
+                        ' Replace with start 1 and count 1 changes only the first SELECT, in any
+                        ' case, leaving any inside the typed filter. For example, with a maximum of
                         ' 1000, "select ID,NOM from CLIENTS as C" becomes "SELECT TOP 1000  ID,NOM
                         ' from CLIENTS as C".
-                        lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, -1, CompareMethod.Text)
+                        lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, 1, CompareMethod.Text)
                     Else
-                        ' When DISTINCT is present, TOP must follow it, giving "DISTINCT TOP 1000
-                        ' ".
-                        lsSql = Replace(lsSql, "DISTINCT", String.Format("DISTINCT TOP {0} ", txtMax.Text), 1, -1, CompareMethod.Text)
+                        ' A DISTINCT can only come from the typed filter, so the cap still goes on
+                        ' the first SELECT only.
+                        lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, 1, CompareMethod.Text)
                     End If
                 End If
 
@@ -513,7 +513,8 @@ Public Class FGENES05
 
     ''' <summary>
     ''' Writes one statement per row and returns the number of rows written. It returns 0 if an
-    ''' action is already running, if nothing matches, or on error, and then writes no statements.
+    ''' action is already running or if nothing matches, and then writes no statements. An error
+    ''' is passed on to the caller.
     ''' </summary>
     Private Function SelectInFile(ByVal lsSql As String, ByRef file As StreamWriter) As Integer
         Dim SQLRes(,) As String                   ' resultat de la requete
@@ -551,6 +552,7 @@ Public Class FGENES05
                 ' */
                 SelectInFile = 0
                 ' With no rows, only the header comments already written stay in the script.
+                W_TerminerAction()
                 Exit Function
             End If
 
@@ -637,6 +639,7 @@ Public Class FGENES05
             SelectInFile = 0
             W_TerminerAction()
             ErrEmpile(NOM_MODULE, "SelectInFile", ex)
+            Throw
         End Try
     End Function
 #End Region
