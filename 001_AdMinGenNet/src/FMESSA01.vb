@@ -367,7 +367,9 @@ SortieOK:
             End If
 
             sReq = db_Select(Branche, sReq)
-            ' Val turns a missing maximum into 0, so the first message gets number 1. Example: a
+            If DescG.CodeOuti = "FMESSA02" AndAlso Val(sReq) < 7000 Then sReq = "6999"
+            ' Val turns a missing maximum into 0, so the first message gets number 1 (7000 in the
+            ' XDA variant). Example: a
             ' maximum of 6998 gives 6999. A result above the box's Maximum of 9999 throws, and the
             ' error is stacked by the Catch below.
             Me.txtMESS.Value = CDec(Val(sReq) + 1)
