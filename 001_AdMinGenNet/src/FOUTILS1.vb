@@ -608,7 +608,7 @@ Public Class FOUTILS1
             If DescG.Mode <> E_Mode.MODE_CONSULTATION And DescG.ModeBis = E_ModeBis.MODE_ENCOURS Then
                 If d2TablA.Text.Length > 0 AndAlso DescG.D2.Item("d2TablA").DirectSearch.Length > 0 Then
                     If W_DirectSearchD2(Branche, ChampsEcran.Item("d2TablA")) Then
-                        If DescS.ID.Length > 0 Then lblSequ.Text = db_Select(Branche, "select S.SEQU from SEQUEN S,TABLES T where S.ID=T.ID_SEQU and T.ID=" & DescS.ID)
+                        If DescS.ID.Length > 0 Then lblSequ.Text = db_Select(Branche, "select S.SEQU from SEQUEN S,TABLES T where S.ID=T.ID_SEQU and T.ID=" & db_FormatID(DescS.ID))
                     Else
                         ' No match keeps focus in the control until a valid table is entered.
                         e.Cancel = True
