@@ -550,13 +550,13 @@ Public Class FTABLE01
         ' et que l'on double clique sur la cellule (non entête)
         ' et que l'on est sur l'onglet des données
         If Me.DescG.Mode = E_Mode.MODE_CONSULTATION AndAlso (e.Column >= 0 And e.Row >= 0 And Me.DescG.OngletCourant = ID_ONGLTABL) Then
-            Using oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Me.Branche, Me.DescG.OngletCourant).ActiveSheet
+            Dim oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Me.Branche, Me.DescG.OngletCourant).ActiveSheet
                 sSQL = oSheet.GetText(e.Row, e.Column)
                 'Vérifie que la colonne est la colonne du ID dans le cas d'une table
                 If mdlDBTools.IsID(sSQL) Then
                     sSQL &= Me.GetDataFromHeader(sSQL, oSheet.ActiveColumn.Label, msTabl)
                 End If
-            End Using
+            oSheet = Nothing
             If sSQL.Length > 0 Then
                 Call ErrBox(sSQL, E_IconErreur.ICON_INFORMATION)
             End If
