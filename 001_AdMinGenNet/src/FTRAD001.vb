@@ -1073,7 +1073,7 @@ Friend Class FTRAD001
                If bFlag Then
                   sTxt = ""
                   bFlag = False
-                  Do While iPos1 < iPos2 - 15 And Not bFlag
+                  Do While iPos1 <= iPos2 And Not bFlag
                      sTxt &= vbCrLf & lstLines(iPos1)
                      'Dans le cas où le Sub n'est pas bien indenté, le End Sub est à col 0
                      If lstLines(iPos1) Like "*End Sub*" Then
