@@ -58,7 +58,7 @@ Partial Public Class FXDA0001
     Private Sub InitColoSprd(ByVal sprdData As FpSpread)
         '--Colorie et dimentionne le tableau des Coulots du modele
 
-        Using oSheet As SheetView = sprdData.ActiveSheet
+        Dim oSheet As SheetView = sprdData.ActiveSheet
             With oSheet
                 .RowHeader.Visible = False
                 .ColumnCount = 5
@@ -89,7 +89,6 @@ Partial Public Class FXDA0001
                 .Columns(4).CellType = New CellType.DateTimeCellType With {.DateTimeFormat = CellType.DateTimeFormat.TimeOnly}
                 .Columns(4).Label = mdlTraductions.Trad("Heure")
             End With
-        End Using
 
     End Sub
 
