@@ -168,7 +168,7 @@ Partial Public Class FXDA0001
                                         iif(F.CODEMOIS=10,
                                             'chaque 10 jours',
                                             'chaque 15 jours')),
-                                    'Hebdomadaire')
+                                    iif(F.CODEPERI=7,'Hebdomadaire',NULL))
                                     )
                            ,F.CODEJOUR"
                 .FromClause = "FREQNC F"
