@@ -84,7 +84,7 @@ Public Class FXDA0002
 
     Private Sub InitColoSprd()
         '-> Colonnes générales
-        Using ctlSprd As FarPoint.Win.Spread.SheetView = sprdExec.ActiveSheet
+        Dim ctlSprd As FarPoint.Win.Spread.SheetView = sprdExec.ActiveSheet
             ctlSprd.RowHeader.Visible = True
             ' Two columns, in the order of the SELECT in ChargeSpread; column 1 holds ID_EXEC,
             ' which ChrgSpreadData reads.
@@ -101,9 +101,8 @@ Public Class FXDA0002
             ctlSprd.Columns(1).Width = 168
             ctlSprd.Columns(1).CellType = New FarPoint.Win.Spread.CellType.TextCellType With {.MaxLength = 22}
             ctlSprd.Columns(1).Label = Trad("ID Execution")
-        End Using
 
-        Using ctlSprd As FarPoint.Win.Spread.SheetView = sprdLog.ActiveSheet
+        ctlSprd = sprdLog.ActiveSheet
             ctlSprd.RowHeader.Visible = False
             ' Seven columns, in the order of the SELECT in ChrgSpreadData. Column 0 is ID_EXEC,
             ' hidden since every row shares it.
@@ -133,7 +132,6 @@ Public Class FXDA0002
             ctlSprd.Columns(6).Width = 128
             ctlSprd.Columns(6).CellType = New FarPoint.Win.Spread.CellType.DateTimeCellType With {.DateTimeFormat = FarPoint.Win.Spread.CellType.DateTimeFormat.General}
             ctlSprd.Columns(6).Label = Trad("Heure")
-        End Using
     End Sub
 
     Private Sub sprdExec_LeaveCell(ByVal sender As Object, ByVal e As FarPoint.Win.Spread.LeaveCellEventArgs) Handles sprdExec.LeaveCell
@@ -167,8 +165,8 @@ Public Class FXDA0002
                                     " from XDALOG" &
                                     " where ID_XDA is null and ETAP=0" &
                                     " order by DATECREA desc", sprdExec)
-            ' With no execution returned, the log list keeps whatever it showed before.
-            If sprdExec.ActiveSheet.RowCount > 0 Then ChrgSpreadData(0)
+            ' With no execution returned, the log list is emptied.
+            If sprdExec.ActiveSheet.RowCount > 0 Then ChrgSpreadData(0) Else sprdLog.ActiveSheet.RowCount = 0
 
             ' Selects and activates row 0, so the next LeaveCell compares against the row whose
             ' log is on screen.
