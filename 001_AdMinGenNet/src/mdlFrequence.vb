@@ -104,6 +104,8 @@ Module mdlFrequence
                 dBuf = CDate(sDateRef)
             Catch ex As Exception
                 mdlErreur.ErrEmpile(NOM_MODULE, String.Format("W_GetNextDate({0},{1})", iFrequence, sDateRef), ex)
+                W_GetNextDate = mdlConstantes.MAX_DATE
+                Exit Function
             End Try
             W_GetNextDate = W_GetNextDate(DGTree, iFrequence, dBuf)
         Catch ex As Exception
@@ -411,7 +413,7 @@ Module mdlFrequence
             If iMoisFrq < iMois Then
                 W_GetNextDate_AllXMonths = W_GetNextDate_AllXMonths(dDateRef, iJourFrq, iMoisFrq + iIteration, iIteration)
             ElseIf iMoisFrq > iMois Then
-                W_GetNextDate_AllXMonths = DateSerial(iAnne, iMoisFrq, W_GetEndOfMonth(iJourFrq, iMoisFrq, iAnne)).ToString(mdlConstantes.MASQUE_DATE)
+                W_GetNextDate_AllXMonths = DateSerial(iAnne, iMoisFrq, W_GetEndOfMonth(iJourFrq, ((iMoisFrq - 1) Mod 12) + 1, iAnne + (iMoisFrq - 1) \ 12)).ToString(mdlConstantes.MASQUE_DATE)
             Else
                 ' The cycle month is kept only while the day is still ahead and the reference is
                 ' not a month end; otherwise the next cycle month is used.
