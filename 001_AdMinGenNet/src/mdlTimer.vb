@@ -6,12 +6,14 @@ Module mdlTimer
     Private Const NOM_MODULE As String = "mdlTimer"
 
     Private MG_Timers As Dictionary(Of Integer, Timers.Timer)
+    Private ReadOnly MG_TimersLock As New Object()
 
     ''' <summary>
     ''' An existing id is returned as is and uElapse is then ignored. The timer is returned stopped,
     ''' and callers add the handler.
     ''' </summary>
     Public Function TimerInit(ByVal nIDEvent As Integer, ByVal uElapse As Double) As Timers.Timer
+        SyncLock MG_TimersLock
 
         '' Initialiser le dictionnaire Timers
         If MG_Timers Is Nothing Then
@@ -26,10 +28,12 @@ Module mdlTimer
         End If
 
         Return MG_Timers(nIDEvent)
+        End SyncLock
 
     End Function
 
     Public Sub TimerClose(nIDEvent As Integer)
+        SyncLock MG_TimersLock
 
         If Not MG_Timers Is Nothing Then
 
@@ -44,6 +48,7 @@ Module mdlTimer
             End If
 
         End If
+        End SyncLock
     End Sub
 
     ''' <summary>
@@ -52,17 +57,21 @@ Module mdlTimer
     Public Sub TimerStart(nIDEvent As Integer)
 
         '' Démarrer un timer
+        SyncLock MG_TimersLock
         If MG_Timers.ContainsKey(nIDEvent) Then
             MG_Timers(nIDEvent).Start()
         End If
+        End SyncLock
 
     End Sub
     Public Sub TimerPause(nIDEvent As Integer)
 
         '' Suspendre un timer (pause)
+        SyncLock MG_TimersLock
         If MG_Timers.ContainsKey(nIDEvent) Then
             MG_Timers(nIDEvent).Stop()
         End If
+        End SyncLock
 
     End Sub
 
