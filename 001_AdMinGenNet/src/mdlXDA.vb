@@ -89,6 +89,7 @@ Module mdlXDA
             XDA_Log(InfoMG.XDA.ID, "", 1, "Démarrage liste", InfoMG.XDA.Libelle)
             ' Statut starts True for each list; any failing step below sets it to False.
             InfoMG.XDA.Statut = True
+            InfoMG.XDA.FTP.Host = Nothing
 
             Select Case InfoMG.XDA.TypeEdit
               Case "S" ' Standard
@@ -195,6 +196,7 @@ Module mdlXDA
     Catch ex As Exception
       InfoMG.XDA.Statut = False
       Select Case Etape
+        Case 0 : XDA_Log(InfoMG.XDA.ID, "", 913, "Exécution Erreur: Param", String.Format("{0} / {1}", ex.Message, ex.InnerException?.Message))
         Case 10 : XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 913, "Exécution Erreur: Param", String.Format("{0} / {1}", ex.Message, ex.InnerException?.Message))
         Case 20 : XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 914, "Exécution Erreur: Create SQL", String.Format("{0} / {1}", ex.Message, ex.InnerException?.Message))
         Case 30 : XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 915, "Exécution Erreur: Exec SQL", String.Format("{0} / {1}", ex.Message, ex.InnerException?.Message))
@@ -208,14 +210,14 @@ Module mdlXDA
   Public Function XDA_TestListeActive() As Boolean
     ' On vérifie que si la liste est déjà en cours d'exécution par une autre exécution (en cas de heures changeantes, heures d'été/hiver)
     Dim vXDALOG(,) As String, iNbXDALOG As Integer
-    ' Looks for an ETAP 0 row for this list from another execution that has no row with ETAP 900
+    ' Looks for an ETAP 1 row for this list from another execution that has no row with ETAP 900
     ' or higher for the list. Every end, warning and error code is 900 or higher, including the
     ' 901 written below, so a blocked run never counts as active.
     Dim sSql As String = String.Format("select x.ID,x.DATECREA from XDALOG x where x.DATECREA=(
                        select max(x2.DATECREA) from XDALOG x2 where x2.ETAP=x.ETAP and x2.ID_XDA=x.ID_XDA
                        and x2.ID_EXEC<>{0}
                        and not exists(select 1 from XDALOG x3 where x3.ID_EXEC=x2.ID_EXEC and x3.ID_XDA=x2.ID_XDA and x3.ETAP>=900)
-                    ) and x.ETAP=0 and x.ID_XDA={1}", InfoMG.XDA.ID_Execution, InfoMG.XDA.ID)
+                    ) and x.ETAP=1 and x.ID_XDA={1}", InfoMG.XDA.ID_Execution, InfoMG.XDA.ID)
     iNbXDALOG = db_Select(0, sSql, vXDALOG)
     If iNbXDALOG > 0 Then
       InfoMG.XDA.Statut = False
