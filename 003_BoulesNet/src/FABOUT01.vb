@@ -226,8 +226,12 @@ Public NotInheritable Class FABOUT01
         gGraphics.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
 
         gGraphics.DrawString(msVers, FontReal, bBrush, 0, 0)
+        gGraphics.Dispose()
+        FontReal.Dispose()
 
+        Dim imgOld As Image = picScroll.Image
         picScroll.Image = bmpFontBitMap
+        If imgOld IsNot Nothing Then imgOld.Dispose()
     End Sub
     Private Sub ReDrawTimer_Tick(sender As Object, e As EventArgs) _
     Handles ReDrawTimer.Tick
