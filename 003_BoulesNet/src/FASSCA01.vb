@@ -177,9 +177,9 @@ Friend Class FASSCA01
 
             ZX_InitFenetreR(DescG.R, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
 
-            ZX_InitFenetreR(DescG.R, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
-
             ZX_InitFenetreR(DescG.R, E_ServiceVisu.VISU_LISTE, E_CellType.CT_INT)
+
+            ZX_InitFenetreR(DescG.R, E_ServiceVisu.VISU_LISTE, E_CellType.CT_EDIT)
 
             ZX_InitFenetreR(DescG.R, E_ServiceVisu.VISU_LISTE, E_CellType.CT_DATE)
 
