@@ -161,7 +161,7 @@ Partial Friend Class FBOULE01
                                 ' teams: 2^3 = 8, (12-8)*2+1 = 9, so a matching team drawn at 9 or
                                 ' beyond raises message 473.
                                 KbTot = (NbEquP - CInt(2 ^ KbTot)) * 2 + 1
-                                If NbTirag2 >= KbTot Then
+                                If Not Puissance2(NbEquP) AndAlso NbTirag2 >= KbTot Then
                                     MsgInfo += ErrApp(473)
                                 End If
                             End If
