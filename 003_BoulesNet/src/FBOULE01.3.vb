@@ -600,6 +600,7 @@ Partial Friend Class FBOULE01
             ' The dialog is closed in every case, also after an error, once its result and info
             ' text have been read.
             frmTira.Close()
+            frmTira.Dispose()
         End Try
 
     End Function
