@@ -154,15 +154,14 @@ Partial Friend Class FBOULE01
 
             With GetSprdOnglet(Branche, 0)
                 .ScrollBarTrackPolicy = FarPoint.Win.Spread.ScrollBarTrackPolicy.Both
-                Using sheet As FarPoint.Win.Spread.SheetView = .ActiveSheet
-                    sheet.RowCount = 0
-                    sheet.ColumnCount = 2
-                    sheet.ColumnHeaderVisible = False
-                    sheet.SetColumnWidth(0, 672)
-                    sheet.SetColumnVisible(1, False)
-                    sheet.DefaultStyle.Locked = True
-                    sheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
-                End Using
+                Dim sheet As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                sheet.RowCount = 0
+                sheet.ColumnCount = 2
+                sheet.ColumnHeaderVisible = False
+                sheet.SetColumnWidth(0, 672)
+                sheet.SetColumnVisible(1, False)
+                sheet.DefaultStyle.Locked = True
+                sheet.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
             End With
 
             ' Rights are read before K_Form_Load, which can end the load early and leave
