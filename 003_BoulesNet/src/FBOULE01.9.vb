@@ -16,8 +16,8 @@ Partial Friend Class FBOULE01
 
     ''' <summary>
     ''' Removes the teams and players of one competition, only when its VALI reads "N". Any other
-    ''' value, including empty, leaves everything in place. Errors are logged and not rethrown, so
-    ''' the caller's transaction carries on.
+    ''' value, including empty, leaves everything in place. Errors are logged and rethrown, so
+    ''' the caller can roll back its transaction.
     ''' </summary>
     Private Sub SupprConc_SupprimeEqui(ByVal sIDConc As String)
 
@@ -56,6 +56,7 @@ Partial Friend Class FBOULE01
             End If
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "SupprConc_SupprimeEqui", ex)
+            Throw
         End Try
 
     End Sub
@@ -66,7 +67,7 @@ Partial Friend Class FBOULE01
     Private Sub SupprConc_SupprimeConc(ByVal sIDConc As String)
 
         Try
-            Dim sSQL As String = "select VALI from \A where ID=$"
+            Dim sSQL As String = "select VALI from \A where ID=" & sIDConc
             sSQL = db_Select(Branche, sSQL)
             If sSQL = "N" Then
                 ' Links from other competitions are cleared first, so none keeps an ID_CONCLIEA to
@@ -577,7 +578,7 @@ Partial Friend Class FBOULE01
         Try
 
             If sIDConcActuel = DescG.ID Then
-                sSQL = String.Format("select ID_CONCLIEA from \A where ID={0}", sIDConcNew)
+                sSQL = String.Format("select ID_CONCLIEA from \A where ID={0}", sIDConcActuel)
                 sSQL = db_Select(Branche, sSQL)
                 sSQL = If(sSQL.Length = 0, "NULL", cdID(db_FormatID(sSQL)))
                 sSQL = String.Format("update \A set VALI='N',ID_CONCLIEA={0} where ID={1}", sSQL, sIDConcNew)
@@ -659,6 +660,8 @@ Partial Friend Class FBOULE01
 ''' </summary>
 Private Sub Valider()
 
+    Dim bAction As Boolean = False
+
     Try
 
         If Not (cHabili.GetDroit(Branche, DescG.CodeOuti, "V", E_ModeHabil.modCreer) OrElse db_SelectCount(Branche, "EQUIPE where ID_CONCOURS=$") <= 20) Then
@@ -698,6 +701,7 @@ Private Sub Valider()
         End If
 
         If W_ActionEnCours() Then Exit Sub
+        bAction = True
 
         s = InfoTiragePoul()
         If s.Length > 0 Then
@@ -751,7 +755,7 @@ Private Sub Valider()
         ErrEmpile(NOM_MODULE, "Valider", ex)
 
     Finally
-        W_TerminerAction()
+        If bAction Then W_TerminerAction()
     End Try
 
 End Sub
@@ -838,6 +842,7 @@ Private Sub ValiderPoules()
         End If
     Catch ex As Exception
         ErrEmpile(NOM_MODULE, "ValiderPoules", ex)
+        Throw
     Finally
         ' Also closes the gauge on error. It is set to Nothing after the normal close so it is not
         ' closed twice.
