@@ -59,6 +59,7 @@ Friend Class FBOULE02
             DescG.Mode = E_Mode.MODE_MODIFICATION
             Dim vfBoul As New FJOUEU03(Branche)
             vfBoul.ShowDialog(Me)
+            vfBoul.Dispose()
             DescG.Mode = E_Mode.MODE_CONSULTATION
             If IsID(W_GetPassData) Then
                 DescG.Etat = AjouNbreJoue(Branche, "$", lblNatu.Text)
@@ -90,6 +91,7 @@ Friend Class FBOULE02
             DescG.Mode = E_Mode.MODE_MODIFICATION
             Dim vfBoul As New FJOUEU04(Branche)
             vfBoul.ShowDialog(Me)
+            vfBoul.Dispose()
             DescG.Mode = E_Mode.MODE_CONSULTATION
             If IsID(W_GetPassData) Then
                 DescG.Etat = AjouNbreJoue(Branche, "$", lblNatu.Text)
@@ -1480,7 +1482,7 @@ Friend Class FBOULE02
                 mbAffiWarn = False
             End If
             If DescG.OngletCourant = ID_ONGLJOUE Then
-                Using vSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLJOUE).ActiveSheet
+                Dim vSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLJOUE).ActiveSheet
                     Dim vsCate As String = vSheet.GetText(vSheet.ActiveRowIndex, 5)
                     Select Case vsCate
                         Case "JNL"
@@ -1541,7 +1543,6 @@ Friend Class FBOULE02
                             End If
                     End Select
 
-                End Using
 
             End If
             If vbDeLaBase Then
