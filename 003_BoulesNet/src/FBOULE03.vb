@@ -167,6 +167,7 @@ Friend Class FBOULE03
             Dim saTerrains As String
 
             oFTerr.ShowDialog()
+            oFTerr.Dispose()
 
             ' FTERRA03 returns two court numbers joined by '-', split at the first dash. Example:
             ' "4-7" gives 4 and 7, while "4-" gives 4 and an empty second court, which is then
@@ -750,7 +751,7 @@ Friend Class FBOULE03
     Protected Overrides Sub Z_SS_Update(ByVal DescOnglet As T_ContexteOnglet)
         Try
             If DescG.OngletCourant = ID_ONGLMATC Then
-                Using oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
+                Dim oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
                     ' A tick on team 1 writes 13-7 and a tick on team 2 writes 7-13. With no tick
                     ' both scores are cleared. If both are ticked, team 1 wins. This must run
                     ' before W_SS_Update so that the derived scores are the ones saved.
@@ -764,7 +765,6 @@ Friend Class FBOULE03
                         oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "")
                         oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "")
                     End If
-                End Using
             End If
             W_SS_Update(Branche, DescOnglet)
             ' Court handling for the saved match runs only for tab 1, after the row update.
@@ -882,9 +882,8 @@ Friend Class FBOULE03
             If DescG.Mode = E_Mode.MODE_CONSULTATION Then Exit Sub
             W_SS_KeyDown(Branche, DescG.OngletCourant, e.KeyCode, e.Modifiers)
             If DescG.OngletCourant = ID_ONGLMATF AndAlso e.KeyCode = Keys.Delete Then
-                Using oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLMATF).ActiveSheet
-                    DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections, miColScor1MF, miColScor2MF)
-                End Using
+                Dim oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLMATF).ActiveSheet
+                DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections, miColScor1MF, miColScor2MF)
             End If
         Catch ex As System.Exception
             DescG.Onglets(DescG.OngletCourant).Refresh = True
@@ -914,7 +913,7 @@ Friend Class FBOULE03
             If DescG.Mode = E_Mode.MODE_MODIFICATION And DescG.OngletCourant = ID_ONGLMATC Then   'Un des checkbox N/A ou ABS cliqué...On gère l'exclusivité des deux checbox
                 If e.Column = miColScor1MC Or e.Column = miColScor2MC Then
                     Dim ValeurCoche As Boolean = False
-                    Using oSheet = DirectCast(sender, FarPoint.Win.Spread.FpSpread).Sheets(0)
+                    Dim oSheet As SheetView = DirectCast(sender, FarPoint.Win.Spread.FpSpread).Sheets(0)
                         If oSheet.GetValue(e.Row, e.Column) IsNot Nothing Then
                             ValeurCoche = CType(oSheet.GetValue(e.Row, e.Column), Boolean)
                         End If
@@ -925,7 +924,6 @@ Friend Class FBOULE03
                                 oSheet.SetValue(e.Row, e.Column - 1, False)
                             End If
                         End If
-                    End Using
                 End If
             End If
         Catch ex As System.Exception
