@@ -516,7 +516,7 @@ TestBase:
             mdlDBTools.db_ExtraitJokers(Branche) = False
 
             ' Mise en évidence de la première étape
-            chkEtapTira0.ForeColor = Color.Blue
+            Invoke(Sub() chkEtapTira0.ForeColor = Color.Blue)
 
             ' Remise à 0 des tirages
             mdlDBTools.db_Exec(Branche, "update EQUIPE set TIRAPOUL=NULL where ID_CONCOURS=" & mdlBoulesTerrains.gtConcours(Branche).sID)
@@ -568,7 +568,7 @@ TestBase:
                         msInfoTira = mdlTraductions.Trad("Veuillez saisir au moins 6 équipes.")
                         mdlMiniGene.W_TerminerAction()
                         mdlDBTools.db_Rollback(Branche)
-                        mdlErreur.ErrBox(msInfoTira, mdlConstantes.E_IconErreur.ICON_INFORMATION)
+                        Invoke(Sub() mdlErreur.ErrBox(msInfoTira, mdlConstantes.E_IconErreur.ICON_INFORMATION))
                         Exit Sub
                     End If
 
@@ -1099,6 +1099,8 @@ TestBase:
                         iNoEquiCant += 1
                     Next
                 Next
+                ' Every position is written, so the draw counts as complete.
+                mbStopTira = False
             End If
 
             If sFiltApre.Length > 0 Then
