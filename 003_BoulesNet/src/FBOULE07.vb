@@ -644,6 +644,7 @@ Friend Class FBOULE07
 			End Select
 
 			frmAjout.ShowDialog(Me)
+			frmAjout.Dispose()
 			frmAjout = Nothing
 			DescG.Mode = E_Mode.MODE_CONSULTATION
 
@@ -690,7 +691,7 @@ Friend Class FBOULE07
 
 					' Obtenir le type de joueur
 					'---------------------------
-					Using sprd As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, 0).ActiveSheet
+					Dim sprd As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, 0).ActiveSheet
 
 						' The row ID comes from the last column and the player type from column
 						' index 5. These positions follow the tab's Champs list.
@@ -778,7 +779,6 @@ Friend Class FBOULE07
 								DescG.Onglets(0).Refresh = True
 								W_OngletCharger(Branche, 0)
 						End Select
-					End Using
 				End If
 			End If
 
@@ -813,10 +813,9 @@ Friend Class FBOULE07
                                 from (select count(1) as NB from EQUIPE where ID_CONCOURS=$) as NB_EQUI,EQUIPE Z 
                                 where Z.ID={msIDEqui}"
 				db_SelectInSpread(Branche, sSQL, sprdLastEqui)
-				Using sprd As FarPoint.Win.Spread.SheetView = sprdLastEqui.ActiveSheet
+				Dim sprd As FarPoint.Win.Spread.SheetView = sprdLastEqui.ActiveSheet
 					' The row header shows the team count taken from the hidden column 0.
 					sprd.Rows(0).Label = sprd.GetText(0, 0)
-				End Using
 
 				' Equipe créée => il n'y a qu'une seule ligne
 				'---------------------------------------------
@@ -953,7 +952,7 @@ Friend Class FBOULE07
 
 		' Formater l'affichage de la grille LastEqui
 		'------------------------------------------------
-		Using sprd As FarPoint.Win.Spread.SheetView = sprdLastEqui.ActiveSheet
+		Dim sprd As FarPoint.Win.Spread.SheetView = sprdLastEqui.ActiveSheet
 			sprd.RowCount = 0
 			sprd.ColumnCount = 4
 			sprd.ColumnHeaderVisible = False
@@ -965,7 +964,6 @@ Friend Class FBOULE07
 			sprd.SetColumnVisible(3, False)
 			sprd.DefaultStyle.Locked = True
 			sprd.OperationMode = FarPoint.Win.Spread.OperationMode.SingleSelect
-		End Using
 
 	End Sub
 
