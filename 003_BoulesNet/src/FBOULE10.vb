@@ -818,7 +818,7 @@ Friend Class FBOULE10
             ' The combo holds only the powers of two filled by RemplCboNbQual, so the selected
             ' item always parses as an integer.
             iRangMax = CInt(cboNbQual.SelectedItem)
-            Using sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLCLASGLOB).ActiveSheet
+            Dim sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLCLASGLOB).ActiveSheet
                 iNbAjou = sht.RowCount
                 ' Collect up to one team more than the qualifying count, skipping disqualified
                 ' rows (column 6 is DISQUALI). The extra entry at key iRangMax is the first team
@@ -831,7 +831,6 @@ Friend Class FBOULE10
                     End If
                     iNbLigTour += 1
                 End While
-            End Using
 
             ' Nothing is written when the count is zero.
             If iRangMax > 0 Then
@@ -897,7 +896,7 @@ Friend Class FBOULE10
                                 T1 = Nothing
                                 T2 = Nothing
                                 Exit Sub
-                            ElseIf iModu > 0 Then
+                            ElseIf iModu > 0 AndAlso iDiviGrou + 1 < iNbPoules Then
                                 If CInt(T2(1, iDiviGrou)) = CInt(T2(1, iDiviGrou + 1)) AndAlso Val(T2(2, iDiviGrou)) = Val(T2(2, iDiviGrou + 1)) AndAlso CInt("0" & T2(3, iDiviGrou)) = CInt("0" & T2(3, iDiviGrou + 1)) Then
                                     ' Si équipes ex-aequo
                                     ErrBox(ErrApp(61, Trad("dans le groupe n°") & CStr(b + 1), T2(0, iDiviGrou)), E_IconErreur.ICON_EXCLAMATION)
@@ -916,7 +915,7 @@ Friend Class FBOULE10
                     ' first team left out (key iRangMax), on points, goal average and second draw.
                     ' ContainsKey fails when fewer teams were collected, and then no check is
                     ' made.
-                    If iRangMax < iNbAjou - 1 AndAlso dicTourFina.ContainsKey(iRangMax) AndAlso dicTourFina(iRangMax - 1).iMG = dicTourFina(iRangMax).iMG AndAlso
+                    If iRangMax < iNbAjou AndAlso dicTourFina.ContainsKey(iRangMax) AndAlso dicTourFina(iRangMax - 1).iMG = dicTourFina(iRangMax).iMG AndAlso
                         dicTourFina(iRangMax - 1).iGA = dicTourFina(iRangMax).iGA AndAlso
                         dicTourFina(iRangMax - 1).iTira2 = dicTourFina(iRangMax).iTira2 Then
                         ' si égalité parfaite au classement global --> c'est dommage mais il faut arrêter !
@@ -1134,7 +1133,7 @@ Friend Class FBOULE10
 
                 With GetSprdOnglet(Branche, ID_ONGLCLASGLOB)
                     .SuspendLayout()
-                    Using sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                    Dim sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
                         With sht
                             .RowCount = 0
                             iNbGrou = 0
@@ -1163,7 +1162,6 @@ Friend Class FBOULE10
                             Next a
                             DescG.Onglets(ID_ONGLCLASGLOB).NbLignes = iNbGrou
                         End With
-                    End Using
                     .ResumeLayout()
                 End With
                 J = Nothing
@@ -1196,17 +1194,16 @@ Friend Class FBOULE10
             Case ID_ONGLEQUI, ID_ONGLCLAS
                 With GetSprdOnglet(Branche, DescG.OngletCourant)
                     .SuspendLayout()
-                    Using sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                    Dim sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
                         ' Assumes DISQUALI is the second-to-last column of the sheet.
                         ColorDisquali(sht.RowCount - 1, sht.ColumnCount - 2)
-                    End Using
                     .ResumeLayout()
                 End With
 
             Case ID_ONGLCLASGLOB
                 With GetSprdOnglet(Branche, ID_ONGLCLASGLOB)
                     .SuspendLayout()
-                    Using sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                    Dim sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
                         With sht
                             ' Coloration
                             Call CalcGroupes(Branche, .RowCount, n, iGrouNume, iNbPoul2, iNbGrou)
@@ -1239,14 +1236,13 @@ Friend Class FBOULE10
 
                             ColorDisquali(.RowCount - 1, .ColumnCount - 2)
                         End With
-                    End Using
                     .ResumeLayout()
                 End With
 
             Case Else
                 With GetSprdOnglet(Branche, DescG.OngletCourant)
                     .SuspendLayout()
-                    Using sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                    Dim sht As FarPoint.Win.Spread.SheetView = .ActiveSheet
                         With sht
                             iNbLig = .RowCount
                             If iNbLig > 0 Then
@@ -1266,7 +1262,6 @@ Friend Class FBOULE10
                                 Next
                             End If
                         End With
-                    End Using
                     .ResumeLayout()
                 End With
         End Select
@@ -1274,14 +1269,13 @@ Friend Class FBOULE10
 
     Private Sub ColorDisquali(ByVal iRowCnt As Integer, ByVal iColDisquali As Integer)
 
-        Using sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+        Dim sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
             ' The parameter is the last row index and is reused as the counter. The bound is read
             ' before the counter is reset to 0, so rows 0 to last are scanned, and none when the
             ' sheet is empty (-1).
             For iRowCnt = 0 To iRowCnt
                 If sht.GetText(iRowCnt, iColDisquali) = "O" Then sht.Cells(iRowCnt, 0).ForeColor = Color.Red
             Next
-        End Using
     End Sub
 
     ' Ajoute les équipes sans tours finaux en avant-dernier
@@ -1291,11 +1285,10 @@ Friend Class FBOULE10
         ' every ranked row.
         If Not gtConcours(Branche).bTerm Then
             Try
-                Using sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLCLASGLOB).ActiveSheet
+                Dim sht As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLCLASGLOB).ActiveSheet
                     Dim iNbLig As Integer = sht.RowCount
                     Dim T(,) As Object = sht.GetArray(0, 6, iNbLig, 2)
                     FBOULE10_ClassSansToursFinaux(Branche, T)
-                End Using
 
             Catch ex As Exception
                 ErrEmpile(NOM_MODULE, "ClassSansToursFinaux", ex)
