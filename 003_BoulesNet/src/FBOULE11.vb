@@ -24,7 +24,7 @@ Partial Friend Class FBOULE11
 
         Try
 
-            Using oSheet As SheetView = GetSprdOngletSheet(GetSprdOnglet(Branche, If(DescG.OngletCourant, 1, 0)))
+            Dim oSheet As SheetView = GetSprdOngletSheet(GetSprdOnglet(Branche, If(DescG.OngletCourant, 1, 0)))
                 With oSheet
                     For lRow As Integer = 0 To .GetLastNonEmptyRow(NonEmptyItemFlag.Data)
                         ' Hidden rows are neither rewritten nor checked for duplicates.
@@ -53,7 +53,6 @@ Partial Friend Class FBOULE11
                         lstNum.Add(New NumerosTires(.GetText(lRow, 1), .GetText(lRow, 2), .GetText(lRow, 3)))
                     Next
                 End With
-            End Using
 
             ' Teams and rounds are compared as shown text, and the round is the raw column-3
             ' value. At most the first two clashing pairs are named in the message, as "team /
@@ -133,7 +132,7 @@ Partial Friend Class FBOULE11
 
             .SuspendLayout()
 
-            Using oSheet As SheetView = .ActiveSheet
+            Dim oSheet As SheetView = .ActiveSheet
                 With oSheet
                     Dim lMaxRows As Int32 = .RowCount
                     If lMaxRows > 0 Then
@@ -150,7 +149,6 @@ Partial Friend Class FBOULE11
                         Next
                     End If
                 End With
-            End Using
 
             .ResumeLayout()
 
