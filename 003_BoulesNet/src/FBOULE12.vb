@@ -764,7 +764,7 @@ Friend Class FBOULE12
             db_Commit(Branche)
 
             '*** Message de confirmation ainsi que lien vers le concours créé
-            sLibl = $"{cboClasHier.Text} - {cboCateHier.Text} - {cboNatuHier.Text} - Concours A - {Trad("Poules de 4")}"
+            sLibl = $"{cboClasHier.Text} - {cboCateHier.Text} - {cboNatuHier.Text} - Concours A - {cboTypeHier.Text}"
             sSQL = Trad("Le concours est créé avec comme libellé [LIBL]. Vous pouvez l'afficher.")
             lblInfo1.Text = sSQL.Replace("[LIBL]", sLibl)
             lblInfo1.Visible = True
