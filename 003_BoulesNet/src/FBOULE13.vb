@@ -659,6 +659,14 @@ Partial Public Class FBOULE13
             TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
             ct = New T_TradChampsEcran(chk01)
             TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
+            ct = New T_TradChampsEcran(chk02)
+            TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
+            ct = New T_TradChampsEcran(chk05)
+            TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
+            ct = New T_TradChampsEcran(chk17)
+            TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
+            ct = New T_TradChampsEcran(chk19)
+            TradChampsEcran.Add(ct.Ctl.Name, ct) : ct = Nothing
 
             ' Runs only after every caption has been added, so the translation step sees the full
             ' set.
