@@ -668,6 +668,7 @@ Partial Friend Class FBOULE15
         'Contrôle des autres onglets
         btnGestTerrains.Enabled = gtConcours(Me.Branche).tTerrains.bTerrains
         btnQualTourFina.Enabled = True : btnClasPrec.Enabled = True : btnTourFina.Enabled = True : btnEquiDisq.Enabled = True : btnProcTour.Enabled = True
+        EtatCtlConcours()
 
         ColorSpread() 'coloration des cases du spread des scores du classement ou des matchs
 
@@ -680,6 +681,7 @@ Partial Friend Class FBOULE15
             btnGestTerrains.Enabled = gtConcours(Branche).tTerrains.bTerrains
             ' Re-enables the buttons disabled when the edit started.
             btnQualTourFina.Enabled = True : btnClasPrec.Enabled = True : btnTourFina.Enabled = True : btnEquiDisq.Enabled = True : btnProcTour.Enabled = True
+            EtatCtlConcours()
             ColorSpread()
         Catch erreur As System.Exception ' Error Trap
             ErrAffiche(NOM_MODULE, "btnOngletAnnuler_Click", erreur)
@@ -799,7 +801,7 @@ Partial Friend Class FBOULE15
             Dim sID_equiQual As String
             Dim sID_equiPerd As String
             Dim iNombEqui As Integer
-            Using oSheet As SheetView = GetSprdOnglet(Me.Branche, ID_ONGLCLAS).ActiveSheet
+            Dim oSheet As SheetView = GetSprdOnglet(Me.Branche, ID_ONGLCLAS).ActiveSheet
                 With oSheet
                     iNombEqui = .RowCount
                     ' Disqualified rows (column 6 other than 'N') are skipped, and the scan stops
@@ -826,7 +828,7 @@ Partial Friend Class FBOULE15
                     ' When the last qualifier and the next eligible team are equal on matches, BH,
                     ' BHr, goal average and draw, message 261 is shown and nothing is written to
                     ' the database.
-                    If iNbMaxQual < iNombEqui - 1 AndAlso _
+                    If iNbMaxQual < tClass.Count AndAlso _
                           tClass(iNbMaxQual - 1).iMG = tClass(iNbMaxQual).iMG AndAlso _
                           tClass(iNbMaxQual - 1).iBH = tClass(iNbMaxQual).iBH AndAlso _
                           tClass(iNbMaxQual - 1).iBHr = tClass(iNbMaxQual).iBHr AndAlso _
@@ -836,7 +838,6 @@ Partial Friend Class FBOULE15
                         Exit Sub
                     End If
                 End With
-            End Using
             ' Both ID lists start with -1, so the IN (...) lists below are never empty, even when
             ' no team is collected.
             sID_equiQual = db_FormatID("-1")
@@ -943,7 +944,7 @@ Partial Friend Class FBOULE15
 
     Private Sub ColorSpreadGP()
         Dim pSprd As FpSpread = GetSprdOnglet(Branche, ID_ONGLEQUI) : pSprd.SuspendLayout()
-        Using oSheet As SheetView = pSprd.ActiveSheet
+        Dim oSheet As SheetView = pSprd.ActiveSheet
             With oSheet
                 Dim iRow As Integer, iRowSiz As Integer = .RowCount - 1, iColSiz As Integer = .ColumnCount, iCol As Integer
                 ' Result letters sit in the odd columns 3, 5, 7 and so on; with 5 rounds that is 3
@@ -958,7 +959,6 @@ Partial Friend Class FBOULE15
                 ' DISQUALI is read at ColumnCount − 2, as in ColorSpread.
                 ColorDisquali(iRowSiz, iColSiz - 2)
             End With
-        End Using
         pSprd.ResumeLayout()
         pSprd = Nothing
     End Sub
@@ -967,7 +967,7 @@ Partial Friend Class FBOULE15
         ' alterner la couleur des lignes à chaque changement de tour
         Dim bCouleurPap As Boolean = False
         Dim pSprd As FpSpread = GetSprdOnglet(Branche, DescG.OngletCourant) : pSprd.SuspendLayout()
-        Using oSheet As SheetView = pSprd.ActiveSheet
+        Dim oSheet As SheetView = pSprd.ActiveSheet
             With oSheet
                 Dim iNbLign As Integer = .RowCount
                 If iNbLign > 0 Then
@@ -995,20 +995,18 @@ Partial Friend Class FBOULE15
                     End If
                 End If
             End With
-        End Using
         pSprd.ResumeLayout()
         pSprd = Nothing
     End Sub
 
     Private Sub ColorDisquali(ByVal iRowCnt As Integer, ByVal iColDisquali As Integer)
-        Using oSheet As SheetView = GetSprdOnglet(Me.Branche, DescG.OngletCourant).ActiveSheet
+        Dim oSheet As SheetView = GetSprdOnglet(Me.Branche, DescG.OngletCourant).ActiveSheet
             With oSheet
                 ' iRowCnt is the last row index, inclusive; -1 for an empty sheet skips the loop.
                 For iRow As Integer = 0 To iRowCnt
                     If .GetText(iRow, iColDisquali) = "O" Then .Cells(iRow, 0).ForeColor = System.Drawing.Color.Red
                 Next iRow
             End With
-        End Using
     End Sub
 
     Private Sub btnProcTour_Click() Handles btnProcTour.Click
@@ -1034,7 +1032,7 @@ Partial Friend Class FBOULE15
 
             Call NbreTours() 'pour mettre à jour la L-STAD
             With GetSprdOnglet(Me.Branche, ID_ONGLCLAS) : .SuspendLayout()
-                Using oSheet As SheetView = .ActiveSheet
+                Dim oSheet As SheetView = .ActiveSheet
                     With oSheet
                         Dim iNbLign As Integer = .RowCount, iNbCol As Integer = .ColumnCount
                         ' The ranking grid's rows and values are copied out before the teams tab
@@ -1055,7 +1053,6 @@ Partial Friend Class FBOULE15
                         'Coloration
                         ColorSpread()
                     End With
-                End Using
                 .ResumeLayout()
             End With
             'Afficher
