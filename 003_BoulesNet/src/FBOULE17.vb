@@ -49,7 +49,7 @@ Partial Friend Class FBOULE17
         Dim sCleMatc As String, sCleMatch As String, sSQL As String
 
         Try
-            Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+            Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                 With oSheet
                     ' On the first-round tab the top miQualT1 rows are already qualified and
                     ' take no repechage score. On the other tabs the bound is 0, so the method
@@ -82,13 +82,13 @@ Partial Friend Class FBOULE17
                             iStad = CInt(.GetText(.ActiveRowIndex, 2))
                     End Select
                 End With
-            End Using
             ' This is passed to FBOULE18 as "type,stage,key", for example "T,2," followed by
             ' the player ID for a repechage score.
             W_SetPassData(sType & "," & CStr(iStad) & "," & sCleParent)
 
             With New FBOULE18(Branche)
                 Call .ShowDialog(Me)
+                .Dispose()
                 sSQL = W_GetPassData()
 
                 If sSQL.Length > 0 Then
@@ -241,7 +241,7 @@ Partial Friend Class FBOULE17
     Private Sub RowHeader_Add()
         Select Case DescG.OngletCourant
             Case ID_ONGLTOURT1 'tab "1er tour"
-                Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT1).ActiveSheet
+                Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT1).ActiveSheet
                     With oSheet
                         Dim iRowCount As Integer = .RowCount
                         If iRowCount > 0 Then
@@ -287,10 +287,9 @@ Partial Friend Class FBOULE17
                             End If
                         End If
                     End With
-                End Using
 
             Case ID_ONGLTOURT2 'tab "Repechage"
-                Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT2).ActiveSheet
+                Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT2).ActiveSheet
                     With oSheet
                         Dim iRowCount As Integer = .RowCount
                         If iRowCount > 0 Then
@@ -326,7 +325,6 @@ Partial Friend Class FBOULE17
                             End If
                         End If
                     End With
-                End Using
 
         End Select
     End Sub
@@ -381,7 +379,7 @@ Partial Friend Class FBOULE17
         Select Case DescG.OngletCourant
             Case ID_ONGLJOUE
                 'Joueur: Fond de zébrure suivant le début de club
-                Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                     With oSheet
                         Dim iRowMax As Integer = .RowCount
                         Dim sC As String = .GetText(0, 1)
@@ -398,10 +396,9 @@ Partial Friend Class FBOULE17
                             End If
                         Next
                     End With
-                End Using
 
             Case ID_ONGLTOURT1, ID_ONGLTOURT2
-                Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                     With oSheet
                         Dim iRowToAtelier1 As Integer = .RowCount - 1
                         ' At least two rows are needed; a one-row sheet is left uncoloured.
@@ -459,11 +456,10 @@ Partial Friend Class FBOULE17
 
                         End If    'iRowToAtelier1>0
                     End With
-                End Using
 
             Case ID_ONGLTOURF
                 'Joueur: Fond de zébrure suivant le début de club
-                Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                     With oSheet
                         Dim iRowMax As Integer = .RowCount - 1
                         ' On the final tab, column 1 is the match ID, so the bands alternate
@@ -498,7 +494,6 @@ Partial Friend Class FBOULE17
                             Call SpreadBorderAtelier(oSheet, DescG.OngletCourant)
                         End If
                     End With
-                End Using
 
         End Select
     End Sub
@@ -1166,13 +1161,12 @@ Partial Friend Class FBOULE17
                     ' Editing the repechage tab locks the first-round qualifier rows at the
                     ' top, so only repechage rows can change.
                     If DescG.OngletCourant = ID_ONGLTOURT2 Then
-                        Using oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT2).ActiveSheet
+                        Dim oSheet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLTOURT2).ActiveSheet
                             With oSheet
                                 If .RowCount > 0 Then
                                     .Rows(0, Math.Min(miQualT1, .RowCount) - 1).Locked = True
                                 End If
                             End With
-                        End Using
                     End If
                     Call Me.EtatCtlMode(False)
                 End If
