@@ -419,12 +419,12 @@ Public Class FBOULE18
           If Not Me.sprTir.EditMode Then
             With Me.sprTir.ActiveSheet
               For Each cr As FarPoint.Win.Spread.Model.CellRange In .GetSelections
-                ' A column of -1 marks a whole-row selection. Only the four entry columns are
-                ' reset, so the total formulas in column E stay intact.
+                ' A column of -1 marks a whole-row selection. Only the four entry columns of the
+                ' five workshop rows are reset, so the total formulas and rows stay intact.
                 If cr.Column = -1 Then
-                  .Cells(cr.Row, 0, cr.Row + cr.RowCount - 1, 3).Text = "0"
-                ElseIf cr.Column + cr.ColumnCount - 1 >= 0 Then
-                  .Cells(cr.Row, cr.Column, cr.Row + cr.RowCount - 1, cr.Column + cr.ColumnCount - 1).Text = "0"
+                  If cr.Row <= 4 Then .Cells(cr.Row, 0, Math.Min(cr.Row + cr.RowCount - 1, 4), 3).Text = "0"
+                ElseIf cr.Column + cr.ColumnCount - 1 >= 0 AndAlso cr.Column <= 3 AndAlso cr.Row <= 4 Then
+                  .Cells(cr.Row, cr.Column, Math.Min(cr.Row + cr.RowCount - 1, 4), Math.Min(cr.Column + cr.ColumnCount - 1, 3)).Text = "0"
                 End If
               Next
 
