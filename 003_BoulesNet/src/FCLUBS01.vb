@@ -107,7 +107,7 @@ Friend Class FCLUBS01
         ' ColorSpread_OnglComite_ASSCAN_CLUBS.
         If DescG.OngletCourant <> 2 Then Exit Sub
 
-        Using lSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+        Dim lSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
             With lSheet
                 lCount = .RowCount
 
@@ -131,7 +131,6 @@ Friend Class FCLUBS01
                     End If
                 Next
             End With
-        End Using
     End Sub
 
     Private Sub btnListNume_Click(sender As Object, e As EventArgs) Handles btnListNume.Click
@@ -239,11 +238,11 @@ Friend Class FCLUBS01
             ' matches the pattern but has no space after the article, so it is left unchanged.
             Select Case ls.Substring(0, 2)
                 Case "la"
-                    If ls.Substring(2, 1) = " " Then ls = ls.Substring(3) & ", La"
+                    If Mid(ls, 3, 1) = " " Then ls = ls.Substring(3) & ", La"
                 Case "le"
-                    If ls.Substring(2, 1) = " " Then
+                    If Mid(ls, 3, 1) = " " Then
                         ls = ls.Substring(3) & ", Le"
-                    ElseIf ls.Substring(2, 2) = "s " Then
+                    ElseIf Mid(ls, 3, 2) = "s " Then
                         ls = ls.Substring(4) & ", Les"
                     End If
                 Case "l'"
