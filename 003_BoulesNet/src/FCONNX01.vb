@@ -114,8 +114,8 @@ Public Class FCONNX01
 
             User.Code = ""
             For Each sArg As String In System.Environment.GetCommandLineArgs
-                If sArg.Substring(0, 1) = "/" Then
-                    Dim oParam As String = sArg.Substring(0, 3)
+                If Strings.Left(sArg, 1) = "/" Then
+                    Dim oParam As String = Strings.Left(sArg, 3)
                     Select Case oParam
                         Case "/D:" : InfoMG.DSN = sArg.Substring(3)
                         Case "/U:" : User.Code = sArg.Substring(3)
@@ -195,6 +195,7 @@ Public Class FCONNX01
                         For Each sCls As String In r.GetValueNames
                             If sCls = "DBQ" Then itemarray.Add(New clsComboValue(r.GetValue("DBQ", False).ToString, s))
                         Next
+                        r.Close()
                     Else
                         If InfoMG.InDesign Then
                             MessageBox.Show($"La base de données <{s}> n'est pas définie dans les entrées ODBC.")
@@ -235,10 +236,13 @@ Public Class FCONNX01
         If sDSN.Length > 0 Then
             asNom = Split(sDSN, ",")
             RegDSN = Nothing
-            If Not My.Computer.Registry.CurrentUser.OpenSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources", False) Is Nothing Then
+            Dim RegODBC As Microsoft.Win32.RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ODBC\ODBC.INI\ODBC Data Sources", False)
+            If Not RegODBC Is Nothing Then
+                RegODBC.Close()
                 RegDSN = My.Computer.Registry.CurrentUser.OpenSubKey("Software\ODBC\ODBC.INI", False)
             End If
             If RegDSN Is Nothing OrElse (Not RegDSN Is Nothing AndAlso RegDSN.SubKeyCount <= 1) Then
+                If Not RegDSN Is Nothing Then RegDSN.Close()
                 RegDSN = My.Computer.Registry.LocalMachine.OpenSubKey("SOFTWARE\Wow6432Node\ODBC\ODBC.INI", False)
             End If
 
@@ -246,9 +250,11 @@ Public Class FCONNX01
                 Dim itemarray As New ArrayList
                 For i As Integer = 0 To asNom.GetUpperBound(0)
                     If asNom(i).Length > 0 Then
-                        If Not RegDSN.OpenSubKey(asNom(i), False) Is Nothing Then
+                        Dim rNom As Microsoft.Win32.RegistryKey = RegDSN.OpenSubKey(asNom(i), False)
+                        If Not rNom Is Nothing Then
                             Dim sMet As String
-                            sMet = RegDSN.OpenSubKey(asNom(i), False).GetValue("DBQ").ToString
+                            sMet = rNom.GetValue("DBQ", "").ToString
+                            rNom.Close()
                             itemarray.Add(New clsComboValue(sMet, asNom(i)))
                         Else
                             If InfoMG.InDesign Then
@@ -267,6 +273,7 @@ Public Class FCONNX01
             Else
                 Me.cboDSNList.Items.Clear()
             End If
+            If Not RegDSN Is Nothing Then RegDSN.Close()
         Else
             GetDSN_ODBC()
         End If
@@ -347,9 +354,9 @@ Public Class FCONNX01
     Private Function tryConnect_() As Boolean
 
         Dim iPhase As Integer = 1
+        Dim bInDebugSQL As Boolean = InfoMG.DebugSQL
 
         Try
-            Dim bInDebugSQL As Boolean
             Dim succes As Boolean = False
             bInDebugSQL = InfoMG.DebugSQL
 
@@ -460,6 +467,7 @@ Public Class FCONNX01
         Catch ex As Exception
 
             tryConnect_ = False
+            InfoMG.DebugSQL = bInDebugSQL
             If iPhase <> 30 Then db_ExtraitJokers(0) = True
             If db_Connected(0) Then db_ConnXClose(0)
 
