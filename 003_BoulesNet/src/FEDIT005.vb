@@ -342,11 +342,10 @@ Partial Friend Class FEDIT005
     Private Sub sprdOnglet0_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) _
     Handles sprdOnglet0.KeyDown
         If e.KeyCode = Keys.Delete Then
-            Using sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
+            Dim sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet0.ActiveSheet
                 With sprdShet
                     .SetText(.ActiveRowIndex, .ActiveColumnIndex, "")
                 End With
-            End Using
         End If
     End Sub
     Private Sub FEDIT005_KeyDown(sender As Object, e As KeyEventArgs)
@@ -494,7 +493,7 @@ Partial Friend Class FEDIT005
 
         Try
             RemoveVariableNotSystem()
-            Using sprdShet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPARA).ActiveSheet
+            Dim sprdShet As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPARA).ActiveSheet
                 With sprdShet
                     For c As Integer = 0 To .RowCount - 1
                         sJokr = .GetText(c, 0)
@@ -533,7 +532,6 @@ Partial Friend Class FEDIT005
                         End If
                     Next c
                 End With
-            End Using
             ' The form is hidden, not closed, so the grid and the variables survive.
             ' ExecEdition(False) skips TraiteParam.
             Hide() 'ne pas décharger mais cacher
@@ -550,7 +548,6 @@ Partial Friend Class FEDIT005
                 Show()
             End If
         Catch ex As Exception
-            msRequEdit = sVale
             ErrAffiche(NOM_MODULE, "btnValider_Click", ex)
         End Try
     End Sub
@@ -647,7 +644,6 @@ Partial Friend Class FEDIT005
                     sprd.SuspendLayout()
                     sprd.EditModeReplace = True
                     sprdShet = sprd.ActiveSheet
-                    Using sprdShet
                         With sprdShet
                             .RowCount = 0
                             .Columns.Default.Resizable = True
@@ -757,7 +753,6 @@ Partial Friend Class FEDIT005
                         DescG.OngletCourant = 0                             'à l'onglet 1
                         'cas ou condraint avec le filtre dans la reserchforme
                         sprdShet.ActiveColumnIndex = ID_COL_VALE              'se placer dans la colonne
-                    End Using
                     'activer l'affichage
                     mbParam = True
                     Show()
@@ -852,7 +847,7 @@ Partial Friend Class FEDIT005
                 Do While sStr.IndexOf("%NEXT_ID") >= 0
                     sCle = sStr.Substring(sStr.IndexOf("%NEXT_ID"))
                     sCle = sCle.Substring(0, sCle.IndexOf("%", 1) + 1)
-                    If sStr.IndexOf("(") > 0 Then
+                    If sCle.IndexOf("(") > 0 Then
                         Dim sTable As String
                         sTable = sCle.Substring(sCle.IndexOf("(") + 1)
                         sTable = sTable.Substring(0, sTable.IndexOf(")"))
@@ -932,7 +927,7 @@ Partial Friend Class FEDIT005
                 LoadRepetitions()
                 bRepete = cdRepetitions.Count > 0 'contexte de repetition
 
-                Using sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
+                Dim sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
                     With sprdShet
                         If .GetText(.RowCount - 1, .ColumnCount - 1).Length = 0 Then .SetText(.RowCount - 1, .ColumnCount - 1, " ")
 
@@ -1092,7 +1087,6 @@ Partial Friend Class FEDIT005
                         .OperationMode = FarPoint.Win.Spread.OperationMode.ReadOnly
 
                     End With 'preview
-                End Using
                 ExecRequSPRD = True
             Else
                 ExecRequSPRD = False
@@ -1309,6 +1303,7 @@ Partial Friend Class FEDIT005
                     sStr = sText.Substring(iPos, miFormJokeX + miFormJokeY + 2)
                     If sStr Like sJok_X_Y Then
                         sText = sText.Replace(sStr, "")
+                        iPos -= 1
                     End If
                 End If
                 iPos = If(iPos + 1 < sText.Length, sText.IndexOf(sJok, iPos + 1), -1)
@@ -1329,7 +1324,7 @@ Partial Friend Class FEDIT005
         System.Text.RegularExpressions.RegexOptions.CultureInvariant Or _
         System.Text.RegularExpressions.RegexOptions.Compiled)
 
-            Using sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
+            Dim sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
                 With sprdShet
                     iSheetCol = .ColumnCount - 1
                     iSheetRow = .RowCount - 1
@@ -1350,7 +1345,6 @@ Partial Friend Class FEDIT005
                     Next iRow
                     RE = Nothing
                 End With
-            End Using
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "SetFormulas", ex)
@@ -1601,7 +1595,7 @@ Partial Friend Class FEDIT005
                 Jauge_ActValue(0, 5)
                 Jauge_ActValue(1, 0)
             End If
-            Using sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
+            Dim sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
                 With sprdShet
                     If sprdOnglet1.GetColumnPageBreaks(0).Length > 0 Then
                         ErrBox(ErrApp(8040), E_IconErreur.ICON_EXCLAMATION)
@@ -1680,7 +1674,6 @@ Partial Friend Class FEDIT005
                     Next
 
                 End With
-            End Using
             If bFirst Then
                 Jauge_ActValue(1, Jauge_MaxValue(1))
             End If
@@ -2305,7 +2298,7 @@ Partial Friend Class FEDIT005
                         If etat = E_SearchNextEndTag.NEXT_END_DIV And iNbre = 0 Then
                             'if match correct end brace
                             etat = E_SearchNextEndTag.NULL
-                            Dim div As New tDiv With {.SQL = sSqlUse.Substring(Start + sInst.Length + 1, Match.Index - Start - sInst.Length - 1)}
+                            Dim div As New tDiv With {.SQL = sSqlUse.Substring(Start + sInst.Length, Match.Index - Start - sInst.Length)}
                             Start = sInst.IndexOf("transpose:")
                             If Start >= 0 Then
                                 sRE = sInst.Substring(Start + "transpose:".Length)
@@ -2584,7 +2577,7 @@ Partial Friend Class FEDIT005
             iColumn1 = CInt("0" & Eval(tTemp(0), "i"))
             iRow1 = CInt("0" & Eval(tTemp(1), "i"))
             iRow2 = CInt("0" & Eval(tTemp(2), "i"))
-            Using sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
+            Dim sprdShet As FarPoint.Win.Spread.SheetView = sprdOnglet1.ActiveSheet
                 With sprdShet
                     iRow3 = .RowCount - 1
 
@@ -2607,7 +2600,6 @@ Partial Friend Class FEDIT005
                     Next
 
                 End With
-            End Using
 
         Catch ex As Exception
             mdlErreur.ErrEmpile(NOM_MODULE, "ParserSpread_CopyCol(" & sFct & ")", ex)
