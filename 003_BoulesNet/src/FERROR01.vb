@@ -56,16 +56,15 @@ Public Class FERROR01
                                        .VerticalScrollBarPolicy = ScrollBarPolicy.AsNeeded,
                                        .ScrollBarTrackPolicy = ScrollBarTrackPolicy.Both}
 
-            Using sheet As New FarPoint.Win.Spread.SheetView()
+            Dim sheet As New FarPoint.Win.Spread.SheetView()
                 With sheet
-                    Using txtCellType1 As New TextCellType()
+                    Dim txtCellType1 As New TextCellType()
                         txtCellType1.Multiline = True
                         txtCellType1.WordWrap = False
                         txtCellType1.MaxLength = 1024
                         txtCellType1.Static = True
                         txtCellType1.ReadOnly = True
                         .DefaultStyle.CellType = txtCellType1
-                    End Using
                     .GrayAreaBackColor = SystemColors.ButtonFace
                     .DefaultStyle.Locked = True
 
@@ -99,7 +98,6 @@ Public Class FERROR01
                         mSprd.Sheets.Add(sheet)
                     End With
                 End With
-            End Using
 
             mSprd.Location = New Point(New Size(12, htmMsg.Height + 12))
             mSprd.Size = New Size(Me.ClientRectangle.Width - ADD_FORMHEIGHT_METAM, Me.ClientRectangle.Height - mSprd.Top - 11)
