@@ -165,6 +165,13 @@ Public Class FGENES03 : Inherits FBASE001
             GetSprdOnglet(Branche, 1).Enabled = False
             thdExecScript.RunWorkerAsync(sRid)
         Catch ex As System.Exception
+            If mbFichOuvert Then filScript.Close()
+            mbFichOuvert = False
+            mbInclLog = False
+            mbStop = True
+            mbExec = False
+            GetBtnGestion(Branche, E_IdxButtonGestion.IDX_FERMER).Enabled = True
+            W_ActiveControl(chkInclLog, True)
             LogSprd(Trad("Vous pouvez copier le compte-rendu dans EXCEL :"), "Shift-F5", Color.Blue, True)
             LogSprd(Trad("La génération du script a été annulée."), "", Color.Red, True)
             W_TerminerAction()
@@ -336,7 +343,9 @@ Public Class FGENES03 : Inherits FBASE001
             sprd.ActiveRowIndex = sprd.RowCount - 1
             GetSprdOnglet(Branche, 1).ShowRow(0, sprd.RowCount - 1, CType(2, FarPoint.Win.Spread.VerticalPosition))
             If mbInclLog Then
-                filScript.WriteLine(String.Format("-- {0}{1} / {2}", msInde, logSp.sText, logSp.sText2))
+                SyncLock filScript
+                    filScript.WriteLine(String.Format("-- {0}{1} / {2}", msInde, logSp.sText, logSp.sText2))
+                End SyncLock
             End If
         End If
     End Sub
@@ -390,7 +399,9 @@ Public Class FGENES03 : Inherits FBASE001
                             ' scripted.
                             Case "V"
                                 sRequ = OccuValeScript(sValSele(0, j), msInfoCopie(sKeyNext))
-                                filScript.WriteLine(sRequ)
+                                SyncLock filScript
+                                    filScript.WriteLine(sRequ)
+                                End SyncLock
                                 sRequ = String.Format("{0} / {1}.{2}={3}", .sLibelle, .sTable, .sIdentifiant, db_FormatID(sValSele(0, j)))
                                 LogSprd(sRequ, "", .bAfficherSprd And bAffiSprd)
                             Case "L"
@@ -426,9 +437,11 @@ Public Class FGENES03 : Inherits FBASE001
                                 Case Else
                                     sLignes = "--" & .sMerge
                             End Select
-                            filScript.WriteLine(sLignes)
+                            SyncLock filScript
+                                filScript.WriteLine(sLignes)
+                            End SyncLock
                             sLignes = String.Format("{0} / {1}.{2}={3}", .sLibelle, .sTable, .sIdentifiant, db_FormatID(sValSele(0, j)))
-                            LogSprd(sLignes, "", Color.FromArgb(RGB(20, 150, 20)), msInfoCopie(sKey).bAfficherSprd And bAffiSprd)
+                            LogSprd(sLignes, "", Color.FromArgb(RGB(20, 150, 20)), .bAfficherSprd And bAffiSprd)
                         End With
                     End If
 
@@ -480,7 +493,7 @@ Public Class FGENES03 : Inherits FBASE001
                         For j = 1 To nbreColonnes - 1
                             sColonnes &= "," & tblNomCols(j) & "=" & db_Format2(sValSele(j, i))
                         Next
-                        OccuValeScript &= msInde & sDeb & sColonnes & ";" & If(i < nbreLignes - 1, Environment.NewLine, "")
+                        OccuValeScript &= msInde & sDeb & sColonnes & " where " & sInfo.sIdentifiant & "=" & db_Format(sID) & ";" & If(i < nbreLignes - 1, Environment.NewLine, "")
                     Next
                 ElseIf sInfo.sMerge = "DI" Then
                     ' Delete, Insert
