@@ -182,7 +182,7 @@ Friend Class FGENES04
                 Case (sSql.IndexOf("ROLLBACK", StringComparison.InvariantCultureIgnoreCase) >= 0)
                     db_Rollback(Branche)
                     If Not mbExecScript Then SprdStatut("Rollback transaction OK.")
-                Case (sSql.IndexOf("SET", StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case sSql.TrimStart.StartsWith("SET", StringComparison.InvariantCultureIgnoreCase)
                     SetVar(sSql)
                     If Not mbExecScript Then SprdStatut("Set variable OK.")
                 Case (sSql.IndexOf("SELECT", StringComparison.InvariantCultureIgnoreCase) >= 0)
@@ -198,7 +198,7 @@ Friend Class FGENES04
                         sSql = RemplVariable(sSql)
                         SelectInSpread(sSql)
                     End If
-                Case (sSql.IndexOf("DESC", StringComparison.InvariantCultureIgnoreCase) >= 0)
+                Case sSql.TrimStart.StartsWith("DESC", StringComparison.InvariantCultureIgnoreCase)
                     If Not mbExecScript Then DescTable(sSql)
                 Case (sSql.IndexOf("EXEC", StringComparison.InvariantCultureIgnoreCase) >= 0)
                     db_Exec(Branche, sSql)
@@ -294,7 +294,7 @@ Friend Class FGENES04
                         .AppendText("/*-----------------------------------" & Environment.NewLine)
                         .AppendText(Files(i) & Environment.NewLine)
                         .AppendText("-----------------------------------*/" & Environment.NewLine)
-                        .AppendText(IO.File.ReadAllText(Files(i), Encoding.UTF7))
+                        .AppendText(IO.File.ReadAllText(Files(i), Encoding.UTF8))
                     End If
                     If i = 0 Then
                         InfoMG.LastDirUsed = IO.Path.GetDirectoryName(Files(0))
