@@ -108,6 +108,7 @@ Public Class FHISTO01
             If Not cTabPage Is Nothing Then
                 For iIdxOnglet As Integer = cTabPage.Count - 1 To 1 Step -1
                     tabOnglet.TabPages.Remove(cTabPage(iIdxOnglet + 1))
+                    cTabPage(iIdxOnglet + 1).Dispose()
                     Me.cTxtID(iIdxOnglet) = Nothing
                     Me.cSprdDate(iIdxOnglet) = Nothing
                     Me.cSprdData(iIdxOnglet) = Nothing
@@ -259,10 +260,10 @@ Public Class FHISTO01
             If DescG.NombreOnglets > 0 Then
                 For j = 0 To DescG.Onglets.Count - 1
                     If TypeOnglet(Branche, j) <> "P" Then
-                        ' The key advances for every non-"P" tab, even when its table is "MINGEN"
-                        ' and no entry is added.
-                        idxOnglet += 1
+                        ' The key advances only for a tab whose table is not "MINGEN", so the
+                        ' keys stay contiguous.
                         If DescG.Onglets(j).TableZ <> "MINGEN" Then
+                            idxOnglet += 1
                             ' A Z tab set to Refresh is registered as not loaded, and InitSpreads
                             ' only shows a notice for it.
                             clsTable = New clsTable(DescG.Onglets(j).TableZ, "Z", (Not DescG.Onglets(j).Refresh), j)
@@ -442,7 +443,7 @@ Public Class FHISTO01
                 Me.tabOnglet.SelectedIndex = 1
             Else
                 For iIdx = 0 To Me.cTables.Count - 1
-                    If Me.cTables(iIdx).IdxTabl = DescG.OngletCourant Then
+                    If Me.cTables(iIdx).Type = "Z" AndAlso Me.cTables(iIdx).IdxTabl = DescG.OngletCourant Then
                         Me.tabOnglet.SelectedIndex = iIdx + 1
                         Exit For
                     End If
@@ -627,7 +628,7 @@ Public Class FHISTO01
     ''' </summary>
     Private Sub InitColoSprd(ByVal sprdDate As FpSpread, ByVal sprdData As FpSpread)
         '' ---- Partie DESCRIPTION
-        Using shtView As SheetView = sprdDate.ActiveSheet
+        Dim shtView As SheetView = sprdDate.ActiveSheet
             shtView.ColumnCount = 3
             shtView.Columns(0, 2).Locked = True
             shtView.OperationMode = OperationMode.SingleSelect
@@ -639,10 +640,9 @@ Public Class FHISTO01
             shtView.Columns(1).Label = Trad("Jusqu'à")
             shtView.Columns(2).Width = 76
             shtView.Columns(2).Label = Trad("Par")
-        End Using
 
         '-- Parie Infos SQL
-        Using shtData As SheetView = sprdData.ActiveSheet
+        Dim shtData As SheetView = sprdData.ActiveSheet
             shtData.RowHeader.Visible = False
             shtData.ColumnCount = 3
             shtData.Columns(0, 2).Locked = True
@@ -661,7 +661,6 @@ Public Class FHISTO01
             shtData.Columns(1).Label = Trad("Version sélectionnée")
             shtData.Columns(2).Width = 224
             shtData.Columns(2).Label = Trad("Version précédente")
-        End Using
     End Sub
     ''' <summary>
     ''' Fills the version list from HIS rows sorted newest first and appends one row for the
@@ -896,7 +895,7 @@ Public Class FHISTO01
                                                  "                      select {2},NULL,{3} from {4} where {5}" & vbCrLf &
                                                  "                      union" & vbCrLf &
                                                  "                      select DATEHIST,COLOUPDA,{6} from HIS{7} where {8}" & vbCrLf &
-                                                 "                      order by 1 desc", db_Format("31.12.2999"), sJoin, db_Format("30.12.2999"), sListColo, sTable, sID, sListColo, sTable, sID)
+                                                 "                      order by 1 desc", db_Format(Format(New Date(2999, 12, 31), MASQUE_DATE)), sJoin, db_Format(Format(New Date(2999, 12, 30), MASQUE_DATE)), sListColo, sTable, sID, sListColo, sTable, sID)
             ' aValues is indexed (query column, result row). So iNbrCol is the last result-row
             ' index and iNbrLigne the last query-column index.
             iNbrCol = db_Select(Branche, sSql, aValues) - 1
@@ -973,14 +972,13 @@ Public Class FHISTO01
         iSel = Me.tabOnglet.SelectedIndex - 1
         ' Acts only on tabs with loaded history and on non-empty cells.
         If cTables(iSel).OngletCharge AndAlso cSprdData(iSel).ActiveSheet.GetText(e.Row, e.Column).Length > 0 Then
-            Using shtData As SheetView = cSprdData(Me.tabOnglet.SelectedIndex - 1).ActiveSheet
+            Dim shtData As SheetView = cSprdData(Me.tabOnglet.SelectedIndex - 1).ActiveSheet
                 sContent = shtData.GetText(e.Row, e.Column)
                 If IsID(sContent) Then
                     ' Column 0 of the active row holds the column name, which selects the
                     ' referenced table.
                     sContent = sContent & GetDataFromHeader(sContent, shtData.Cells(shtData.ActiveRowIndex, 0).Text, cTables(Me.tabOnglet.SelectedIndex - 1).Nom)
                 End If
-            End Using
 
             If sContent.Length > 0 Then ErrBox(sContent, E_IconErreur.ICON_INFORMATION)
 
@@ -1062,7 +1060,7 @@ Public Class FHISTO01
             ' example, 5 columns make 7 entries and 5 rows.
             i = cTables(Index).cColo.Count - 2
             iNbrLigne = cSprdDate(Index).ActiveSheet.RowCount
-            Using shtData As SheetView = cSprdData(Index).ActiveSheet
+            Dim shtData As SheetView = cSprdData(Index).ActiveSheet
                 ' The rows and their highlight are cleared before the grid is refilled.
                 shtData.RowCount = 0
                 shtData.RowCount = i
@@ -1086,7 +1084,6 @@ Public Class FHISTO01
                     End If
                 Next
 
-            End Using
         End If
 
     End Sub
