@@ -466,7 +466,9 @@ Partial Friend Class FJOUEU01
             sNumeLice = Format(CInt(Val(lblCantLice.Text)), "00") & "." & Format(CInt(Val(lblClubLice.Text)), "000") & "." & Format(CInt(txtNumeLice.Text), "0000")
             msNumeLice = sNumeLice
             lblLiceNume.Text = msNumeLice
+            Dim oOldCode As Image = picCodeBarr.BackgroundImage
             picCodeBarr.BackgroundImage = Code128Malen(Code128B(lblLiceNume.Text))
+            If oOldCode IsNot Nothing Then oOldCode.Dispose()
 
             lnkQRCode.Links.Clear()
             ' The link data is the control URL followed by the card number, and the barcode
@@ -489,6 +491,7 @@ Partial Friend Class FJOUEU01
         ' letter. Search order is tmp jpg, initial-letter folder jpg, tmp png, then initial-letter
         ' png, with files named "surname firstname".
         If msChemPhotoLice.Length > 0 And txtNom.Text.Length > 0 Then
+            Dim oOldPhot As Image = imgLicePhot.BackgroundImage
             '   Photo triée dans le repertoire tmp : Recherche d'abord de fichier jpg , puis des png.
 
             Select Case True
@@ -504,6 +507,7 @@ Partial Friend Class FJOUEU01
                 Case Else
                     imgLicePhot.BackgroundImage = Nothing
             End Select
+            If oOldPhot IsNot Nothing AndAlso oOldPhot IsNot imgLicePhot.BackgroundImage Then oOldPhot.Dispose()
         End If
     End Sub
 
@@ -513,8 +517,11 @@ Partial Friend Class FJOUEU01
         lblLiceNom.Text = ""
         lblLicePren.Text = ""
         lblLiceNume.Text = ""
+        If picCodeBarr.BackgroundImage IsNot Nothing Then picCodeBarr.BackgroundImage.Dispose()
         picCodeBarr.BackgroundImage = Nothing
+        Dim oOldPhot As Image = imgLicePhot.BackgroundImage
         imgLicePhot.BackgroundImage = Nothing
+        If oOldPhot IsNot Nothing Then oOldPhot.Dispose()
         picSpecimen.Visible = False
         lnkQRCode.Links.Clear()
         lnkQRCode.Cursor = Cursors.No
