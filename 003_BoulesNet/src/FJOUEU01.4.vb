@@ -537,15 +537,14 @@ Partial Class FJOUEU01
             For x = 1 To checksum
                 y = 0
                 While y <= 94
-                    ' With Option Compare Text this comparison ignores case, so a lowercase letter
-                    ' matches its uppercase entry first and is encoded with the uppercase value.
-                    If foo.Substring(x - 1, 1) = B(y) Then
+                    ' Equals compares ordinally, so case is kept despite Option Compare Text.
+                    If foo.Substring(x - 1, 1).Equals(B(y)) Then
                         a(x) = C(y)
                         Exit While
                     End If
                     y += 1
                 End While
-                sum += x * CInt(C(y))
+                sum += x * CInt(a(x))
             Next
 
             checksum += 1
@@ -604,13 +603,13 @@ Partial Class FJOUEU01
         Dim sTmp As String
         Dim M(,) As String
         Dim sNP1 As String = txtPrenom.Text
-        ' Appending the first letters lets the pieces wrap around the end. "LEA" gives only LEA
-        ' from sNP1 but LEA, EAL and ALE from sNP2. The query pads PREN the same way.
-        Dim sNP2 As String = txtPrenom.Text & txtPrenom.Text.Substring(0, 2)
-        Dim sNP3 As String = txtPrenom.Text & txtPrenom.Text.Substring(0, 3)
         Dim sHt As String = "<table border=1><tr><td>"
 
         Try
+            ' Appending the first letters lets the pieces wrap around the end. "LEA" gives only LEA
+            ' from sNP1 but LEA, EAL and ALE from sNP2. The query pads PREN the same way.
+            Dim sNP2 As String = txtPrenom.Text & txtPrenom.Text.Substring(0, 2)
+            Dim sNP3 As String = txtPrenom.Text & txtPrenom.Text.Substring(0, 3)
             sCmd = "select distinct PREN,"
             For i = 0 To sNP1.Length - 3
                 ' Each piece that PREN contains adds 1. Quotes are doubled to stay inside the SQL
