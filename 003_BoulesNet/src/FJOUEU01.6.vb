@@ -265,8 +265,8 @@ Partial Class FJOUEU01
         Try
             Z_ControleSaisie = False
 
-            ' An end date before the start date is refused. With no end date the check is skipped.
-            If datFin.Text <> "" Then
+            ' An end date before the start date is refused. With no end date or no start date the check is skipped.
+            If datFin.Text <> "" AndAlso datDebu.Text <> "" Then
                 If DateDiff("d", datDebu.Text, datFin.Text) < 0 Then
                     Call ErrBox(ErrApp(8023), E_IconErreur.ICON_EXCLAMATION)
                     datFin.Focus()
