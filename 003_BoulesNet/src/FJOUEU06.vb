@@ -66,7 +66,7 @@ Partial Friend Class FJOUEU06
             ' -------------
             ' LE SPREADSHEET
             ' -------------
-            Using sprdOnglet As SheetView = .ActiveSheet
+            Dim sprdOnglet As SheetView = .ActiveSheet
                 With sprdOnglet
                     cArb = New FarPoint.Win.Spread.CellType.TextCellType()
                     cArb.MaxLength = 255
@@ -98,7 +98,6 @@ Partial Friend Class FJOUEU06
                         .Locked = False
                     End With
                 End With
-            End Using
 
             .ResumeLayout()
         End With
@@ -112,7 +111,7 @@ Partial Friend Class FJOUEU06
         With sprd
             .SuspendLayout()
 
-            Using sprdOnglet As SheetView = .ActiveSheet
+            Dim sprdOnglet As SheetView = .ActiveSheet
                 With sprdOnglet
                     Dim iCountLine As Integer = .RowCount
 
@@ -124,7 +123,6 @@ Partial Friend Class FJOUEU06
                         i += 2 * miNatuConcours
                     Loop
                 End With
-            End Using
 
             .ResumeLayout()
         End With
@@ -140,7 +138,7 @@ Partial Friend Class FJOUEU06
             Select Case e.KeyCode
                 Case Keys.Delete
                     If sprdOnglet0.EditMode Then Exit Sub
-                    Using sprdOnglet As SheetView = sprdOnglet0.ActiveSheet
+                    Dim sprdOnglet As SheetView = sprdOnglet0.ActiveSheet
                         With sprdOnglet
                             For Each sel As CellRange In .GetSelections()
                                 If sel.Column = -1 Then
@@ -150,7 +148,6 @@ Partial Friend Class FJOUEU06
                                 End If
                             Next
                         End With
-                    End Using
             End Select
         Catch ex As Exception
             ErrAffiche(NOM_MODULE, "sprdOnglet0_KeyDown", ex)
@@ -242,7 +239,6 @@ Partial Friend Class FJOUEU06
 
             sprd = sprdOnglet0.ActiveSheet
 
-            Try
                 lLastRow = sprd.GetLastNonEmptyRow(NonEmptyItemFlag.Data)
                 If lLastRow >= 0 Then
                     sprd.Cells(0, COL_ID_JOUE, lLastRow, COL_REMA).Text = ""
@@ -254,7 +250,7 @@ Partial Friend Class FJOUEU06
                             If sNom.Contains(" ") Then
                                 sNom1 = sNom.Split(" ")(0)
                                 sprd.SetText(ligne, COL_NOM, sNom1)
-                                sPren1 = sNom.Split(" ")(1)
+                                sPren1 = sNom.Substring(sNom.IndexOf(" "c) + 1).Trim
                                 sprd.SetText(ligne, COL_PREN, sPren1)
                             End If
                         End If
@@ -462,9 +458,6 @@ Partial Friend Class FJOUEU06
                     End If
 
                 End If
-            Finally
-                If sprd IsNot Nothing Then sprd.Dispose()
-            End Try
             Return True
         Catch ex As Exception
             CheckList = False
@@ -542,7 +535,7 @@ Partial Friend Class FJOUEU06
         Try
             W_ActionEnCours()
 
-            Using sprd As SheetView = sprdOnglet0.ActiveSheet
+            Dim sprd As SheetView = sprdOnglet0.ActiveSheet
 
                 lLastRow = sprd.GetLastNonEmptyRow(NonEmptyItemFlag.Data)
                 For ligne = 0 To lLastRow Step miNatuConcours
@@ -560,7 +553,6 @@ Partial Friend Class FJOUEU06
                 Next
 
                 db_Commit(Branche)
-            End Using
         Catch ex As Exception
             db_Rollback(Branche)
             ErrEmpile(NOM_MODULE, "CreerEquipes", ex)
@@ -782,24 +774,22 @@ Partial Friend Class FJOUEU06
     Private Sub sprdOnglet0_ButtonClicked(sender As Object, e As FarPoint.Win.Spread.EditorNotifyEventArgs) Handles sprdOnglet0.ButtonClicked
         Dim aLig() As String
         Try
-            Using sprdOnglet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+            Dim sprdOnglet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                 With sprdOnglet
                     lblNom.Text = .GetText(e.Row, COL_NOM) & .GetText(e.Row, COL_PREN)
                     lblPren.Text = lblNom.Text
                 End With
-            End Using
 
             W_SS_ButtonClick(Branche, GetSprdOnglet(Branche, DescG.OngletCourant), DescG.OngletCourant, e.Column, e.Row, ChampsEcran)
             If DescS.ID.Length > 0 Then
                 If db_Select(Branche, "select J.NOM,J.PREN,C.NOM,J.LICE from V_CLUBS C,V_JOUEUR J where C.ID=J.ID_CLUB and J.ID_JOUCLU=" & db_FormatID(DescS.ID), aLig) > 0 Then
-                    Using sprdOnglet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                    sprdOnglet = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
                         With sprdOnglet
                             .SetText(e.Row, COL_NOM, aLig(0))
                             .SetText(e.Row, COL_PREN, aLig(1))
                             .SetText(e.Row, COL_CLUB, aLig(2))
                             .SetText(e.Row, COL_LICE, aLig(3))
                         End With
-                    End Using
                 End If
             End If
         Catch ex As Exception
