@@ -165,8 +165,10 @@ Friend Class FMAIN001
 
             If InfoMG.CleRegistre.Length > 0 Then
 
+                If Me.WindowState = FormWindowState.Minimized Then Return
+
                 Dim Change As Integer = 0
-                If Me.WindowState Then
+                If Me.WindowState = FormWindowState.Maximized Then
                     W_RegSetValue(InfoMG.CleRegistre, "POSITION", "Size", "Max")
                     Change = CInt(Me.Size.Width - Me.ClientSize.Width) \ 2
                 Else
@@ -524,10 +526,10 @@ Friend Class FMAIN001
             MASQUE_DATE_POS_M = MASQUE_DATE.IndexOf("M")
             MASQUE_DATE_POS_Y = MASQUE_DATE.IndexOf("y")
 
-            MIN_DATE = Format(CDate(Format(CDate($"01{SEPARATEUR_DATE}01{SEPARATEUR_DATE}1753"), $"dd{SEPARATEUR_DATE}MM{SEPARATEUR_DATE}yyyy")), MASQUE_DATE)
-            MAX_DATE = Format(CDate(Format(CDate($"31{SEPARATEUR_DATE}12{SEPARATEUR_DATE}2299"), $"dd{SEPARATEUR_DATE}MM{SEPARATEUR_DATE}yyyy")), MASQUE_DATE)
-            MIN_DATE2 = Format(CDate(Format(CDate($"31{SEPARATEUR_DATE}12{SEPARATEUR_DATE}1752"), $"dd{SEPARATEUR_DATE}MM{SEPARATEUR_DATE}yyyy")), MASQUE_DATE)
-            MAX_DATE2 = Format(CDate(Format(CDate($"01{SEPARATEUR_DATE}01{SEPARATEUR_DATE}2300"), $"dd{SEPARATEUR_DATE}MM{SEPARATEUR_DATE}yyyy")), MASQUE_DATE)
+            MIN_DATE = Format(New Date(1753, 1, 1), MASQUE_DATE)
+            MAX_DATE = Format(New Date(2299, 12, 31), MASQUE_DATE)
+            MIN_DATE2 = Format(New Date(1752, 12, 31), MASQUE_DATE)
+            MAX_DATE2 = Format(New Date(2300, 1, 1), MASQUE_DATE)
 
             Dim RE_SepDat = ""
             If SEPARATEUR_DATE <> "." Then RE_SepDat = "."
