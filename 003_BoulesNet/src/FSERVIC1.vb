@@ -114,6 +114,7 @@ Friend Class FSERVIC1
             DescG.Onglets(DescG.OngletCourant).D.QB.frm = FServ
             Call FServ.ShowDialog(Me)
             DescG.Onglets(DescG.OngletCourant).D.QB.frm = Nothing
+            FServ.Dispose()
             ' After the dialog's tests succeed, the search reruns with mbVientDeRattacher set, so
             ' an empty list gives no message.
             If DescS.TestsOK Then
@@ -697,7 +698,7 @@ Friend Class FSERVIC1
         Try
             sprdCriteres.EditModeReplace = True
 
-            Using oSheet As SheetView = sprdCriteres.ActiveSheet
+            Dim oSheet As SheetView = sprdCriteres.ActiveSheet
                 With oSheet
 
                     .Rows.Default.Resizable = False
@@ -837,7 +838,6 @@ Friend Class FSERVIC1
                     ' Masquage de la colonne de lien
                     .Columns(ID_COL_LIENPARAM).Visible = False
                 End With
-            End Using
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "designCrit", ex)
@@ -906,7 +906,7 @@ Friend Class FSERVIC1
         Dim vLarge As Single
         Try
 
-            Using oSheet As SheetView = sprdListe.ActiveSheet
+            Dim oSheet As SheetView = sprdListe.ActiveSheet
                 With oSheet
 
                     ' Réinitialisation éventuelle des lignes
@@ -954,7 +954,6 @@ Friend Class FSERVIC1
                         .OperationMode = OperationMode.SingleSelect
                     End If
                 End With
-            End Using
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "designList", ex)
@@ -1320,7 +1319,7 @@ Friend Class FSERVIC1
 
                                 If IsNumeric(v_ope_encours.Replace(" ", "")) Then
                                     imax = v_ope_encours.IndexOf(" ") + 1
-                                    v_ope_encours = String.Format("{0} and {1}", v_ope_encours.Substring(0, Math.Abs(imax)), v_ope_encours.Substring(v_ope_encours.Length - 1 - imax))
+                                    v_ope_encours = String.Format("{0} and {1}", v_ope_encours.Substring(0, Math.Abs(imax - 1)), v_ope_encours.Substring(imax).Trim)
                                 Else
                                     ErrBox(ErrApp(8007), E_IconErreur.ICON_EXCLAMATION)
                                     W_TerminerAction()
@@ -1651,19 +1650,20 @@ Friend Class FSERVIC1
 
             ' Lecture de l'attribut obligatoire du champ (et donc de la colonne correspondante)
             bWork = False
+            Dim iChamp As Integer = ChampDuCritere(i)
             Select Case DescS.Mode
                 Case E_ModeService.SERVICE_R
-                    If DescG.R.DescChamps(i).Obligatoire Then
+                    If DescG.R.DescChamps(iChamp).Obligatoire Then
                         bWork = True
                     End If
 
                 Case E_ModeService.SERVICE_D
-                    If DescG.Onglets(DescG.OngletCourant).D.DescChamps(i).Obligatoire Then
+                    If DescG.Onglets(DescG.OngletCourant).D.DescChamps(iChamp).Obligatoire Then
                         bWork = True
                     End If
 
                 Case E_ModeService.SERVICE_D2
-                    If DescG.D2(DescG.D2Courante).DescChamps(i).Obligatoire Then
+                    If DescG.D2(DescG.D2Courante).DescChamps(iChamp).Obligatoire Then
                         bWork = True
                     End If
 
@@ -1679,6 +1679,38 @@ Friend Class FSERVIC1
         Next
 
         Return True
+    End Function
+
+    '---------------------------------------
+    ' INDICE DU CHAMP ASSOCIE A UNE LIGNE DE CRITERE
+    '---------------------------------------
+    Private Function ChampDuCritere(ByVal iRow As Integer) As Integer
+        Dim iCrit As Integer = -1
+        Select Case DescS.Mode
+            Case E_ModeService.SERVICE_R
+                Return CInt(sprdCriteres.ActiveSheet.Cells(iRow, ID_COL_LIENPARAM).Text)
+            Case E_ModeService.SERVICE_D
+                With DescG.Onglets(DescG.OngletCourant).D
+                    For iCC As Integer = 0 To Split(.Libelles, ",").GetUpperBound(0)
+                        Select Case .DescChamps(iCC).ListCrit
+                            Case E_ServiceVisu.VISU_RECHERCHE, E_ServiceVisu.VISU_R
+                                iCrit += 1
+                                If iCrit = iRow Then Return iCC
+                        End Select
+                    Next
+                End With
+            Case E_ModeService.SERVICE_D2
+                With DescG.D2(DescG.D2Courante)
+                    For iCC As Integer = 0 To Split(.Libelles, ",").GetUpperBound(0)
+                        Select Case .DescChamps(iCC).ListCrit
+                            Case E_ServiceVisu.VISU_RECHERCHE, E_ServiceVisu.VISU_R
+                                iCrit += 1
+                                If iCrit = iRow Then Return iCC
+                        End Select
+                    Next
+                End With
+        End Select
+        Return iRow
     End Function
 
 
