@@ -147,7 +147,7 @@ Public Class FSERVIC2
   Private Sub InitSpread()
     Try
       sprdChamps.EditModeReplace = True
-      Using Feuille As SheetView = sprdChamps.ActiveSheet
+      Dim Feuille As SheetView = sprdChamps.ActiveSheet
         With Feuille
           .Rows.Default.Resizable = False
           .ColumnHeader.DefaultStyle.HorizontalAlignment = CellHorizontalAlignment.Left
@@ -198,7 +198,6 @@ Public Class FSERVIC2
           Next
 
         End With
-      End Using
     Catch ex As Exception
       ' A failure on one row leaves the following rows uninitialised. The error is pushed, not
       ' displayed.
@@ -356,9 +355,9 @@ Public Class FSERVIC2
       ' row of the same index, so the order of Champs must match the order of the labels.
       MaxChamps = ret.GetUpperBound(0)
       For i As Integer = 0 To MaxChamps
-        If TypeOf (.ActiveCell.CellType) Is ComboBoxCellType Then
+        If TypeOf (.Cells(i, 0).CellType) Is ComboBoxCellType Then
           .SetValue(i, 0, ret(i, 0))
-        ElseIf TypeOf (.ActiveCell.CellType) Is CheckBoxCellType Then
+        ElseIf TypeOf (.Cells(i, 0).CellType) Is CheckBoxCellType Then
           ' In VB, True is -1. For example, True gives -1 * -1 = 1 and the cell text "1", while
           ' False gives 0.
           .SetText(i, 0, (CBool(ret(i, 0)) * -1).ToString)
