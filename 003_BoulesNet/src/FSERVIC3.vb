@@ -36,7 +36,7 @@ Public Class FSERVIC3
 
         'Récupère le texte de la Spread d'origine, et le prépare pour traiter
         'le code de recherche
-        sSprdTxt = sprOrigSheet.GetClip(0, 0, sprOrigSheet.RowCount, sprOrigSheet.ColumnCount - 1).ToLower
+        sSprdTxt = sprOrigSheet.GetClip(0, 0, sprOrigSheet.RowCount, sprOrigSheet.ColumnCount).ToLower
         'On place chacune des lignes dans une entrée d'un tableau
         vSprdTxt = Split(sSprdTxt, vbCrLf, , vbTextCompare)
 
