@@ -163,7 +163,7 @@ Friend Class FTERRA01
                     ' db_Select returns the row count, so iMaxTerr is the last index into
                     ' sTerrains. Column 0 holds the field and column 1 the pool number.
                     Dim iMaxTerr As Integer = db_Select(Branche, sSQL, sTerrains) - 1
-                    If iMaxTerr > 0 Then
+                    If iMaxTerr >= 0 Then
                         ' These are the unplayed pool matches of the competition. The empty third
                         ' column receives the field found for each match.
                         sSQL = "select distinct M.ID,P.NUME,'' from MATCHS M,POUEQU PE,POULES P where M.SCOR1 is null and M.TYPE='P'" & vbCrLf & _
