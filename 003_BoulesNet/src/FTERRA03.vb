@@ -145,7 +145,7 @@ Friend Class FTERRA03
             .ScrollBarTrackPolicy = ScrollBarTrackPolicy.Both
             .SelectionBlockOptions = SelectionBlockOptions.Cells
 
-            Using oSheet As SheetView = .ActiveSheet
+            Dim oSheet As SheetView = .ActiveSheet
                 With oSheet
                     .RowCount = 0 : .ColumnCount = 0
                     .DefaultStyle.BackColor = CHAMP_NON_OBLIGATOIRE
@@ -204,7 +204,6 @@ Friend Class FTERRA03
                     End With
 
                 End With
-            End Using
             .ResumeLayout()
 
         End With    'Me.sprTerrains
@@ -271,7 +270,7 @@ Friend Class FTERRA03
         Next
 
 
-        Using oSheet As SheetView = Me.sprTerrains.ActiveSheet
+        Dim oSheet As SheetView = Me.sprTerrains.ActiveSheet
             With oSheet
                 ' An office team in position 1 or 2 locks Terrain 1. Any other position, 0
                 ' included, locks Terrain 2.
@@ -291,7 +290,6 @@ Friend Class FTERRA03
                     .Locked = True
                 End With
             End With
-        End Using    'Me.sprTerrains.ActiveSheet
 
     End Sub  'ChargeSpread()
 
@@ -311,7 +309,7 @@ Friend Class FTERRA03
         W_SetPassData("")
 
         Try
-            Using oSheet As SheetView = Me.sprTerrains.ActiveSheet
+            Dim oSheet As SheetView = Me.sprTerrains.ActiveSheet
                 With oSheet
                     'Mise à jour des poules
                     Dim vPoulTerr As Object(,) = .GetArray(0, 1, .GetLastNonEmptyRow(NonEmptyItemFlag.Data) + 1, 3)
@@ -466,7 +464,7 @@ Friend Class FTERRA03
                         'Renseigne ID_MATC (un match = un ID_MATC avec une attribution au terrain)
                         sSql = "select TP.TERRPOUL,TP.NUMEPOUL from " & sMultiSql
                         Dim iNbre2 As Integer = db_Select(Branche, sSql, vPoul) - 1
-                        If iNbre2 > 0 Then
+                        If iNbre2 >= 0 Then
                             '1°) Tous les matchs (ID_MATCH) non joués des poules du concours
                             '2°) Le n° de terrain de la poule est renseigné dans vMatch
                             sSql = "select distinct M.ID,P.NUME,'' from MATCHS M,POUEQU PE,POULES P where M.SCOR1 is null and M.TYPE='P'
@@ -509,7 +507,6 @@ Friend Class FTERRA03
                     bSuccess = True
 
                 End With
-            End Using    'Me.sprTerrains.ActiveSheet
 
         Catch ex As Exception
             ' Any exception undoes every update, including the pool pitches, and the function
@@ -534,7 +531,7 @@ Friend Class FTERRA03
                     ' before column 2 are ignored, and a selection of columns 0 to 3 clears only
                     ' columns 2 and 3.
                     If Not Me.sprTerrains.EditMode Then
-                        Using oSheet As SheetView = Me.sprTerrains.ActiveSheet
+                        Dim oSheet As SheetView = Me.sprTerrains.ActiveSheet
                             With oSheet
                                 For Each unsel In .GetSelections
                                     If unsel.Column = -1 Then
@@ -544,7 +541,6 @@ Friend Class FTERRA03
                                     End If
                                 Next unsel  'Me.sprTerrains.ActiveSheet.GetSelections
                             End With
-                        End Using    'Me.sprTerrains.ActiveSheet
                     End If
 
             End Select
@@ -570,7 +566,7 @@ Friend Class FTERRA03
             bCoupe = True
         End If
 
-        Using oSheet As SheetView = Me.sprTerrains.ActiveSheet
+        Dim oSheet As SheetView = Me.sprTerrains.ActiveSheet
             With oSheet
                 icol = 2
                 ' Blank cells read as 0. The start number is Terrain 1, or Terrain 2 when Terrain
@@ -632,7 +628,6 @@ Friend Class FTERRA03
                     Next iCurRow
                 End If
             End With
-        End Using    'Me.sprTerrains.ActiveSheet
     End Sub   'sprdOnglet_ButtonClicked
 
     ''' <summary>
