@@ -120,7 +120,7 @@ Public Class SharedLogic_Inscriptions
             If sIDEqui.Length = 0 Then
                 'Création
                 sIDEqui = db_NextID("EQUIPE")
-                db_Exec(DGTree, String.Format("insert into EQUIPE(ID,ID_CONCOURS) values ({0},$)", sIDEqui))
+                If db_Exec(DGTree, String.Format("insert into EQUIPE(ID,ID_CONCOURS) values ({0},$)", sIDEqui)) < 0 Then ErrGenereText("insert into EQUIPE")
                 ' The team is committed on its own, before any player is linked to it.
                 db_Commit(DGTree)
             ElseIf db_SelectCount(DGTree, String.Format("EQUIPE where ID={0} and ID_CONCOURS=$", sIDEqui)) = 0 Then
@@ -129,6 +129,7 @@ Public Class SharedLogic_Inscriptions
             End If
         Catch ex As Exception
             db_Rollback(DGTree)
+            sIDEqui = ""
             ErrEmpile(NOM_MODULE, "CreeEquipe", ex)
         Finally
             ' This is set in Finally, so every path returns the current value of sIDEqui.
