@@ -256,7 +256,7 @@ Public Class clsDBTools
             While reader.Read
                 ' ReDim Preserve can only grow the last dimension, so the array is indexed (field,
                 ' row). With no rows the caller's array is left untouched and 0 is returned.
-                ReDim Preserve sValue2d(nbFields, nbRows)
+                If nbRows = 0 Then ReDim sValue2d(nbFields, 0) Else ReDim Preserve sValue2d(nbFields, nbRows)
                 For nbField = 0 To nbFields
                     If reader.Item(nbField).GetType.Name = "DateTime" AndAlso reader.Item(nbField).ToString.Substring(11).Equals("00:00:00") Then
                         sValue2d(nbField, nbRows) = CDate(reader.Item(nbField)).ToShortDateString
@@ -294,7 +294,7 @@ Public Class clsDBTools
                 sColo(nbField) = reader.GetName(nbField)
             Next
             While reader.Read
-                ReDim Preserve sValue2d(nbFields, nbRows)
+                If nbRows = 0 Then ReDim sValue2d(nbFields, 0) Else ReDim Preserve sValue2d(nbFields, nbRows)
                 For nbField = 0 To nbFields
                     If reader.Item(nbField).GetType.Name = "DateTime" AndAlso reader.Item(nbField).ToString.Substring(11).Equals("00:00:00") Then
                         sValue2d(nbField, nbRows) = CDate(reader.Item(nbField)).ToShortDateString
