@@ -284,8 +284,8 @@ Public Class clsMainHeader
                                     oSousMnuMG = New ToolStripMenuItem(aSousMnuTC(1, nNb)) With {.Tag = sSql, .Name = sSql, .Image = If(aSousMnuTC(4, nNb).Length > 0, My.Resources.ResourceManager.GetObject(aSousMnuTC(4, nNb)), Nothing)}
                                     ' The top-level lookup returns Nothing for an unknown key, so
                                     ' the parent is then looked up among submenus in dicoKeyMnuMG.
-                                    ' That dictionary indexer throws when the key is in neither.
-                                    oSousMnuMG1 = If(CType(_MnuMG(Branche).Items(aSousMnuTC(2, nNb)), ToolStripMenuItem), dicoKeyMnuMG(aSousMnuTC(2, nNb)))
+                                    ' When the key is in neither, no parent is found and the item is not attached.
+                                    oSousMnuMG1 = If(CType(_MnuMG(Branche).Items(aSousMnuTC(2, nNb)), ToolStripMenuItem), If(dicoKeyMnuMG.ContainsKey(aSousMnuTC(2, nNb)), dicoKeyMnuMG(aSousMnuTC(2, nNb)), Nothing))
                                     If oSousMnuMG1 IsNot Nothing Then
                                         AddHandler oSousMnuMG.Click, AddressOf MnuMG_MenuItem_Click
                                         oSousMnuMG1.DropDownItems.Add(oSousMnuMG)
