@@ -69,7 +69,7 @@ Module mdlBoules
         Case "2" : ErrBox(ErrApp(87, Trad("doublette"), Trad("de deux (2) joueurs")), E_IconErreur.ICON_EXCLAMATION)
         Case "1" : ErrBox(ErrApp(87, Trad("tête-à-tête"), Trad("d'un (1) joueur")), E_IconErreur.ICON_EXCLAMATION)
       End Select
-      Return True
+      Return False
     Catch Ex As Exception
       AjouNbreJoue = False ' False = ERREUR
       ErrEmpile(NOM_MODULE, "AjouNbreJoue", Ex)
@@ -667,7 +667,7 @@ Module mdlBoules
           If Sup <> "" Then
             Lig = db_Select(DGTree, "select PREN from JOUNLI where ID_EQUI=" & db_FormatID(Table(0, i)))
             If ErrQuestionBox(ErrApp(27, Lig, If(Table(1, i) = "G", Trad("gagnante"), Trad("perdante")), Sup)) = DialogResult.Yes Then
-              Sup = db_Select(DGTree, "select ID_JNLI from LETTRE where ID_MATC=" + sIDMatc)
+              Sup = db_Select(DGTree, "select ID_JNLI from LETTRE where ID_MATC=" + sIDMatc + " and RECU=" + db_Format(Table(1, i)))
               Sup = db_FormatID(Sup)
               ' supprimer la lettres dans la table LETTRE
               db_Exec(DGTree, "delete from LETTRE where ID_JNLI=" & Sup)
