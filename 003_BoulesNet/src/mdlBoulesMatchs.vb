@@ -416,7 +416,7 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
                                         ' iCptOffi is the index of the real team in the pair: the
                                         ' other slot when slot iCpt holds the office team.
                                         sNomEqui1 = SELEMATC(1, iCptOffi)
-                                        If SELEMATC(3, 2) = "L" Then sNomEqui1 = String.Format("<c=OrangeRed>{0}</c>", sNomEqui1)
+                                        If SELEMATC(3, iCptOffi) = "L" Then sNomEqui1 = String.Format("<c=OrangeRed>{0}</c>", sNomEqui1)
                                         If Not bListMatch Then
                                             If ErrQuestionBox(ErrApp(305, gtConcours(DGTree).sLIBL, (iPoule + 1).ToString, Trad("1er match office"), sNomEqui1), iWIDTH_MSG) = DialogResult.Yes Then
                                                 sIdMatc = db_NextID("MATCHS")
@@ -1076,7 +1076,7 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
 
                 If ((gtConcours(DGTree).eGenr = E_GenrConcours.eB And gtConcours(DGTree).bRecupEquipe) And gtConcours(DGTree).eType = E_TypeConcours.eElimDirecte) Then
                     sSelEquOffi = String.Format("EQUIPE E where e.DISQUALI='N' and e.ID_CONCOURS={0} and e.TIRAPOUL is null
-                      and not exists (select 1 from JOUNLI J,LETTRE L where l.RECU='P' and l.ID_JNLI=l.ID and j.ID_EQUI=e.ID and j.ID_CONCOURS=e.ID_CONCOURS)", gtConcours(DGTree).sID)
+                      and not exists (select 1 from JOUNLI J,LETTRE L where l.RECU='P' and l.ID_JNLI=j.ID and j.ID_EQUI=e.ID and j.ID_CONCOURS=e.ID_CONCOURS)", gtConcours(DGTree).sID)
                     iNbEqui = db_SelectCount(DGTree, sSelEquOffi)
                     If iNbEqui > 0 Then ErrBox(ErrApp(462, gtConcours(DGTree).sLIBL, iNbEqui.ToString), E_IconErreur.ICON_INFORMATION)
                 End If
@@ -1946,10 +1946,10 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
                                 sSQL = db_Select(DGTree, sSQL)
                                 If iMaxClasGagn = -1 Then
                                     sMess = ErrApp(365, gtConcours(DGTree).sLIBL, sSQL, Stad2Text("S" & sIStad, False))
-                                ElseIf iMaxClasGagn = iNumTTri Then
+                                ElseIf iMaxClasGagn = iNbEquiQuali - 1 Then
                                     sMess = ErrApp(364, gtConcours(DGTree).sLIBL, sSQL, Stad2Text("S" & sIStad, False))
                                 Else
-                                    Dim sNomEqui1 As String = db_Select(DGTree, String.Format("select CHEFEQUI from EQUIPE where ID_CONCOURS={0} and ID={1}", gtConcours(DGTree).sID, db_FormatID(SELEOFFI(0, iNumTTri))))
+                                    Dim sNomEqui1 As String = db_Select(DGTree, String.Format("select CHEFEQUI from EQUIPE where ID_CONCOURS={0} and ID={1}", gtConcours(DGTree).sID, db_FormatID(SELEJOUE(0, iNbEquiQuali - 1))))
                                     sMess = ErrApp(366, gtConcours(DGTree).sLIBL, sSQL, Stad2Text("S" & sIStad, False), sNomEqui1)
                                 End If
                             End If
