@@ -56,7 +56,7 @@ Friend Module mdlBoulesTerrains
             Catch ex As Exception
                 ErrEmpile(NOM_MODULE, "TerrainAfficher(" & bChoixTerrain.ToString & ")", ex)
             Finally
-                fFenete.Close()
+                fFenete.Dispose()
                 fFenete = Nothing
             End Try
         Else
