@@ -58,6 +58,7 @@ Friend Module mdlBoulesTimer
             End If
         Catch ex As Exception
             ' The flag is cleared so the next call tries to start the timer again.
+            If mbTimrGestTempActf Then Call TimerClose(TMR_GESTTEMP)
             mbTimrGestTempActf = False
             Call ErrEmpile(NOM_MODULE, "TimrGestTempInit", ex)
         End Try
