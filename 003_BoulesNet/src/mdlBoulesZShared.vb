@@ -198,7 +198,7 @@ Module mdlBoulesZShared
             Dim sprd As FarPoint.Win.Spread.FpSpread = GetSprdOnglet(DGTree, iOngletCourant)
 
             sprd.SuspendLayout()
-            Using sheet As FarPoint.Win.Spread.SheetView = sprd.ActiveSheet
+            Dim sheet As FarPoint.Win.Spread.SheetView = sprd.ActiveSheet
                 With sheet
 
                     Dim iRowCount As Integer = .RowCount
@@ -250,7 +250,6 @@ Module mdlBoulesZShared
                     End If
 
                 End With
-            End Using
             sprd.ResumeLayout()
 
             sprd = Nothing
