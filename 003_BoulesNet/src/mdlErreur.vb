@@ -550,6 +550,7 @@ Friend Module mdlErreur
                             MessageBoxButtons.OK,
                             MessageBoxIcon.Error)
         Finally
+            If frmError IsNot Nothing Then frmError.Dispose()
             frmError = Nothing
         End Try
     End Sub
