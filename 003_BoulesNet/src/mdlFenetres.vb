@@ -40,7 +40,7 @@ Module mdlFenetres
         If Not dDescG Is Nothing Then
             For Each dDescGB As KeyValuePair(Of Integer, T_ContexteG_Base) In dDescG
                 For Each DescG As KeyValuePair(Of Integer, T_ContexteG) In dDescGB.Value.DG
-                    VideDescG(DescG.Key)
+                    VideDescG(dDescGB.Key)
                 Next
             Next
         End If
@@ -657,8 +657,8 @@ Module mdlFenetres
                     fDescG(DGTree).Frm.Close()
                     fDescG(DGTree).Frm = Nothing
                 End If
+                DepileFenetre(DGTree)
             End If
-            DepileFenetre(DGTree)
         End Try
     End Function
 #Region "Services divers"
