@@ -73,6 +73,7 @@ Partial Module mdlMiniGene
 						Dim fR As FSERVIC3
                         fR = New FSERVIC3(DGTree, fpS)
 						fR.ShowDialog(.Frm)
+						fR.Dispose()
 					End If
 					fpS = Nothing
 				End If
@@ -147,6 +148,7 @@ Partial Module mdlMiniGene
                                 R.ShowDialog(.Frm)
                             End If
 
+                            R.Dispose()
                             R = Nothing
                             ' The R dialog returns the chosen ID through fDescS. It is copied to
                             ' the window only after the dialog has closed.
@@ -473,6 +475,7 @@ Partial Module mdlMiniGene
 				.D2Courante = ceD2.CETag
                 Dim frmService2 As New FSERVIC1(DGTree)
                 frmService2.ShowDialog(.Frm)
+                frmService2.Dispose()
                 ' A non-empty ID means the D2 dialog returned a record. Its formatted ID replaces
                 ' "#" in the display query.
                 If fDescS(DGTree).ID.Length > 0 Then
@@ -591,6 +594,7 @@ Partial Module mdlMiniGene
 						e.SuppressKeyPress = True
                         Dim h As New FHISTO01(DGTree)
                         h.ShowDialog(fDescG(DGTree).Frm)
+                        h.Dispose()
                 End Select
 				
 			ElseIf e.Alt
