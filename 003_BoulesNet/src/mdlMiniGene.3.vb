@@ -488,7 +488,13 @@ Partial Module mdlMiniGene
 				' Text boxes are made read-only rather than disabled. Types not listed here, such
 				' as labels, spreads and frames, are left unchanged.
 				Case E_TypeControle.TC_TEXT
-					CType(Ctl, Windows.Forms.TextBox).ReadOnly = Not Etat
+					If TypeOf Ctl Is Windows.Forms.TextBoxBase Then
+						CType(Ctl, Windows.Forms.TextBoxBase).ReadOnly = Not Etat
+					ElseIf TypeOf Ctl Is MetaM.cMetaM Then
+						CType(Ctl, MetaM.cMetaM).Enabled = Etat
+					Else
+						Ctl.Enabled = Etat
+					End If
 					
 				Case E_TypeControle.TC_GROUPBOX
 					Ctl.Enabled = Etat
