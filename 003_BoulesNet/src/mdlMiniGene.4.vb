@@ -584,8 +584,8 @@ Partial Module mdlMiniGene
 
         Try
             ' Type and length must be assigned before the loop, which switches on TypeControl and
-            ' reads Longueur. TC_TEXT controls are cast to TextBox; Longueur 0 keeps the default
-            ' MaxLength.
+            ' reads Longueur. Only TC_TEXT controls that are a TextBox take these; Longueur 0 keeps
+            ' the default MaxLength.
             W_AffecteTypeControl(ChampsEcran)
             AssigneLongueurChamps(DGTree, ChampsEcran)
 
@@ -596,10 +596,10 @@ Partial Module mdlMiniGene
                 Select Case kvp.Value.TypeControl
                     Case E_TypeControle.TC_TEXT
                         With kvp.Value
-                            If .Longueur > 0 Then
+                            If .Longueur > 0 AndAlso TypeOf .Ctl Is TextBox Then
                                 CType(.Ctl, TextBox).MaxLength = .Longueur
                             End If
-                            If .Majuscule Then CType(.Ctl, TextBox).CharacterCasing = CharacterCasing.Upper
+                            If .Majuscule AndAlso TypeOf .Ctl Is TextBox Then CType(.Ctl, TextBox).CharacterCasing = CharacterCasing.Upper
                         End With
                 End Select
             Next
