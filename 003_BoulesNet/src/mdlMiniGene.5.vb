@@ -398,6 +398,7 @@ Partial Module mdlMiniGene
                             End If
 
 
+                            bSend.Dispose()
                             bSend = Nothing
                             If fDescS(DGTree).Fermer = False Then
                                 'Cela correspond au OLD_PRGxxxx.
@@ -501,9 +502,11 @@ Partial Module mdlMiniGene
 
                     If fDescG(DGTree).Etat Then
                         W_ActionEvenement(DGTree, E_Action.ACTI_QUITTER_OCCU)
-                        K_LanceAction(DGTree, E_Action.INIT_DUPLICATION)
+                        If fDescG(DGTree).Etat Then
+                            K_LanceAction(DGTree, E_Action.INIT_DUPLICATION)
 
-                        fDescS(DGTree).Creer = False
+                            fDescS(DGTree).Creer = False
+                        End If
 
                     End If
 
