@@ -48,7 +48,7 @@ Partial Module mdlMiniGene
                     End With
                 Next
 
-                L_Qr_Insert = (L_Qr_Insert & ",").Replace(",,", ")")
+                L_Qr_Insert = L_Qr_Insert.Substring(0, L_Qr_Insert.Length - 1) & ")"
 
                 '----mode
                 AVG_bPurgeJ = CInt(db_ExtraitJokers(DGTree))
@@ -173,7 +173,7 @@ Partial Module mdlMiniGene
                     End With
                 Next
 
-                QrUpdate = (QrUpdate & ",").Replace(",,", String.Format(" where ID={0}", fDescG(DGTree).ID))
+                QrUpdate = QrUpdate.Substring(0, QrUpdate.Length - 1) & String.Format(" where ID={0}", fDescG(DGTree).ID)
 
                 '----mode
                 AVG_bPurgeJ = CInt(db_ExtraitJokers(DGTree))
@@ -265,7 +265,7 @@ Partial Module mdlMiniGene
                         End With
                     Next
 
-                    If Touchers Then
+                    If Touchers AndAlso InsertChp.Length > 0 Then
 
                         '----creation de lenreg
                         QrUpdate = String.Format("insert into {0} (ID,{1}) values " & vbCrLf &
