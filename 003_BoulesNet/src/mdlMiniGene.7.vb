@@ -174,7 +174,7 @@ Partial Module mdlMiniGene
                 If Requete Like "select ?* from *" Then
                   If oChampEcran.Value.TypeControl = E_TypeControle.TC_D2 Then
                     If Requete Like "select ?*,?* from *" Then
-                      db_Select(DGTree, Requete, W_Tamps)
+                      If db_Select(DGTree, Requete, W_Tamps) <= 0 Then Requete = ""
                     Else
                       Requete = ""
                     End If
@@ -221,7 +221,7 @@ Partial Module mdlMiniGene
                       nudEcran = Nothing
 
                     Case E_TypeControle.TC_DATE
-                      If IsDate(oChampEcran.Value.ValeurDefaut) Then DirectCast(oChampEcran.Value.Ctl, cMetaM).Text = Format(CDate(Requete), MASQUE_DATE)
+                      If IsDate(Requete) Then DirectCast(oChampEcran.Value.Ctl, cMetaM).Text = Format(CDate(Requete), MASQUE_DATE)
 
                     Case E_TypeControle.TC_COMBO
                       DirectCast(oChampEcran.Value.Ctl, ComboBox).SelectedIndex = W_GetListIndexCombo(oChampEcran.Value, Requete)
@@ -308,7 +308,7 @@ Partial Module mdlMiniGene
       ' An empty ValeurBase is left as it is. Truncation happens before uppercasing.
       If champEcran.ValeurBase.Length > 0 Then
         If champEcran.Longueur > 0 AndAlso champEcran.Longueur < champEcran.ValeurBase.Length Then
-          champEcran.ValeurBase = champEcran.ValeurBase.Substring(0, champEcran.Longueur - 1)
+          champEcran.ValeurBase = champEcran.ValeurBase.Substring(0, champEcran.Longueur)
         End If
 
         If champEcran.Majuscule Then
@@ -443,7 +443,11 @@ Partial Module mdlMiniGene
 
                       Case E_TypeControle.TC_NUMERIC
 
-                        DirectCast(oChampEcran.Value.Ctl, NumericUpDown).Value = CDec("0" & W_Tamps(P))
+                        Dim nudEcran As NumericUpDown = DirectCast(oChampEcran.Value.Ctl, NumericUpDown)
+                        Dim valNum As Decimal = CDec("0" & W_Tamps(P))
+                        If valNum < nudEcran.Minimum Then valNum = nudEcran.Minimum
+                        If valNum > nudEcran.Maximum Then valNum = nudEcran.Maximum
+                        nudEcran.Value = valNum
 
                         'version 5.6.0.10-3
                         .ValeurBase = db_Format(W_Tamps(P))
@@ -475,6 +479,8 @@ Partial Module mdlMiniGene
 
                   End Select
                 End If
+              ElseIf oChampEcran.Value.TableSecond = TableSecond AndAlso oChampEcran.Value.ChampBase.Length > 0 Then
+                P += 1
               End If
             Next 'rech champ
 
