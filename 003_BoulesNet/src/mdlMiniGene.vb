@@ -295,7 +295,7 @@ Partial Module mdlMiniGene
             PopupM(0).Key = W_ToolStripMenuItem.Name
             PopupM(0).Text = W_ToolStripMenuItem.Text
             PopupM(0).Checked = W_ToolStripMenuItem.Checked
-            PopupM(0).Disabled = W_ToolStripMenuItem.Enabled
+            PopupM(0).Disabled = Not W_ToolStripMenuItem.Enabled
 
             ' The choice goes back to the form that opened the menu, or else through the generic
             ' action launcher with POPUP_MENU.
