@@ -142,10 +142,12 @@ Module mdlRegistry
                             ' Each missing level is created under the key opened for the level
                             ' before it, so the chain is built from the root down.
                             fileReader = fileLast.CreateSubKey(sKey)
+                        Else
+                            fileReader = Registry.CurrentUser.CreateSubKey(sKey)
                         End If
 
                         'Garder la clef créée
-                        fileLast.Close()
+                        If fileLast IsNot Nothing Then fileLast.Close()
                         fileLast = fileReader
                         fileReader = Nothing
 
@@ -359,6 +361,7 @@ Module mdlRegistry
                     W_RegToIni_Keys(objRegKey, lsReg)
                 End If
             Finally
+                If objRegKey IsNot Nothing Then objRegKey.Close()
                 objRegKey = Nothing
             End Try
         Next
