@@ -270,7 +270,7 @@ Friend Module mdlSpread
                                 SheetOngl.DefaultStyle.Locked = True
 
                             Finally
-                                SheetOngl?.Dispose()
+                                SheetOngl = Nothing
                             End Try
 
                             Chaine = $"{i}:Design{TypeOngl}"
@@ -422,7 +422,7 @@ Friend Module mdlSpread
                         If Result > 0 Then
                             CtlSprd.SuspendLayout()
                             JMax = ArrayRes.GetUpperBound(0)
-                            Using SheetSprd As SheetView = CtlSprd.ActiveSheet
+                            Dim SheetSprd As SheetView = CtlSprd.ActiveSheet
                                 With SheetSprd
                                     'resolution probleme DataRefresh
                                     '-------------------------------
@@ -455,7 +455,6 @@ Friend Module mdlSpread
                                     End If
                                     Erase ArrayRes
                                 End With
-                            End Using
                             CtlSprd.ResumeLayout()
                         End If
                     Else
@@ -468,7 +467,7 @@ Friend Module mdlSpread
                         Context.Onglets.Item(Index).NbLignes = Result
                         If Result > 0 Then
                             CtlSprd.SuspendLayout()
-                            Using SheetSprd As SheetView = CtlSprd.ActiveSheet
+                            Dim SheetSprd As SheetView = CtlSprd.ActiveSheet
                                 With SheetSprd
 
                                     JMax = ArrayRes.GetUpperBound(0)
@@ -613,7 +612,6 @@ Friend Module mdlSpread
                                     .ActiveRowIndex = 0
 
                                 End With
-                            End Using
                             CtlSprd.ResumeLayout()
 
                         Else
@@ -755,7 +753,7 @@ Friend Module mdlSpread
             ' Returns the row count. The column count is resized to the result, unlike
             ' ZX_OngletCharger, which keeps the designed columns.
             db_SelectInSpread = db_Select(DGTree, SQL, ArrayRes)
-            Using SheetSprd As SheetView = spread.ActiveSheet
+            Dim SheetSprd As SheetView = spread.ActiveSheet
                 With SheetSprd
                     ' Cleared first, so zero rows leave the sheet empty.
                     .RowCount = 0
@@ -770,7 +768,6 @@ Friend Module mdlSpread
                         .SetActiveCell(0, 0, False)
                     End If
                 End With
-            End Using
         Catch ex As Exception
             ' Any failure returns a count of 0.
             db_SelectInSpread = 0
@@ -800,6 +797,7 @@ Friend Module mdlSpread
                         db_Rollback(DGTree)
                         ErrEmpile(NOM_MODULE, $"{NOM_FONCTION}({Index})", ex)
                     Finally
+                        frm.Dispose()
                         frm = Nothing
                     End Try
                     ' The dialog reports success through Etat, and only then is the tab reloaded.
@@ -819,13 +817,12 @@ Friend Module mdlSpread
         Dim Context As T_ContexteG = fDescG(DGTree)
         Try
 
-            Using SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
+            Dim SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
                 With SheetSprd
                     ' Returns the grid to the read-only list layout set by ZX_DesignSpread.
                     .OperationMode = OperationMode.RowMode
                     .DefaultStyle.Locked = True
                 End With
-            End Using
 
             ' Restoring this caption puts K_Onglet_Modifier back into its "enter editing" branch.
             GetBtnOnglet(DGTree, Index, E_IdxButtonOnglet.IDX_ONGLETMODIFIER).Text = If(Context.Onglets.Item(Index).LibelleBoutonModifierListe.Length > 0, Context.Onglets.Item(Index).LibelleBoutonModifierListe, InfoMG.TradBtnMG.BTN_CAP_MODIFIER_LISTE)
@@ -945,7 +942,7 @@ Friend Module mdlSpread
                 ' is empty, which makes the snapshot arrays empty.
                 nrows = Context.Onglets.Item(Index).NbLignes - 1
 
-                Using SheetSprd As SheetView = ctlSprd.ActiveSheet
+                Dim SheetSprd As SheetView = ctlSprd.ActiveSheet
                     ' The snapshot keeps the text of every column, including the ID. It also keeps
                     ' tags or values for the types whose text alone would lose data. It must be
                     ' taken before RowCount = 0 below wipes the cells. The save branch compares
@@ -1187,7 +1184,6 @@ Friend Module mdlSpread
                         If Context.Onglets.Item(Index).EtatBoutOnglModi = False Then .Rows(0, nrows).Locked = True
 
                     End With
-                End Using
 
                 ctlSprd.ResumeLayout()
                 ctlSprd = Nothing
@@ -1356,6 +1352,7 @@ Friend Module mdlSpread
                 RequeteQB.DepuisOnglet = True
                 RequeteQB.Frm = New FSERVIC2(DGTree)
                 RequeteQB.Frm.ShowDialog(Context.Frm)
+                RequeteQB.Frm.Dispose()
                 RequeteQB.Frm = Nothing
                 '-----------------------------------------------------
                 If fDescS(DGTree).TestsOK Then
@@ -1366,7 +1363,7 @@ Friend Module mdlSpread
                         db_Commit(DGTree)
                         If fDescS(DGTree).TestsOK Then
                             'gestion du rowCurent
-                            Using SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
+                            Dim SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
                                 With SheetSprd
                                     ' The active row is kept across the reload and reapplied as
                                     ' is. This relies on the reload returning at least as many
@@ -1377,7 +1374,6 @@ Friend Module mdlSpread
                                     .AddSelection(NumRow, -1, 1, -1)
                                     .SetActiveCell(NumRow, 0, False)
                                 End With
-                            End Using
                         End If
                     Else
                         db_Rollback(DGTree)
@@ -1422,7 +1418,7 @@ Friend Module mdlSpread
                     ' Committed at once, so the deletion does not wait for any later step.
                     db_Commit(DGTree)
                     'gestion du rowCurent
-                    Using SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
+                    Dim SheetSprd As SheetView = GetSprdOnglet(DGTree, Index).ActiveSheet
                         With SheetSprd
                             Dim NumRow As Integer = .ActiveRowIndex
                             K_Onglet_Charger(DGTree, Index)
@@ -1436,7 +1432,6 @@ Friend Module mdlSpread
                                 .SetActiveCell(NumRow, 0, False)
                             End If
                         End With
-                    End Using
                 End If
             Else
                 ' Etat False tells the caller the user declined.
@@ -1556,7 +1551,7 @@ Friend Module mdlSpread
 
         Try
 
-            Using SheetSprd As SheetView = GetSprdOnglet(DGTree, fDescG(DGTree).OngletCourant).ActiveSheet
+            Dim SheetSprd As SheetView = GetSprdOnglet(DGTree, fDescG(DGTree).OngletCourant).ActiveSheet
                 With SheetSprd
                     Dim rowNum As Integer = .ActiveRowIndex
                     For i As Integer = 0 To DescOnglet.D.DescChamps.Count - 1
@@ -1577,7 +1572,6 @@ Friend Module mdlSpread
                         End If
                     Next
                 End With
-            End Using
 
             'Gestion des pseudo onglets(niveaux)
             SQLReq = "insert into " & fDescG(DGTree).Onglets.Item(fDescG(DGTree).OngletCourant).TableZ & " (" & LstChp & "ID) values (" & LstVal & DescOnglet.ID & ")"
@@ -1607,7 +1601,7 @@ Friend Module mdlSpread
 
                 SQLReq = $"update {fDescG(DGTree).Onglets.Item(fDescG(DGTree).OngletCourant).TableZ} set "
 
-                Using SheetSprd As SheetView = GetSprdOnglet(DGTree, fDescG(DGTree).OngletCourant).ActiveSheet
+                Dim SheetSprd As SheetView = GetSprdOnglet(DGTree, fDescG(DGTree).OngletCourant).ActiveSheet
                     With SheetSprd
 
                         Dim rowNum As Integer = .ActiveRowIndex
@@ -1627,7 +1621,6 @@ Friend Module mdlSpread
                         Next
 
                     End With
-                End Using
 
                 ' The "·" marker pins the final comma: "update T set A=1,B=2,·" becomes "update T
                 ' set A=1,B=2 where ID=42".
@@ -1727,7 +1720,7 @@ Friend Module mdlSpread
 
             Dim Chaine As String
 
-            Using SheetSprd As SheetView = spread.ActiveSheet
+            Dim SheetSprd As SheetView = spread.ActiveSheet
                 With SheetSprd
 
                     ' Rows past the last one holding data are ignored, so trailing blank rows are
@@ -1799,7 +1792,6 @@ Friend Module mdlSpread
                     Next
 
                 End With
-            End Using
 
             Return True
 
@@ -1818,7 +1810,7 @@ Friend Module mdlSpread
     Private Function W_SS_TestModi(ByVal DGTree As Integer, row As Integer, spread As FpSpread, ByVal Index As Integer) As Boolean
         Dim Context = fDescG(DGTree)
         Dim res As Boolean = False
-        Using SheetSprd As SheetView = spread.ActiveSheet
+        Dim SheetSprd As SheetView = spread.ActiveSheet
             With SheetSprd
                 For i As Integer = 0 To .ColumnCount - 2 Step 1
                     If Not res Then
@@ -1849,7 +1841,6 @@ Friend Module mdlSpread
                     End If
                 Next
             End With
-        End Using
         Context = Nothing
         Return res
     End Function
@@ -1895,7 +1886,7 @@ Friend Module mdlSpread
                 ' An empty ID means nothing was chosen, and the cells are left as they were.
                 If fDescS(DGTree).ID.Length > 0 Then
                     'Rev N°12920 -20081027 
-                    Using SheetSprd As SheetView = spread.ActiveSheet
+                    Dim SheetSprd As SheetView = spread.ActiveSheet
                         With SheetSprd
                             'Ecriture de la valeur contenue par defaut dans la cellule de la tag
                             .SetText(Row, Col - 1, champsEcran.Item(fDescG(DGTree).Onglets.Item(Index).D.DescChamps.Item(Col).Requete).Ctl.Text)
@@ -1904,7 +1895,6 @@ Friend Module mdlSpread
                             .SetTag(Row, CInt(Col) - 1, .GetText(Row, Col - 1)) ' le texte lui_meme
                             .SetTag(Row, Col, fDescS(DGTree).ID)
                         End With
-                    End Using
                 End If
             End If
         Catch ex As Exception
@@ -1942,7 +1932,7 @@ Friend Module mdlSpread
                         Dim j, i As Integer
                         Dim Spread As FpSpread = GetSprdOnglet(DGTree, Index)
 
-                        Using SheetSprd As SheetView = Spread.ActiveSheet
+                        Dim SheetSprd As SheetView = Spread.ActiveSheet
                             With SheetSprd
                                 Dim ranges() As CellRange = .GetSelections()
                                 For Each Range As CellRange In ranges
@@ -2032,7 +2022,6 @@ Friend Module mdlSpread
                                     End If
                                 Next
                             End With
-                        End Using
                 End Select
             End If
         Catch ex As Exception
