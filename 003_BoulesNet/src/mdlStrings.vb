@@ -465,7 +465,7 @@ Const NOM_MODULE As String = "mdlStrings"
                         End Try
                         NewStart = Expression.IndexOf("µ")
                     Else
-                        NewStart = 0
+                        NewStart = -1
                     End If
                 End While
             End If
