@@ -4,40 +4,49 @@ Module mdlTimer
     Private Const NOM_MODULE As String = "mdlTimer"
 
     Private MG_Timers As Dictionary(Of Integer, System.Timers.Timer)
+    Private ReadOnly MG_TimersLock As New Object
 
     Public Function TimerInit(ByVal nIDEvent As Integer, ByVal uElapse As Double) As System.Timers.Timer
-        If MG_Timers Is Nothing Then
-            MG_Timers = New Dictionary(Of Integer, System.Timers.Timer)
-        End If
-        If Not MG_Timers.ContainsKey(nIDEvent) Then
-            MG_Timers.Add(nIDEvent, New System.Timers.Timer() With {.AutoReset = True, .Interval = uElapse})
-        End If
-        Return MG_Timers(nIDEvent)
+        SyncLock MG_TimersLock
+            If MG_Timers Is Nothing Then
+                MG_Timers = New Dictionary(Of Integer, System.Timers.Timer)
+            End If
+            If Not MG_Timers.ContainsKey(nIDEvent) Then
+                MG_Timers.Add(nIDEvent, New System.Timers.Timer() With {.AutoReset = True, .Interval = uElapse})
+            End If
+            Return MG_Timers(nIDEvent)
+        End SyncLock
     End Function
     Public Sub TimerClose(ByVal nIDEvent As Integer)
-        If Not MG_Timers Is Nothing Then
-            If MG_Timers.ContainsKey(nIDEvent) Then
-                TimerPause(nIDEvent)
-                MG_Timers.Remove(nIDEvent)
+        SyncLock MG_TimersLock
+            If Not MG_Timers Is Nothing Then
+                If MG_Timers.ContainsKey(nIDEvent) Then
+                    TimerPause(nIDEvent)
+                    MG_Timers.Remove(nIDEvent)
+                End If
+                ' The dictionary is dropped when empty, and TimerInit recreates it.
+                If MG_Timers.Count = 0 Then
+                    MG_Timers = Nothing
+                End If
             End If
-            ' The dictionary is dropped when empty, and TimerInit recreates it.
-            If MG_Timers.Count = 0 Then
-                MG_Timers = Nothing
-            End If
-        End If
+        End SyncLock
     End Sub
     ''' <summary>
     ''' MG_Timers must already exist from TimerInit, otherwise this throws.
     ''' </summary>
     Public Sub TimerStart(ByVal nIDEvent As Integer)
-        If MG_Timers.ContainsKey(nIDEvent) Then
-            MG_Timers(nIDEvent).Start()
-        End If
+        SyncLock MG_TimersLock
+            If MG_Timers.ContainsKey(nIDEvent) Then
+                MG_Timers(nIDEvent).Start()
+            End If
+        End SyncLock
     End Sub
     Public Sub TimerPause(ByVal nIDEvent As Integer)
-        If MG_Timers.ContainsKey(nIDEvent) Then
-            MG_Timers(nIDEvent).Stop()
-        End If
+        SyncLock MG_TimersLock
+            If MG_Timers.ContainsKey(nIDEvent) Then
+                MG_Timers(nIDEvent).Stop()
+            End If
+        End SyncLock
     End Sub
 
     Public Sub TimerMGStart()
@@ -98,13 +107,14 @@ Module mdlTimer
         Try
             TimerPause(2)
             ' Refreshes the session's activity time with seconds fixed at :00. The time part
-            ' follows the current culture's short time format.
+            ' is written as 24-hour hours and minutes.
             mdlDBTools.db_Exec(0, String.Format("update ACTLOG set DATECONNENCO={0} where ID={1} and ID_ACTR={2}" _
-                                    , mdlDBTools.db_Format(String.Format("{0} {1}:00", gdDateSyst, CDate(gdHeurSyst).ToShortTimeString)) _
+                                    , mdlDBTools.db_Format(String.Format("{0} {1}:00", gdDateSyst, CDate(gdHeurSyst).ToString("HH:mm"))) _
                                     , mdlStruct.User.LockID(0) _
                                     , mdlStruct.User.ID))
         Catch ex As Exception
             mdlTimer.TimerClose(2)
+            mdlErreur.ErrAffiche(NOM_MODULE, "tmrActLog", ex)
             AddHandler mdlTimer.TimerInit(2, 1200000).Elapsed, AddressOf tmrActLog
 
         Finally
