@@ -354,9 +354,8 @@ Partial Friend Class FBOULE01
                         ' text of column 2 on tab 2, empty elsewhere.
                         DescG.Tag = W_GetCurrentOngletID(Branche)
                     Case ID_ONGLPOUL
-                        Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPOUL).ActiveSheet
-                            DescG.Tag = mySpread.GetText(mySpread.ActiveRowIndex, 2)
-                        End Using
+                        Dim mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPOUL).ActiveSheet
+                        DescG.Tag = mySpread.GetText(mySpread.ActiveRowIndex, 2)
                     Case Else
                         DescG.Tag = ""
                 End Select
@@ -450,20 +449,19 @@ Partial Friend Class FBOULE01
             Dim sStr As String
             Dim sCurID As String = ""
 
-            Using mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPRIN).ActiveSheet
+            Dim mySpread As FarPoint.Win.Spread.SheetView = GetSprdOnglet(Branche, ID_ONGLPRIN).ActiveSheet
 
-                ' IDs are read from the last column of every row up to the last non-empty one.
-                ' Example: rows holding 12, 15 and 20 give "12,15,20", so the opened window can
-                ' move through all of them.
-                sStr = db_FormatID(mySpread.GetText(0, mySpread.ColumnCount - 1))
-                If mySpread.ActiveRowIndex = 0 Then sCurID = sStr
+            ' IDs are read from the last column of every row up to the last non-empty one.
+            ' Example: rows holding 12, 15 and 20 give "12,15,20", so the opened window can
+            ' move through all of them.
+            sStr = db_FormatID(mySpread.GetText(0, mySpread.ColumnCount - 1))
+            If mySpread.ActiveRowIndex = 0 Then sCurID = sStr
 
-                For i As Integer = 1 To mySpread.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data)
-                    sStr = sStr & "," & db_FormatID(mySpread.GetText(i, mySpread.ColumnCount - 1))
-                    If mySpread.ActiveRowIndex = i Then sCurID = db_FormatID(mySpread.GetText(i, mySpread.ColumnCount - 1))
-                Next
+            For i As Integer = 1 To mySpread.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data)
+                sStr = sStr & "," & db_FormatID(mySpread.GetText(i, mySpread.ColumnCount - 1))
+                If mySpread.ActiveRowIndex = i Then sCurID = db_FormatID(mySpread.GetText(i, mySpread.ColumnCount - 1))
+            Next
 
-            End Using
 
             ' The window opens only when the active row lies within the rows read.
             If Len(sCurID) > 0 Then

@@ -620,7 +620,7 @@ Public Class FBOULE04
         'une seule couleur par engagement
         With mdlSpread.GetSprdOnglet(Branche, DescG.OngletCourant)
             .SuspendLayout()
-            Using oSheet As FarPoint.Win.Spread.SheetView = .ActiveSheet
+            Dim oSheet As FarPoint.Win.Spread.SheetView = .ActiveSheet
                 If DescG.OngletCourant = ID_ONGLTIRA Then
                     xColRemp = 2
                 Else
@@ -647,7 +647,6 @@ Public Class FBOULE04
                         If oSheet.GetText(i, 4).Length = 0 Then oSheet.Cells(i, 4).BackColor = System.Drawing.Color.Red
                     Next
                 End If
-            End Using
             .ResumeLayout()
         End With
     End Sub
@@ -734,18 +733,17 @@ Public Class FBOULE04
                 ' the ticked side, and no tick clears both scores. For example, team 2 ticked
                 ' gives SCOR1 7 and SCOR2 13.
                 If Not gtConcours(Branche).bScorToursFinaux Then
-                    Using oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
-                        If CBool(oSheet.GetValue(oSheet.ActiveRowIndex, miColScor1MC)) Then
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "13")
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "7")
-                        ElseIf CBool(oSheet.GetValue(oSheet.ActiveRowIndex, miColScor2MC)) Then
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "7")
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "13")
-                        Else
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "")
-                            oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "")
-                        End If
-                    End Using
+                    Dim oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
+                    If CBool(oSheet.GetValue(oSheet.ActiveRowIndex, miColScor1MC)) Then
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "13")
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "7")
+                    ElseIf CBool(oSheet.GetValue(oSheet.ActiveRowIndex, miColScor2MC)) Then
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "7")
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "13")
+                    Else
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor1MC + 2, "")
+                        oSheet.SetText(oSheet.ActiveRowIndex, miColScor2MC + 2, "")
+                    End If
                 End If
             End If
             W_SS_Update(Branche, DescOnglet)
@@ -1206,16 +1204,14 @@ Public Class FBOULE04
 
                 If DescG.OngletCourant = 2 Then
                     'Matchs Joués
-                    Using oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATF).ActiveSheet
-                        DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections(), miColScor1MF, miColScor2MF)
-                    End Using
+                    Dim oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATF).ActiveSheet
+                    DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections(), miColScor1MF, miColScor2MF)
 
                 Else
                     'Matchs en cours
                     If gtConcours(Branche).bScorToursFinaux Then
-                        Using oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
-                            DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections(), miColScor1MC + 2, miColScor2MC + 2)
-                        End Using
+                        Dim oSheet As FarPoint.Win.Spread.SheetView = mdlSpread.GetSprdOnglet(Branche, ID_ONGLMATC).ActiveSheet
+                        DeleteScoreMatchsJoues(oSheet, oSheet.GetSelections(), miColScor1MC + 2, miColScor2MC + 2)
                     End If
                 End If
             End If
@@ -1269,18 +1265,17 @@ Public Class FBOULE04
             If DescG.Mode = E_Mode.MODE_MODIFICATION And DescG.OngletCourant = ID_ONGLMATC Then
                 If e.Column = miColScor1MC Or e.Column = miColScor2MC Then
                     Dim bval As Boolean = False
-                    Using oSheet As FarPoint.Win.Spread.SheetView = DirectCast(sender, FarPoint.Win.Spread.FpSpread).Sheets(0)
-                        If oSheet.GetValue(e.Row, e.Column) IsNot Nothing Then
-                            bval = CBool(oSheet.GetValue(e.Row, e.Column))
+                    Dim oSheet As FarPoint.Win.Spread.SheetView = DirectCast(sender, FarPoint.Win.Spread.FpSpread).Sheets(0)
+                    If oSheet.GetValue(e.Row, e.Column) IsNot Nothing Then
+                        bval = CBool(oSheet.GetValue(e.Row, e.Column))
+                    End If
+                    If Not bval Then
+                        If e.Column = miColScor1MC Then
+                            oSheet.SetValue(e.Row, e.Column + 1, False)
+                        Else
+                            oSheet.SetValue(e.Row, e.Column - 1, False)
                         End If
-                        If Not bval Then
-                            If e.Column = miColScor1MC Then
-                                oSheet.SetValue(e.Row, e.Column + 1, False)
-                            Else
-                                oSheet.SetValue(e.Row, e.Column - 1, False)
-                            End If
-                        End If
-                    End Using
+                    End If
                 End If
             End If
         Catch ex As Exception

@@ -710,18 +710,17 @@ Partial Friend Class FBOULE08
             'Equipe
             '--------------------------
             If DescG.OngletCourant = ID_ONGLEQUI Then
-                Using oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLEQUI).ActiveSheet
-                    With oSheet
+                Dim oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLEQUI).ActiveSheet
+                With oSheet
 
-                        'Sélectionne l'équipe sur lequelle on a double clické
-                        cboEqui.SelectedIndex = -1
-                        cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), .GetText(e.Row, .ColumnCount - 2))
+                    'Sélectionne l'équipe sur lequelle on a double clické
+                    cboEqui.SelectedIndex = -1
+                    cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), .GetText(e.Row, .ColumnCount - 2))
 
-                        ' Cancel stops the grid's own double-click handling.
-                        e.Cancel = True
+                    ' Cancel stops the grid's own double-click handling.
+                    e.Cancel = True
 
-                    End With
-                End Using
+                End With
             End If
         Catch ex As Exception
             'Réactive le rafraichissement parce qu'il n'a pas été effectué.
@@ -1127,23 +1126,22 @@ Partial Friend Class FBOULE08
     Private Sub ColorSpreadGP()
         Dim iCol As Integer
         Dim iRow As Integer
-        Using oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLEQUI).ActiveSheet
-            With oSheet
+        Dim oSheet As SheetView = GetSprdOnglet(Branche, ID_ONGLEQUI).ActiveSheet
+        With oSheet
 
-                'Formatage du classement, G en vert et P en rouge
-                For iCol = 3 To 9 Step 2
-                    For iRow = 0 To .RowCount - 1
-                        Select Case .GetText(iRow, iCol)
-                            Case "P"
-                                .Cells(iRow, iCol).ForeColor = Color.Red
-                            Case "G"
-                                .Cells(iRow, iCol).ForeColor = Color.DarkOliveGreen
-                        End Select
-                    Next
+            'Formatage du classement, G en vert et P en rouge
+            For iCol = 3 To 9 Step 2
+                For iRow = 0 To .RowCount - 1
+                    Select Case .GetText(iRow, iCol)
+                        Case "P"
+                            .Cells(iRow, iCol).ForeColor = Color.Red
+                        Case "G"
+                            .Cells(iRow, iCol).ForeColor = Color.DarkOliveGreen
+                    End Select
                 Next
+            Next
 
-            End With
-        End Using
+        End With
     End Sub
 
     Private Sub EtatCtlConcours()
@@ -1165,7 +1163,7 @@ Partial Friend Class FBOULE08
     End Sub
 
     Private Sub ColorSpread()
-        Using oSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+        Dim oSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
             With oSheet
                 Dim iRowCnt As Integer = .RowCount
                 If iRowCnt > 0 Then
@@ -1197,21 +1195,19 @@ Partial Friend Class FBOULE08
                 End If
 
             End With
-        End Using
     End Sub
 
 
     Private Sub ColorDisquali(ByVal iRowCnt As Integer, ByVal iColDisquali As Integer)
-        Using oSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
-            With oSheet
+        Dim oSheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+        With oSheet
 
-                For iRow As Integer = 0 To iRowCnt
-                    If .GetText(iRow, iColDisquali) = "O" Then
-                        .Cells(iRow, 0).ForeColor = Color.Red
-                    End If
-                Next
-            End With
-        End Using
+            For iRow As Integer = 0 To iRowCnt
+                If .GetText(iRow, iColDisquali) = "O" Then
+                    .Cells(iRow, 0).ForeColor = Color.Red
+                End If
+            Next
+        End With
     End Sub
 
     Private Sub PopupMenuQualif()

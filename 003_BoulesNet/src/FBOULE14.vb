@@ -29,7 +29,7 @@ Friend Class FBOULE14
                     poules43(Branche, iMaxPoule4, iMaxPoule3, False, False, (nbreQuali = 1), intBase)
                     Dim fpSpread As FarPoint.Win.Spread.FpSpread = GetSprdOnglet(Branche, DescG.OngletCourant)
                     fpSpread.SuspendLayout()
-                    Using sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
+                    Dim sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
                         Dim i As Integer
                         Dim fd As Boolean = True
                         ' Pools of four come first, four rows each. Every second block of four is
@@ -56,21 +56,19 @@ Friend Class FBOULE14
                                 If Not fd Then sheetView.Rows(i).BackColor = Color.PapayaWhip
                             End If
                         Next
-                    End Using
                     fpSpread.ResumeLayout()
                 Case mdlBoules.E_TypeConcours.eElimDirecte, mdlBoules.E_TypeConcours.eGroupeElargi, mdlBoules.E_TypeConcours.eCascade, mdlBoules.E_TypeConcours.eSystemeSuisse
                     Dim fpSpread As FarPoint.Win.Spread.FpSpread = GetSprdOnglet(Branche, DescG.OngletCourant)
                     fpSpread.SuspendLayout()
-                    Using sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
-                        Dim i As Integer
-                        For i = 0 To sheetView.RowCount - 1
-                            ' Rows go in pairs, and every second pair is shaded: rows 2-3, 6-7,
-                            ' and so on.
-                            If ((i Mod 4) >= 2) Then
-                                sheetView.Rows(i).BackColor = Color.PapayaWhip
-                            End If
-                        Next
-                    End Using
+                    Dim sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
+                    Dim i As Integer
+                    For i = 0 To sheetView.RowCount - 1
+                        ' Rows go in pairs, and every second pair is shaded: rows 2-3, 6-7,
+                        ' and so on.
+                        If ((i Mod 4) >= 2) Then
+                            sheetView.Rows(i).BackColor = Color.PapayaWhip
+                        End If
+                    Next
                     fpSpread.ResumeLayout()
                 Case mdlBoules.E_TypeConcours.eGroupes
                     Dim fpSpread As FarPoint.Win.Spread.FpSpread = GetSprdOnglet(Branche, DescG.OngletCourant)
@@ -141,19 +139,18 @@ Friend Class FBOULE14
         Dim i As Integer = 0
         Dim fpSpread As FarPoint.Win.Spread.FpSpread = GetSprdOnglet(Branche, ID_ONGLEQUI)
         fpSpread.SuspendLayout()
-        Using sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
-            ' The default colour is reset first, so rows not matched below show the window colour.
-            sheetView.DefaultStyle.BackColor = SystemColors.Window
-            ' Rows are sorted on DISQUALI, so all "Non" rows come first. The rows from the first
-            ' "Oui" to the end are shaded in one range. If every row is "Non", nothing is shaded.
-            ' Option Compare Text makes both comparisons case-insensitive.
-            Do While i < sheetView.RowCount AndAlso sheetView.GetText(i, 0) = "Non"
-                i = i + 1
-            Loop
-            If i < sheetView.RowCount AndAlso sheetView.GetText(i, 0) = "Oui" Then
-                sheetView.Rows(i, sheetView.RowCount - 1).BackColor = Color.PapayaWhip
-            End If
-        End Using
+        Dim sheetView As FarPoint.Win.Spread.SheetView = fpSpread.ActiveSheet
+        ' The default colour is reset first, so rows not matched below show the window colour.
+        sheetView.DefaultStyle.BackColor = SystemColors.Window
+        ' Rows are sorted on DISQUALI, so all "Non" rows come first. The rows from the first
+        ' "Oui" to the end are shaded in one range. If every row is "Non", nothing is shaded.
+        ' Option Compare Text makes both comparisons case-insensitive.
+        Do While i < sheetView.RowCount AndAlso sheetView.GetText(i, 0) = "Non"
+            i = i + 1
+        Loop
+        If i < sheetView.RowCount AndAlso sheetView.GetText(i, 0) = "Oui" Then
+            sheetView.Rows(i, sheetView.RowCount - 1).BackColor = Color.PapayaWhip
+        End If
         fpSpread.ResumeLayout()
     End Sub
 

@@ -387,18 +387,17 @@ Partial Friend Class FJOUEU02
                     'Passsage en consultation
                     DescG.Onglets(If(Index = 0, 1, 0)).Refresh = True
                 Else
-                    Using Sheet As SheetView = GetSprdOnglet(Branche, Index).ActiveSheet
-                        Dim COL1 As Column = Sheet.Columns(1)
-                        Dim ct As TextCellType = New TextCellType
+                    Dim Sheet As SheetView = GetSprdOnglet(Branche, Index).ActiveSheet
+                    Dim COL1 As Column = Sheet.Columns(1)
+                    Dim ct As TextCellType = New TextCellType
 
-                        ' The designer's default cell type is static and read-only, so column 1
-                        ' gets its own non-static text type.
-                        ct.Static = False
-                        COL1.CellType = ct
-                        ' The hidden ID column stays locked from row 0 to the last data row while
-                        ' editing.
-                        Sheet.Cells(0, 2, Sheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data), 2).Locked = True
-                    End Using
+                    ' The designer's default cell type is static and read-only, so column 1
+                    ' gets its own non-static text type.
+                    ct.Static = False
+                    COL1.CellType = ct
+                    ' The hidden ID column stays locked from row 0 to the last data row while
+                    ' editing.
+                    Sheet.Cells(0, 2, Sheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data), 2).Locked = True
 
                 End If
             End If
@@ -430,15 +429,14 @@ Partial Friend Class FJOUEU02
                 ' dates and comment. A selection starting at row 3 with RowCount 3 clears rows 3
                 ' to 5.
                 If eventArgs.KeyCode = System.Windows.Forms.Keys.Delete Then
-                    Using Sheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
-                        If Sheet.ActiveColumnIndex = 1 Then
-                            Dim TabSelect() As FarPoint.Win.Spread.Model.CellRange
-                            TabSelect = Sheet.GetSelections()
-                            For Each rg As FarPoint.Win.Spread.Model.CellRange In TabSelect
-                                Sheet.Cells(rg.Row, 0, (rg.Row + rg.RowCount - 1), 4).Text = ""
-                            Next
-                        End If
-                    End Using
+                    Dim Sheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                    If Sheet.ActiveColumnIndex = 1 Then
+                        Dim TabSelect() As FarPoint.Win.Spread.Model.CellRange
+                        TabSelect = Sheet.GetSelections()
+                        For Each rg As FarPoint.Win.Spread.Model.CellRange In TabSelect
+                            Sheet.Cells(rg.Row, 0, (rg.Row + rg.RowCount - 1), 4).Text = ""
+                        Next
+                    End If
                 End If
             End If
 
@@ -461,11 +459,10 @@ Partial Friend Class FJOUEU02
                 ' TabInfo is positional: name, club, licence, written to columns 0, 3 and 4.
                 ' Nothing is written when no row matches.
                 If db_Select(Branche, "select J.NOM,C.NOM,J.LICE from V_CLUBS C,V_JOUEUR J where C.ID=J.ID_CLUB and J.ID_JOUCLU=" & db_FormatID(DescS.ID), TabInfo) > 0 Then
-                    Using Sheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
-                        Sheet.SetText(e.Row, 0, TabInfo(0))
-                        Sheet.SetText(e.Row, 3, TabInfo(1))
-                        Sheet.SetText(e.Row, 4, TabInfo(2))
-                    End Using
+                    Dim Sheet As SheetView = GetSprdOnglet(Branche, DescG.OngletCourant).ActiveSheet
+                    Sheet.SetText(e.Row, 0, TabInfo(0))
+                    Sheet.SetText(e.Row, 3, TabInfo(1))
+                    Sheet.SetText(e.Row, 4, TabInfo(2))
                 End If
             End If
 

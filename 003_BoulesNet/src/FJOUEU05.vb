@@ -550,7 +550,7 @@ Friend Class FJOUEU05
         ' Must run after the player rows are loaded, because it inserts NB_LIGN_INFO header rows
         ' at the top. Rows 0, 1, 2, 8 and 9 carry the ID, the second pool, TOURFINAPOUL and the
         ' two phase 2 indexes, and are hidden.
-        Using w_Sheet As SheetView = GetSprdOnglet(Branche, ID_ONGLAP).ActiveSheet
+        Dim w_Sheet As SheetView = GetSprdOnglet(Branche, ID_ONGLAP).ActiveSheet
             With w_Sheet
                 .ColumnCount += iNbConc
                 .Rows.Add(0, NB_LIGN_INFO)
@@ -602,7 +602,6 @@ Friend Class FJOUEU05
                 .Cells(8, 4, iNbJoue + NB_LIGN_INFO - 1, iNbConc + 5).CellType = New NumberCellType With {.DecimalPlaces = 0}
                 .Cells(1, 3, iNbJoue + NB_LIGN_INFO - 1, iNbConc + 5).HorizontalAlignment = CellHorizontalAlignment.Center
             End With
-        End Using
     End Sub
 
     ''' <summary>
@@ -635,7 +634,7 @@ Friend Class FJOUEU05
             If W_ActionEnCours() Then Exit Sub
             With GetSprdOnglet(Branche, ID_ONGLAP)
                 .SuspendLayout()
-                Using w_Sheet As SheetView = .ActiveSheet
+                Dim w_Sheet As SheetView = .ActiveSheet
                     With w_Sheet
                         ' -----------------------------------------------------------------------------------------------------
                         ' Initialiser les jauges
@@ -1122,7 +1121,6 @@ Friend Class FJOUEU05
                         End If
                         w_TabData = Nothing
                     End With
-                End Using
                 .ResumeLayout()
             End With
             ' The presentation is rebuilt whenever competitions and players remain, including
@@ -1155,16 +1153,15 @@ Friend Class FJOUEU05
         Dim w_TitrePres() As String, w_TabDate(,) As Object, sSQL As String, w_TabConc(,) As String
         Dim w_NbJou As Integer, w_NbConc As Integer, w_IdxConc As Integer
         Dim w_ClosedOk As Integer, w_DebutGroup As Integer
-        Using w_Sheet As SheetView = GetSprdOnglet(Branche, ID_ONGLAP).ActiveSheet
-            w_NbJou = w_Sheet.RowCount - NB_LIGN_INFO
-            ' Columns 1 to 5 of the player rows (name, club, canton, total, competitions played)
-            ' go to columns 1 to 5 of the presentation sheet. Column 0 is left free for the rank.
-            w_TabDate = w_Sheet.GetArray(NB_LIGN_INFO, 1, w_Sheet.RowCount - NB_LIGN_INFO, 5)
-        End Using
+        Dim w_Sheet As SheetView = GetSprdOnglet(Branche, ID_ONGLAP).ActiveSheet
+        w_NbJou = w_Sheet.RowCount - NB_LIGN_INFO
+        ' Columns 1 to 5 of the player rows (name, club, canton, total, competitions played)
+        ' go to columns 1 to 5 of the presentation sheet. Column 0 is left free for the rank.
+        w_TabDate = w_Sheet.GetArray(NB_LIGN_INFO, 1, w_Sheet.RowCount - NB_LIGN_INFO, 5)
         W_PositionneFocusTab(Branche, ID_ONGLEXCL.ToString)
         With GetSprdOnglet(Branche, ID_ONGLEXCL)
             .SuspendLayout()
-            Using w_SheetPres As SheetView = .ActiveSheet
+            Dim w_SheetPres As SheetView = .ActiveSheet
                 With w_SheetPres
                     ' Créer la table de travail
                     .ColumnCount = 0
@@ -1352,7 +1349,6 @@ Friend Class FJOUEU05
                     .SetRowHeight(2, 36)
                     .SetText(2, 0, w_TitrePres(1) + Environment.NewLine + w_TitrePres(8))
                 End With
-            End Using
             .ResumeLayout()
         End With
     End Sub

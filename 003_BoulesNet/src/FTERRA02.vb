@@ -224,7 +224,7 @@ Friend Class FTERRA02
                 Case Else
                     htmInfo.Text = ""
             End Select
-            Using Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
+            Dim Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
                 With Feuille
                     .ClearSelection()
                     If ErrMsg.BoxVisi = False Then
@@ -252,7 +252,6 @@ Friend Class FTERRA02
                         End If
                     End If
                 End With
-            End Using
 
             ' Affichage du choix de terrain
             '_______________________________________________________________________________________________
@@ -278,7 +277,7 @@ Friend Class FTERRA02
 
     Private Sub DesignSpread()
 
-        Using Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
+        Dim Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
             With Feuille
                 .DefaultStyle.Locked = True
                 ' Several courts can be picked only in selection mode, and only for callers other
@@ -317,7 +316,6 @@ Friend Class FTERRA02
                 .Columns(8).Label = Trad("Concours")         '_ Concours qui l'utilise
                 .SetColumnWidth(8, 440)
             End With
-        End Using
 
     End Sub
 
@@ -368,7 +366,7 @@ Friend Class FTERRA02
             Dim iNbTr As Integer = db_SelectInSpread(Branche, Req, SprTerrains)
             With SprTerrains
                 .SuspendLayout()
-                Using Feuille As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                Dim Feuille As FarPoint.Win.Spread.SheetView = .ActiveSheet
                     With Feuille
 
                         .Rows(0, iNbTr - 1).Height = 16.0F
@@ -393,7 +391,6 @@ Friend Class FTERRA02
                         ' text set from CONTER stays.
                         Call ColorSpread()
                     End With
-                End Using
                 .ResumeLayout()
             End With
 
@@ -420,7 +417,7 @@ Friend Class FTERRA02
             Dim u As Integer = 0
             With SprTerrains
                 .SuspendLayout()
-                Using Feuille As FarPoint.Win.Spread.SheetView = .ActiveSheet
+                Dim Feuille As FarPoint.Win.Spread.SheetView = .ActiveSheet
                     With Feuille
                         .Rows(CInt(Tbl(0, 0))).BackColor = cc
                         For i As Integer = 1 To iNbTr - 1
@@ -448,7 +445,6 @@ Friend Class FTERRA02
                             .Rows(CInt(Tbl(0, i))).BackColor = cc
                         Next
                     End With
-                End Using
                 .ResumeLayout()
             End With
         End If
@@ -461,7 +457,7 @@ Friend Class FTERRA02
 
         Try
             If ErrMsg.BoxVisi Then
-                Using Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
+                Dim Feuille As FarPoint.Win.Spread.SheetView = SprTerrains.ActiveSheet
                     With Feuille
                         ' The selection counts as valid until any row of any selected range breaks
                         ' a rule. The jump to NextSel skips the rest of that range, but the label
@@ -554,7 +550,6 @@ NextSel:
                             Me.lblTerr.BackColor = Color.Red
                         End If
                     End With
-                End Using
             End If
 
         Catch ex As Exception

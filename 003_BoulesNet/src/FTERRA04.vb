@@ -166,7 +166,7 @@ Friend Class FTERRA04
     End Sub
 
     Private Sub DesignSpread()
-        Using spTerr As SheetView = SprTerrains.ActiveSheet
+        Dim spTerr As SheetView = SprTerrains.ActiveSheet
             spTerr.DefaultStyle.Locked = True
             spTerr.OperationMode = CType(3, OperationMode)
             spTerr.ColumnCount = 10
@@ -213,7 +213,6 @@ Friend Class FTERRA04
 
             spTerr.Columns(9).Label = Trad("Heure")
             spTerr.SetColumnWidth(9, 40)
-        End Using
     End Sub
 
     Private Sub ChargeSpread()
@@ -281,7 +280,7 @@ Friend Class FTERRA04
 
         With SprTerrains
             .SuspendLayout()
-            Using sheet As SheetView = .ActiveSheet
+            Dim sheet As SheetView = .ActiveSheet
 
                 sheet.Rows(0, rowFin - 1).Height = 16
 
@@ -308,7 +307,6 @@ Friend Class FTERRA04
 
                 ColorSpread()
                 SeleTerrMove(0)
-            End Using
             .ResumeLayout()
         End With
     End Sub
@@ -331,7 +329,7 @@ Friend Class FTERRA04
             col = Color.FromArgb(255, Color.FromArgb(RGB(200, 250, 200)))
             With SprTerrains
                 .SuspendLayout()
-                Using sheet As SheetView = .ActiveSheet
+                Dim sheet As SheetView = .ActiveSheet
                     ' The first row is painted before the loop because the loop compares each row
                     ' with the previous one; fin > 0 guarantees the row exists.
                     sheet.Rows(CInt(vdon(0, 0))).BackColor = col
@@ -375,7 +373,6 @@ Friend Class FTERRA04
                         End If
                         sheet.Rows(CInt(vdon(0, iNumb))).BackColor = col
                     Next iNumb
-                End Using
                 .ResumeLayout()
             End With
         End If
@@ -384,19 +381,18 @@ Friend Class FTERRA04
     Private Sub SeleTerrImpr(ByVal Row As Integer)
         If mbTerrImpr Then
             If Row >= 0 Then
-                Using spTerr As SheetView = SprTerrains.ActiveSheet
-                    ' Only courts with no competition can be toggled. This matches the ID_CONCOURS
-                    ' is null condition used when saving.
-                    If spTerr.GetText(Row, mlColIDConc).Length = 0 Then
-                        If CInt(spTerr.GetValue(Row, mlColCheck)) = 0 Then
-                            spTerr.SetValue(Row, mlColCheck, 1)
-                            spTerr.Rows(Row).BackColor = Color.LightGray
-                        Else
-                            spTerr.SetValue(Row, mlColCheck, 0)
-                            spTerr.Rows(Row).BackColor = SystemColors.Window
-                        End If
+                Dim spTerr As SheetView = SprTerrains.ActiveSheet
+                ' Only courts with no competition can be toggled. This matches the ID_CONCOURS
+                ' is null condition used when saving.
+                If spTerr.GetText(Row, mlColIDConc).Length = 0 Then
+                    If CInt(spTerr.GetValue(Row, mlColCheck)) = 0 Then
+                        spTerr.SetValue(Row, mlColCheck, 1)
+                        spTerr.Rows(Row).BackColor = Color.LightGray
+                    Else
+                        spTerr.SetValue(Row, mlColCheck, 0)
+                        spTerr.Rows(Row).BackColor = SystemColors.Window
                     End If
-                End Using
+                End If
             End If
         End If
     End Sub
@@ -435,7 +431,7 @@ Friend Class FTERRA04
         Select Case iRep
             Case Windows.Forms.DialogResult.Yes
                 'validation de la saisie
-                Using Sheet As SheetView = SprTerrains.ActiveSheet
+                Dim Sheet As SheetView = SprTerrains.ActiveSheet
                     ' The list starts with -1 so the IN clause is never empty when no box is
                     ' checked. Rows are 0-based and NUME is 1-based: with rows 0 and 3 checked the
                     ' list is "-1,1,4".
@@ -453,7 +449,6 @@ Friend Class FTERRA04
                     db_Exec(Branche, String.Format("update TERRAI set RSRV='X' where NUME in ({0}) and ID_CONCOURS is null and ID_PIST={1}", sListTerr, gtConcours(Branche).tTerrains.sIDPistes))
                     db_Exec(Branche, String.Format("update TERRAI set RSRV='N' where NUME not in ({0}) and RSRV='X' and ID_PIST={1}", sListTerr, gtConcours(Branche).tTerrains.sIDPistes))
                     db_Commit(Branche)
-                End Using
                 bRet = True
             Case Windows.Forms.DialogResult.No
                 bRet = True
@@ -465,7 +460,7 @@ Friend Class FTERRA04
 
     Private Sub MoveTerr()
         Try
-            Using Sheet As SheetView = SprTerrains.ActiveSheet
+            Dim Sheet As SheetView = SprTerrains.ActiveSheet
                 Dim sIDMatch, sLIBL, sSQL, sRsrvn, sIDConc, sQuery As String
 
                 sIDMatch = Sheet.GetText(Sheet.ActiveRowIndex, mlColIDMatch)
@@ -529,7 +524,6 @@ Friend Class FTERRA04
                         End If
                     End If
                 End If
-            End Using
         Catch ex As Exception
             db_Rollback(Branche)
             ErrAffiche(NOM_MODULE, "btnMoveTerr_Click", ex)
@@ -540,7 +534,7 @@ Friend Class FTERRA04
         Try
             Dim sSqlP, sConcours, sMatch As String
 
-            Using sheet As SheetView = SprTerrains.ActiveSheet
+            Dim sheet As SheetView = SprTerrains.ActiveSheet
                 ' "NULL" is passed when the grid is empty or the row has no competition or no
                 ' match.
                 If sheet.GetLastNonEmptyRow(NonEmptyItemFlag.Data) < 0 Then
@@ -599,7 +593,6 @@ Friend Class FTERRA04
                     End If
 
                 End If
-            End Using
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "PrepDataConc", ex)
         End Try

@@ -27,7 +27,7 @@ Module mdlBoulesScores
 		Dim iScor2 As Integer
 		Dim b13 As Boolean = gtConcours(DGTree).bScor13
 		Try
-			Using sheet As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
+			Dim sheet As FarPoint.Win.Spread.SheetView = spread.ActiveSheet
 				' An empty sheet gives -1 here, so the loop never runs.
 				Dim iNbRow As Integer = sheet.GetLastNonEmptyRow(FarPoint.Win.Spread.NonEmptyItemFlag.Data)
 				For i As Integer = 0 To iNbRow
@@ -127,7 +127,6 @@ Module mdlBoulesScores
 						End If
 					End If
 				Next
-			End Using
 		Catch ex As Exception
 			ErrEmpile(NOM_MODULE, "ControleScores", ex)
 		End Try
@@ -291,12 +290,11 @@ Module mdlBoulesScores
 					If gtConcours(DGTree).bScor13 AndAlso sFene <> "FBOULE03" AndAlso Not (sFene = "FBOULE04" And Not gtConcours(DGTree).bScorToursFinaux) Then
 						Using spreadC As New FpSpread
 							spreadC.Sheets.Add(New FarPoint.Win.Spread.SheetView)
-							Using sheetC As FarPoint.Win.Spread.SheetView = spreadC.ActiveSheet
-								sheetC.Rows.Add(0, 1)
-								sheetC.Columns.Add(0, 2)
-								sheetC.SetText(sheetC.ActiveRowIndex, 0, iScor1.ToString)
-								sheetC.SetText(sheetC.ActiveRowIndex, 1, iScor2.ToString)
-							End Using
+							Dim sheetC As FarPoint.Win.Spread.SheetView = spreadC.ActiveSheet
+							sheetC.Rows.Add(0, 1)
+							sheetC.Columns.Add(0, 2)
+							sheetC.SetText(sheetC.ActiveRowIndex, 0, iScor1.ToString)
+							sheetC.SetText(sheetC.ActiveRowIndex, 1, iScor2.ToString)
 							ControleScores(DGTree, spreadC, 0, 1)
 						End Using
 					End If
@@ -325,10 +323,9 @@ Module mdlBoulesScores
 						End Select
 					End If
 				Else
-					Using sheetO As FarPoint.Win.Spread.SheetView = GetSprdOnglet(DGTree, gtc.OngletCourant).ActiveSheet
-						sheetO.SetText(sheetO.ActiveRowIndex, iColScor1, iScor1.ToString)
-						sheetO.SetText(sheetO.ActiveRowIndex, iColScor2, iScor2.ToString)
-					End Using
+					Dim sheetO As FarPoint.Win.Spread.SheetView = GetSprdOnglet(DGTree, gtc.OngletCourant).ActiveSheet
+					sheetO.SetText(sheetO.ActiveRowIndex, iColScor1, iScor1.ToString)
+					sheetO.SetText(sheetO.ActiveRowIndex, iColScor2, iScor2.ToString)
 					K_LanceAction(DGTree, E_Action.SS_CONTROLE)
 					If gtc.Etat Then
 						gtc.Onglets(gtc.OngletCourant).ID = sServ
@@ -341,10 +338,9 @@ Module mdlBoulesScores
 					' After a failed check or update, the row is blanked so it does not show a
 					' score that was not saved.
 					If Not gtc.Etat Then
-						Using sheetO As FarPoint.Win.Spread.SheetView = GetSprdOnglet(DGTree, gtc.OngletCourant).ActiveSheet
-							sheetO.SetText(sheetO.ActiveRowIndex, iColScor1, "")
-							sheetO.SetText(sheetO.ActiveRowIndex, iColScor2, "")
-						End Using
+						sheetO = GetSprdOnglet(DGTree, gtc.OngletCourant).ActiveSheet
+						sheetO.SetText(sheetO.ActiveRowIndex, iColScor1, "")
+						sheetO.SetText(sheetO.ActiveRowIndex, iColScor2, "")
 					End If
 				End If
 			End If
