@@ -118,6 +118,22 @@ Public Class CompetitionTests
         ' The licensed player found by the search joins the team, which takes his name.
         Click(f.btnOngletAjouter0)
         Assert.Equal("ALPHA Jean", db_Select(b, "select E.CHEFEQUI from EQUIPE E,JOUEQU Q where Q.ID_EQUI=E.ID"))
+        ' A doublette holds two players: a non-licensed one fills it, a third one is refused (message 87) and not kept.
+        Dim n As Integer = 0
+        TestSession.DialogHandler = Sub(d)
+                                        If TypeOf d Is FJOUEU03 Then
+                                            n += 1
+                                            DirectCast(d, FJOUEU03).txtNom.Text = "SANSLICENCE" & n
+                                            Click(DirectCast(d, FJOUEU03).btnValidation0)
+                                        Else
+                                            Answer(d)
+                                        End If
+                                    End Sub
+        Click(f.btnAjoutNonLic)
+        Click(f.btnAjoutNonLic)
+        Assert.Equal(2, n)
+        Assert.Contains(ErrApp(87, Trad("doublette"), Trad("de deux (2) joueurs")), TestSession.Dialogs)
+        Assert.Equal("SANSLICENCE1", db_Select(b, "select group_concat(NOM) from JOUNLI"))
     End Sub
 
     <Fact>

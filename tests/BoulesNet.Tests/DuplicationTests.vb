@@ -61,6 +61,35 @@ Public Class DuplicationTests
     End Sub
 
     <Fact>
+    Public Sub FBOULE01_DuplicatesAValidatedLinkedCompetitionUnvalidatedInTheCopiedChain()
+        TestSession.Start()
+        ' The linked competition is "Test A": the search window takes the first row.
+        Dim sLiee As String = NewConcours("A", "NULL", 8)
+        Dim sConc As String = NewConcours("B", "NULL", 4)
+        db_Exec(0, $"update CONCOU set ID_CONCLIEA={sConc} where ID={sLiee}")
+        Dim f As FBOULE01 = Open(sLiee)
+        Dim b As Integer = Main.Branche
+        Click(f.btnValider)
+        Assert.True("O" = db_Select(0, $"select VALI from CONCOU where ID={sLiee}"), String.Join(" | ", TestSession.Dialogs))
+        ' Duplicate, then "Dévalider" (No) to the question on the validated competition.
+        Dim oDefault As Action(Of Form) = TestSession.DialogHandler
+        TestSession.DialogHandler = Sub(oFrm)
+                                        If TypeOf oFrm Is FERROR01 AndAlso ErrMsg.MainMsg.Contains("copie exacte") Then
+                                            TestSession.Dialogs.Add(ErrMsg.MainMsg)
+                                            ErrMsg.ErrReponse = DialogResult.No
+                                            oFrm.Close()
+                                        Else
+                                            oDefault(oFrm)
+                                        End If
+                                    End Sub
+        ClickPied(f, "btnGestionDupliquer")
+        Dim sCopie As String = fDescG(b).ID
+        Assert.True(sLiee <> sCopie, String.Join(" | ", TestSession.Dialogs))
+        ' The copy is not validated and links to the copy of its head competition.
+        Assert.Equal("N|Test B", db_Select(0, $"select C.VALI||'|'||L.LIBL from CONCOU C,CONCOU L where L.ID=C.ID_CONCLIEA and L.ID<>{sConc} and C.ID={sCopie}"))
+    End Sub
+
+    <Fact>
     Public Sub FBOULE09_ListsThePlacesOfAnUnfinishedCompetitionInOrder()
         TestSession.Start()
         Dim sConc As String = NewConcours("A", "NULL", 8)
