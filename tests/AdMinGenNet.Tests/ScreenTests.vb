@@ -401,4 +401,18 @@ Public Class ScreenTests
         Assert.Equal("Valider", db_Select(0, "select LIBLFRAN from TRAFEN where NOM_FENE='FTEST01' and NOM_CTRL='btnOk'"))
     End Sub
 
+    <Fact>
+    Public Sub FGENES05_WritesAnInsertScriptAfterOneWhoseFilterMatchesNothing()
+        TestSession.Start()
+        Dim f = Assert.IsType(Of FGENES05)(TestSession.OpenScreen("FGENES05"))
+        f.cboTabl.SelectedIndex = f.cboTabl.FindString("TYPOLO")
+        f.optActionSQL1.Checked = True
+        ' The first filter matches no row: its script holds the header only.
+        For Each sWhere As String In {"1=0", ""}
+            f.sciWhere.Text = sWhere
+            Click(f.btnCreeScri)
+        Next
+        Assert.Contains("insert into TYPOLO", f.sciScript.Text)
+    End Sub
+
 End Class

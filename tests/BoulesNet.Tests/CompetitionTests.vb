@@ -151,6 +151,39 @@ Public Class CompetitionTests
     End Sub
 
     <Fact>
+    Public Sub FTERRA03_APoolOnASinglePitchGetsItsFirstMatchOnThatPitch()
+        Start()
+        Dim f1 As FBOULE01 = ValidatedPools(4)
+        Dim b As Integer = Main.Branche
+        ' A lane of two pitches linked to the competition: pitch management is on.
+        Dim sPist As String = db_NextID()
+        db_Exec(b, $"insert into PISTES(ID,DATECONC,NBRE) values ({sPist},{db_Format(gdDateSyst)},2)")
+        For i As Integer = 1 To 2
+            db_Exec(b, $"insert into TERRAI(ID,ID_PIST,NUME,RSRV) values ({db_NextID()},{sPist},{i},'N')")
+        Next
+        db_Exec(b, $"insert into CONTER(ID,ID_CONCOURS,ID_PIST,RAPPROCH,NBFINA,NBDEMI,ESPAQUAR,ESPAHUIT,ESPAQUAL) values ({db_NextID()},{gtConcours(b).sID},{sPist},0,0,0,0,0,0)")
+        db_Commit(b)
+        LoadTerrains(b)
+        f1.tabOnglet.SelectedIndex = 2
+        GetSprdOnglet(b, 2).ActiveSheet.SetActiveCell(0, 0)
+        Click(f1.btnOngletAfficher2)
+        Dim f As FBOULE03 = Assert.IsType(Of FBOULE03)(fDescG(b).Frm)
+        ' One pitch for the pool (optSepa3): pitch 1, saved with OK.
+        TestSession.DialogHandler = Sub(d)
+                                        Dim t As FTERRA03 = TryCast(d, FTERRA03)
+                                        If t Is Nothing Then Answer(d) : Exit Sub
+                                        t.optSepa3.Checked = True
+                                        t.sprTerrains.ActiveSheet.SetText(0, 2, "1")
+                                        Click(t.btnOK)
+                                        If t.Visible Then t.Close()
+                                    End Sub
+        Click(f.btnAttrTerrains)
+        Assert.Equal("1", db_Select(b, "select TERR1 from POULES"))
+        ' The pool's first unplayed match is put on its pitch.
+        Assert.Equal("1", db_Select(b, $"select count(1) from TERRAI T,MATCHS M where M.ID=T.ID_MATC and M.SCOR1 is null and T.NUME=1 and T.ID_PIST={sPist}"))
+    End Sub
+
+    <Fact>
     Public Sub FBOULE03_ScoresAPoolToItsQualifiers()
         Start()
         msNo = "tours finaux"

@@ -261,6 +261,8 @@ Public Class FrameworkTests
         db_Exec(0, $"insert into COUOUT(ID,ID_COUR,ID_OUTI) select {db_NextID()},{sCour},ID from OUTILS where CODEOUTI='FASSCA01'")
         db_Exec(0, $"insert into PROCOU(ID,ID_COUR,ID_PROF) select {db_NextID()},{sCour},ID_PROF from ACTPRO where ID_ACTR={User.ID}")
         db_Exec(0, $"insert into COUREC(ID,ID_COUR,TABL,TYPETABL,TYPESQL,IDEN,IDENTABLPREC,LIBL,INFOVISI,REQU,COLO,TRI,DATEDEBU,DATEFIN) values ({db_NextID()},{sCour},' ASSCAN','V','I','ID','','Associations','O','ID=%ID%','ID,CODE,NOM',1,DateSerial(2000,1,1),DateSerial(2299,12,31))")
+        ' The same table in update mode (TYPESQL U): its statement keeps to the record it was read from.
+        db_Exec(0, $"insert into COUREC(ID,ID_COUR,TABL,TYPETABL,TYPESQL,IDEN,IDENTABLPREC,LIBL,INFOVISI,REQU,COLO,TRI,DATEDEBU,DATEFIN) values ({db_NextID()},{sCour},' ASSCAN','V','U','ID','','Associations','O','ID=%ID%','ID,CODE,NOM',2,DateSerial(2000,1,1),DateSerial(2299,12,31))")
         db_Commit(0)
         Dim b As Integer = OpenBranch("FASSCA01")
         InfoMG.LastDirUsed = Path.Combine(Path.GetTempPath(), "BoulesNet.Tests.copy")
@@ -278,6 +280,7 @@ Public Class FrameworkTests
         WaitFor(Function() f.btnStart.Enabled)
         Dim sScript As String = File.ReadAllText(Directory.GetFiles(InfoMG.LastDirUsed, "*.sql").Single())
         Assert.Contains($"insert into ASSCAN(%A1%) values ({sCant},'GE','Genève');", sScript)
+        Assert.Contains($"update ASSCAN set ID={sCant},CODE='GE',NOM='Genève' where ID={sCant};", sScript)
     End Sub
 
     <Fact>
