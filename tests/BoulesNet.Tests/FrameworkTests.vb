@@ -284,6 +284,19 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
+    Public Sub ScreenStoresTwoCommasAsTyped()
+        TestSession.Start()
+        Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
+        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Genève,, Lac" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "99"
+        Click(f.btnGestionEnregistrer)
+        Assert.Equal("Genève,, Lac", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        Click(f.btnGestionModifier)
+        f.txtLibelle.Text = "Rive,, droite"
+        Click(f.btnGestionEnregistrer)
+        Assert.Equal("Rive,, droite", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+    End Sub
+
+    <Fact>
     Public Sub ScreenCreatesModifiesCancelsAndDeletesARecord()
         TestSession.Start()
         ' No association in the seed: the search window asks for a new one.
