@@ -333,8 +333,9 @@ Public Class FCONNX01
             'Supprimer les verrouilles de plus de 1j:
             db_Exec(0, "delete from LOCKED where DATE <= dateadd('d',-1," & db_Format(gdDateSyst) & ")") ' supprimer les enregistrements verrouillés inactifs de plus d'un jour
             If mbPPM_PW_CHECKED Then ' changer le mot de passe
-                Dim FPASSW01 As New FPASSW01(0)
-                FPASSW01.ShowDialog(FMAIN001)
+                Using FPASSW01 As New FPASSW01(0)
+                    FPASSW01.ShowDialog(FMAIN001)
+                End Using
             End If
 
             Me.Hide()
