@@ -142,10 +142,9 @@ Partial Class FJOUEU01
                         End Select
                     End If
                 Next
-                ' Appending a comma turns the trailing one into a double comma, which is replaced
-                ' by the where clause. The ID is read from column 0, so ID must be the first
-                ' column of JOUCLU.
-                sCmd = (sCmd & ",").Replace(",,", String.Format(" where ID={0}", db_FormatID(L1(0, i))))
+                ' The trailing comma is replaced by the where clause. The ID is read from column 0,
+                ' so ID must be the first column of JOUCLU.
+                sCmd = sCmd.Substring(0, sCmd.Length - 1) & String.Format(" where ID={0}", db_FormatID(L1(0, i)))
                 db_Exec(Branche, sCmd)
             Next i
         Catch ex As Exception

@@ -1061,10 +1061,9 @@ InserRec: db_Merge = 0
             For iVale As Integer = 0 To sVale.GetUpperBound(0)
                 sSql = sSql & sVale(iVale) & ","
             Next
-            ' Every value gets a trailing comma. One more comma makes ",," at the end, which is
-            ' replaced by the closing parenthesis. Values go in as given, so pass db_Format
-            ' output.
-            sSql = (sSql & ",").Replace(",,", ")")
+            ' Every value gets a trailing comma; the last one is replaced by the closing
+            ' parenthesis. Values go in as given, so pass db_Format output.
+            sSql = sSql.Substring(0, sSql.Length - 1) & ")"
             ' Any non-negative result from db_Exec counts as success.
             db_ExecuteInsert = db_Exec(DGTree, sSql) >= 0
 
@@ -1093,9 +1092,9 @@ InserRec: db_Merge = 0
             For iVale As Integer = 0 To sVale.GetUpperBound(0)
                 sSql = sSql & sChamp(iVale) & "=" & sVale(iVale) & ","
             Next
-            ' The final ",," becomes the WHERE clause. sID goes in as given, so pass db_FormatID
+            ' The final comma becomes the WHERE clause. sID goes in as given, so pass db_FormatID
             ' output. sListeChamp needs at least as many names as sVale has values.
-            sSql = (sSql & ",").Replace(",,", " where ID=" & sID)
+            sSql = sSql.Substring(0, sSql.Length - 1) & " where ID=" & sID
             db_ExecuteUpdate = db_Exec(DGTree, sSql) >= 0
 
         Catch ex As System.Data.OleDb.OleDbException
