@@ -536,8 +536,8 @@ Friend Class FJOUEU05
         ' Seasons from miAnneSais13 on end on 31.12, earlier ones on 30.11. With miAnneSais13 = N,
         ' season N-1 runs 01.12.(N-2) to 30.11.(N-1), season N runs 13 months from 01.12.(N-1) to
         ' 31.12.N, and season N+1 runs 01.01 to 31.12.
-        msDateDebuSais = If(iAnneSais <= miAnneSais13, db_Format(String.Format("01.12.{0}", iAnneSais - 1)), db_Format(String.Format("01.01.{0}", iAnneSais)))
-        msDateFinSais = If(iAnneSais >= miAnneSais13, db_Format(String.Format("31.12.{0}", msAnneSais)), db_Format(String.Format("30.11.{0}", msAnneSais)))
+        msDateDebuSais = If(iAnneSais <= miAnneSais13, db_Format(Format(New Date(iAnneSais - 1, 12, 1), MASQUE_DATE)), db_Format(Format(New Date(iAnneSais, 1, 1), MASQUE_DATE)))
+        msDateFinSais = If(iAnneSais >= miAnneSais13, db_Format(Format(New Date(iAnneSais, 12, 31), MASQUE_DATE)), db_Format(Format(New Date(iAnneSais, 11, 30), MASQUE_DATE)))
     End Sub
 
     ''' <summary>
