@@ -314,16 +314,15 @@ Friend Class FTRAD001
       With sprdOnglet0.ActiveSheet
 
          'Attention : la largeur des colonnes valent 1 point de moins !
-         Using Ctc As New TextCellType
-            Ctc.Multiline = False
-            Ctc.WordWrap = False
-            Ctc.MaxLength = 255
-            Ctc.Static = False
-            Ctc.ReadOnly = False
-            ' This replaces the read-only default cell type set in the designer so the text cells
-            ' can be edited.
-            .DefaultStyle.CellType = Ctc
-         End Using
+         Dim Ctc As New TextCellType
+         Ctc.Multiline = False
+         Ctc.WordWrap = False
+         Ctc.MaxLength = 255
+         Ctc.Static = False
+         Ctc.ReadOnly = False
+         ' This replaces the read-only default cell type set in the designer so the text cells
+         ' can be edited.
+         .DefaultStyle.CellType = Ctc
 
          .RowCount = 0
          .ColumnCount = 7
@@ -371,14 +370,13 @@ Friend Class FTRAD001
       With sprdOnglet1.ActiveSheet
 
          'Attention : la largeur des colonnes valent 1 point de moins !
-         Using Ctc As New TextCellType
-            Ctc.Multiline = False
-            Ctc.WordWrap = False
-            Ctc.MaxLength = 255
-            Ctc.Static = False
-            Ctc.ReadOnly = False
-            .DefaultStyle.CellType = Ctc
-         End Using
+         Dim Ctc As New TextCellType
+         Ctc.Multiline = False
+         Ctc.WordWrap = False
+         Ctc.MaxLength = 255
+         Ctc.Static = False
+         Ctc.ReadOnly = False
+         .DefaultStyle.CellType = Ctc
 
          .RowCount = 0
          .ColumnCount = 6
