@@ -12,7 +12,7 @@ Partial Friend Class FBOULE01
     '##ModelId=42236422003F
     Private Sub CreerMatchsGroupes(ByVal sVale(,) As String)
         Dim i As Integer, j As Integer, k As Integer
-        Dim mTi1 As Integer, mGr1 As Integer, mGr2 As Integer, mTye As Integer
+        Dim iGr21 As Integer, iGr11 As Integer, iGr12 As Integer, iGr22 As Integer
         Dim sPouleID As String, sRequeteListe As String, sMatchID As String
         Dim bImpair As Boolean
         Dim mEqpr() As String
@@ -23,15 +23,15 @@ Partial Friend Class FBOULE01
             fjauge01.NbJauges = 1
 
             ' Détermination du nombre de groupes par type
-            mdlBoules.CalcGroupes(Branche, -1, mGr1, mGr2, mTi1, mTye)
+            mdlBoules.CalcGroupes(Branche, -1, iGr11, iGr12, iGr21, iGr22)
 
             ' An odd group size gets one padding slot so the round table is always built for an
             ' even count. For example, 5 teams give miNbGrouEqui = 6.
-            bImpair = (mGr2 Mod 2) = 1
-            miNbGrouEqui = (mGr2 + If(bImpair, 1, 0))
+            bImpair = (iGr12 Mod 2) = 1
+            miNbGrouEqui = (iGr12 + If(bImpair, 1, 0))
             ' Must be sized before CalcTourGrou, which writes into this module-level array rather
             ' than returning a table.
-            ReDim mbGrou(0 To miNbGrouEqui - 1, miNbGrouEqui - 1)
+            ReDim miGrouStad(0 To miNbGrouEqui - 1, miNbGrouEqui - 1)
 
             'REMPLISSAGE DU TABLEAU DU NOMBRE DE TOURS PAR EQUIPE
             'Pour tourner jusqu'à tête-bêche
@@ -39,26 +39,26 @@ Partial Friend Class FBOULE01
                 For j = i + 1 To miNbGrouEqui - 1
                     ' Every pairing starts at miNbGrouEqui + 1, one past any real round. It keeps
                     ' that value if the resource gives fewer rows.
-                    mbGrou(i, j) = miNbGrouEqui + 1
+                    miGrouStad(i, j) = miNbGrouEqui + 1
                 Next
             Next
 
             CalcTourGrou()
 
-            ReDim mEqpr(mGr2 - 1)
+            ReDim mEqpr(iGr12 - 1)
             'CREATION DES MATCHS POUR LES POULES DE TYPE 1
-            fjauge01(0) = mGr1 + mTi1
-            For i = 0 To mGr1 - 1
+            fjauge01(0) = iGr11 + iGr21
+            For i = 0 To iGr11 - 1
                 fjauge01.ActValue(0) = i
                 sPouleID = mdlDBTools.db_NextID("POULES")
                 sRequeteListe = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sPouleID, i + 1)
                 mdlDBTools.db_Exec(Branche, sRequeteListe)
 
-                ' Group i takes draw indexes i*mGr2 to (i+1)*mGr2 - 1. For example, i = 1 and mGr2
+                ' Group i takes draw indexes i*iGr12 to (i+1)*iGr12 - 1. For example, i = 1 and iGr12
                 ' = 5 give indexes 5 to 9.
                 k = -1
                 'Création des équipes pour chaque poule
-                For j = (i + 1) * mGr2 - (mGr2 - 1) - 1 To (i + 1) * mGr2 - 1
+                For j = (i + 1) * iGr12 - (iGr12 - 1) - 1 To (i + 1) * iGr12 - 1
                     k += 1
                     mEqpr(k) = mdlDBTools.db_FormatID(sVale(0, j))
                     sMatchID = mdlDBTools.db_NextID("POULES")
@@ -75,15 +75,15 @@ Partial Friend Class FBOULE01
                         If bImpair Then
                             ' With an odd group size the last slot is the padding slot and holds
                             ' no team, so its pairings are stored without ID_EQU2. mEqpr has only
-                            ' mGr2 entries, so reading it at index miNbGrouEqui - 1 would overrun
+                            ' iGr12 entries, so reading it at index miNbGrouEqui - 1 would overrun
                             ' it.
                             If k = miNbGrouEqui - 1 Then
-                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,        STAD) values ({0},$,{1},           {2})", sMatchID, mEqpr(j), mbGrou(j, k))
+                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,        STAD) values ({0},$,{1},           {2})", sMatchID, mEqpr(j), miGrouStad(j, k))
                             Else
-                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), mbGrou(j, k))
+                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), miGrouStad(j, k))
                             End If
                         Else
-                            sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), mbGrou(j, k))
+                            sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), miGrouStad(j, k))
                         End If
                         mdlDBTools.db_Exec(Branche, sRequeteListe)
                     Next
@@ -91,20 +91,20 @@ Partial Friend Class FBOULE01
             Next
 
             'CREATION DES MATCHS POUR LES POULES DE TYPE 2
-            If mTi1 > 0 Then
+            If iGr21 > 0 Then
                 mEqpr = Nothing
-                ReDim mEqpr(mTye - 1)
-                For i = 0 To mTi1 - 1
-                    fjauge01.ActValue(0) = mGr1 + i
+                ReDim mEqpr(iGr22 - 1)
+                For i = 0 To iGr21 - 1
+                    fjauge01.ActValue(0) = iGr11 + i
                     sPouleID = mdlDBTools.db_NextID("POULES")
-                    sRequeteListe = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sPouleID, mGr1 + i + 1)
+                    sRequeteListe = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sPouleID, iGr11 + i + 1)
                     mdlDBTools.db_Exec(Branche, sRequeteListe)
 
-                    ' Type 2 groups start after all type 1 teams, at index mGr1*mGr2 + i*mTye. For
-                    ' example, mGr1 = 3, mGr2 = 5, mTye = 4 and i = 0 give indexes 15 to 18.
+                    ' Type 2 groups start after all type 1 teams, at index iGr11*iGr12 + i*iGr22. For
+                    ' example, iGr11 = 3, iGr12 = 5, iGr22 = 4 and i = 0 give indexes 15 to 18.
                     k = -1
                     'Création des équipes pour chaque poule
-                    For j = (mGr1 * mGr2 + (i + 1) * mTye - (mTye - 1) - 1) To (mGr1 * mGr2 + (i + 1) * mTye - 1)
+                    For j = (iGr11 * iGr12 + (i + 1) * iGr22 - (iGr22 - 1) - 1) To (iGr11 * iGr12 + (i + 1) * iGr22 - 1)
                         k += 1
                         mEqpr(k) = mdlDBTools.db_FormatID(sVale(0, j))
                         sMatchID = mdlDBTools.db_NextID("POULES")
@@ -119,11 +119,11 @@ Partial Friend Class FBOULE01
                         For k = j + 1 To miNbGrouEqui - 1
                             sMatchID = mdlDBTools.db_NextID("MATCHS")
                             ' Here the last slot is always treated as empty, so mEqpr(j) only
-                            ' exists if mTye is at least miNbGrouEqui - 1.
+                            ' exists if iGr22 is at least miNbGrouEqui - 1.
                             If k = miNbGrouEqui - 1 Then
-                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,        STAD) values ({0},$,{1},           {2})", sMatchID, mEqpr(j), mbGrou(j, k))
+                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,        STAD) values ({0},$,{1},           {2})", sMatchID, mEqpr(j), miGrouStad(j, k))
                             Else
-                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), mbGrou(j, k))
+                                sRequeteListe = String.Format("insert into MATGRO(ID,ID_CONCOURS,ID_EQU1,ID_EQU2,STAD) values ({0},$,{1},{2},{3})", sMatchID, mEqpr(j), mEqpr(k), miGrouStad(j, k))
                             End If
                             mdlDBTools.db_Exec(Branche, sRequeteListe)
                         Next
@@ -137,7 +137,7 @@ Partial Friend Class FBOULE01
         Finally
             fjauge01 = Nothing
             ' Cleared so that each call rebuilds the table from the current group size.
-            mbGrou = Nothing
+            miGrouStad = Nothing
             mEqpr = Nothing
         End Try
     End Sub
@@ -350,7 +350,7 @@ Partial Friend Class FBOULE01
                 For j As Integer = i To miNbGrouEqui - 2
                     ' The text value is converted to Integer on assignment. A non-numeric entry
                     ' throws, is caught below, and leaves the remaining defaults in place.
-                    mbGrou(i, j + 1) = mEQPR(j - i)
+                    miGrouStad(i, j + 1) = mEQPR(j - i)
                 Next
             Next
         Catch ex As Exception

@@ -59,7 +59,7 @@ Partial Class FBOULE01
     ''' This array is Nothing until something allocates it. Indexing it before then throws a
     ''' NullReferenceException.
     ''' </summary>
-    Private mbGrou(,) As Integer
+    Private miGrouStad(,) As Integer
     Private miNbGrouEqui As Integer
     Private mbAffiEqui As Boolean
     Private mbHabiAjou As Boolean
