@@ -746,7 +746,7 @@ Module mdlBoulesScores
 
 	Public Function FBOULE10_GrouTerm(DGTree As Integer) As Boolean
 		Dim sSQL As String
-		Dim cpqi As Integer
+		Dim iNbAttente As Integer
 
 		Try
 			' The group is finished when no MATGRO pairing of this pool is still waiting for a
@@ -756,8 +756,8 @@ Module mdlBoulesScores
                       and not exists (select 1 from MATCHS M2 where M2.ID_EQU1=M.ID_EQU1 and M2.TYPE='G'
                                       and M2.STAD=M.STAD and M2.ID_CONCOURS=M.ID_CONCOURS
                                       and M2.SCOR1 is not null and M2.SCOR2 is not null)"
-			cpqi = db_SelectCount(DGTree, sSQL)
-			If cpqi = 0 Then
+			iNbAttente = db_SelectCount(DGTree, sSQL)
+			If iNbAttente = 0 Then
 				sSQL = "update \A set TERM='O' where ID=$"
 				db_Exec(DGTree, sSQL)
 				db_Commit(DGTree)
