@@ -641,8 +641,8 @@ Friend Class FTERRA04
         Try
             If sKey.StartsWith("conc·") Then
                 ' The competition ID follows the "·" in keys built by btnOpti_Click.
-                Dim SEltUn As String = sKey.Substring(sKey.IndexOf("·"c) + 1)
-                EmpileFenetre(Branche, "FBOULE01", E_Mode.MODE_CONSULTATION, SEltUn, "select C.ID from CONTER T,CONCOU C", String.Format("C.ID=T.ID_CONCOURS and T.ID_PIST={0} order by C.LIBL", gtConcours(Branche).tTerrains.sIDPistes), True)
+                Dim sIDConc As String = sKey.Substring(sKey.IndexOf("·"c) + 1)
+                EmpileFenetre(Branche, "FBOULE01", E_Mode.MODE_CONSULTATION, sIDConc, "select C.ID from CONTER T,CONCOU C", String.Format("C.ID=T.ID_CONCOURS and T.ID_PIST={0} order by C.LIBL", gtConcours(Branche).tTerrains.sIDPistes), True)
             ElseIf sKey = "gestpist" Then
                 EmpileFenetre(Branche, "FTERRA01", E_Mode.MODE_CONSULTATION, gtConcours(Branche).tTerrains.sIDPistes, String.Format("select {0} from DUAL", gtConcours(Branche).tTerrains.sIDPistes), "", True)
             End If
