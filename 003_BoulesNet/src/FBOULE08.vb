@@ -490,7 +490,7 @@ Partial Friend Class FBOULE08
     End Sub
     Protected Overrides Sub Z_InitConsultation()
 
-        Dim xTbStr() As String
+        Dim sNbrePoul() As String
 
         Try
 
@@ -503,11 +503,11 @@ Partial Friend Class FBOULE08
             W_ActiveControl(cboEqui, True)
 
             '---> Retrouver le nombre min et max d'équipes pouvant être qualifiées
-            db_Select(Branche, "select NBREPOUL3,NBREPOUL4 from CONCOU where ID=" & gtConcours(Branche).sID, xTbStr)
+            db_Select(Branche, "select NBREPOUL3,NBREPOUL4 from CONCOU where ID=" & gtConcours(Branche).sID, sNbrePoul)
             ' CInt fails on a missing value; the error is stacked and the rest of this method is
             ' skipped.
-            miNbMinEquiQual = CInt(xTbStr(0))
-            miNbMaxEquiQual = CInt(xTbStr(1))
+            miNbMinEquiQual = CInt(sNbrePoul(0))
+            miNbMaxEquiQual = CInt(sNbrePoul(1))
 
             btnGestTerrains.Enabled = gtConcours(Branche).tTerrains.bTerrains
 
