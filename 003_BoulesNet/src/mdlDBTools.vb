@@ -340,7 +340,7 @@ Public Module mdlDBTools
 
         Try
 
-            Dim nPos As Integer, sSql As String, sValue2d(,) As String, sColo() As String, iCo As Integer
+            Dim nPos As Integer, sSql As String, sValue2d(,) As String, sColo() As String, iCol As Integer
             Dim sLibColo As String
 
             nPos = W_InStr(sQuery, "where")
@@ -351,10 +351,9 @@ Public Module mdlDBTools
             End If
             nPos = db_Select(DGTree, sSql, sValue2d, sColo)
             If nPos > 0 Then
-                iCo = sColo.GetUpperBound(0)
                 sLibColo = ""
-                For iCo = 0 To sColo.GetUpperBound(0)
-                    sLibColo = sLibColo & sColo(iCo) & ","
+                For iCol = 0 To sColo.GetUpperBound(0)
+                    sLibColo = sLibColo & sColo(iCol) & ","
                 Next
                 sLibColo = String.Format("insert into HIS{0}({1}ACTRHIST,MODEHIST,DATEHIST) values (", sTabl, sLibColo)
 
@@ -363,8 +362,8 @@ Public Module mdlDBTools
                 ' therefore needs every column that select * returns.
                 For iRow As Integer = 0 To sValue2d.GetUpperBound(1)
                     sSql = ""
-                    For iCo = 0 To sColo.GetUpperBound(0)
-                        sSql = sSql & db_Format(sValue2d(iCo, iRow)) & ","
+                    For iCol = 0 To sColo.GetUpperBound(0)
+                        sSql = sSql & db_Format(sValue2d(iCol, iRow)) & ","
                     Next
                     sSql = String.Format("{0}{1}{2},'D',now())", sLibColo, sSql, db_Format(User.Code))
                     db_Exec(DGTree, sSql)
