@@ -65,7 +65,7 @@ Module mdlBoulesTirages
     End Function
     Friend Function TirageAutoArray(DGTree As Integer, bMess As Boolean) As String
 
-        Dim localt_TiraAuto As t_TirageAuto
+        Dim tTiraAuto As t_TirageAuto
         Dim localt_TiraAutoLettre As t_TirageAutoLettre
         Dim sRet As String = ""
 
@@ -73,13 +73,13 @@ Module mdlBoulesTirages
         ' call. One O or N is returned per queued team draw, in queue order.
         With t_TiraAuto
             While .Count > 0
-                localt_TiraAuto = .Dequeue
-                If TirageAuto(DGTree, localt_TiraAuto.Tour & localt_TiraAuto.Stad.ToString, localt_TiraAuto.IDEqui, bMess) Then
+                tTiraAuto = .Dequeue
+                If TirageAuto(DGTree, tTiraAuto.Tour & tTiraAuto.Stad.ToString, tTiraAuto.IDEqui, bMess) Then
                     sRet &= "O"
                 Else
                     sRet &= "N"
                 End If
-                localt_TiraAuto = Nothing
+                tTiraAuto = Nothing
             End While
         End With
         With t_TiraAutoLettre
