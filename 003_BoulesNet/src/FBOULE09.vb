@@ -1240,9 +1240,9 @@ ExitZ:
             End If
             ' Status code and description come from the FTP response when the server sent one;
             ' otherwise they stay empty. The parts are joined with <br> for the error display.
-            Dim ex2 As WebException = New WebException(String.Format("{0}<br>Status:{1}<br>StatusCode:{2}<br>StatusDescription:{3}", e.Message, e.Status, sStatusCode, sStatusDesc))
+            Dim exWeb As WebException = New WebException(String.Format("{0}<br>Status:{1}<br>StatusCode:{2}<br>StatusDescription:{3}", e.Message, e.Status, sStatusCode, sStatusDesc))
             e = Nothing
-            ErrEmpile(NOM_MODULE, "UploadFTPFiles", ex2)
+            ErrEmpile(NOM_MODULE, "UploadFTPFiles", exWeb)
         Catch ex As Exception
             UploadFTPFiles = False
             ErrEmpile(NOM_MODULE, "UploadFTPFiles", ex)
