@@ -130,8 +130,8 @@ Friend Class FASSCA01
             '  - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - - -
             ZX_PremierOnglet(Branche)
 
-            ' Tab index 1 is ID_ONGLCLUB; this shows Afficher on the clubs tab.
-            GetBtnOnglet(Branche, 1, E_IdxButtonOnglet.IDX_ONGLETAFFICHER).Visible = True
+            ' Shows Afficher on the clubs tab.
+            GetBtnOnglet(Branche, ID_ONGLCLUB, E_IdxButtonOnglet.IDX_ONGLETAFFICHER).Visible = True
 
         Catch ex As Exception
 
