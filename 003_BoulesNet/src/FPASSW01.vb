@@ -63,7 +63,7 @@ Public Class FPASSW01
                     txtPW0.Focus() : Exit Sub
                 End If
                 '--- Changement du PW de la base...
-                Call W_SetPassData(CStr(txtPW0.Text))
+                Call W_SetPassData(txtPW0.Text)
                 Call K_LanceAction(Branche, E_Action.CUSTOM_1)
             End If
             Me.Close()
