@@ -100,18 +100,18 @@ Partial Friend Class FBOULE01
 	                  where not exists(select 1 from LETTRE L where l.ID_JNLI in (select j.ID from JOUNLI J where j.ID_EQUI=e.ID))
 	                  and e.DISQUALI='N' and e.TIRAPOUL is not null and e.ID_CONCOURS=$
 	                 order by e.TIRAPOUL"
-                    Dim quipRxVal(,) As String
-                    Dim NbTirag As Integer = db_Select(Branche, sSql, quipRxVal)
+                    Dim vEquiTira(,) As String
+                    Dim NbTirag As Integer = db_Select(Branche, sSql, vEquiTira)
                     If gtConcours(Branche).eType = E_TypeConcours.eElimDirecte AndAlso
                        gtConcours(Branche).iElimTourCadr = 1 AndAlso
                        Not Puissance2(NbTirag) Then
                         ' With a first-round cadrage and a count that is not a power of 2, only
                         ' the cadrage part is scanned. For 11 rows: 2^3 = 8, (11-8)*2+1 = 7, so
                         ' NbTirag becomes 6.
-                        Dim Kb1 As Integer = CInt(Int(Log2(NbTirag)))
-                        Dim kb2 As Integer = CInt(2 ^ Kb1)
-                        kb2 = (CInt(NbTirag) - kb2) * 2 + 1
-                        NbTirag = kb2 - 1
+                        Dim iExpo As Integer = CInt(Int(Log2(NbTirag)))
+                        Dim iPuiss As Integer = CInt(2 ^ iExpo)
+                        iPuiss = (NbTirag - iPuiss) * 2 + 1
+                        NbTirag = iPuiss - 1
                     End If
                     ' Each step reads row w+1, so the last usable w is one below the row count.
                     NbTirag -= 1
@@ -122,22 +122,20 @@ Partial Friend Class FBOULE01
                     End If
                     Dim w As Integer = 0
                     Do While w < NbTirag
-                        Dim Tirag As Integer = CInt(quipRxVal(1, w))
+                        Dim Tirag As Integer = CInt(vEquiTira(1, w))
                         ' Only adjacent rows forming a first-round pair are tested, such as draws
                         ' 1 and 2 or 3 and 4.
-                        If CInt(quipRxVal(1, w + 1)) = Tirag + 1 AndAlso
+                        If CInt(vEquiTira(1, w + 1)) = Tirag + 1 AndAlso
                            Tirag Mod 2 = 1 Then
-                            Dim Ok1 As Boolean = True
-                            ' Ok1 is always True, so each comparison reduces to the equality
-                            ' itself. A clash is any shared club or captain between the two rows.
-                            If Ok1 = (quipRxVal(3, w) = quipRxVal(3, w + 1)) OrElse
-                               Ok1 = (quipRxVal(3, w) = quipRxVal(4, w + 1)) Then
-                                Dim nomClb = db_Select(Branche, String.Format("select NOM from clubs where ID={0}", db_Format(quipRxVal(3, w))))
-                                MsgInfo += ErrApp(468, quipRxVal(1, w), quipRxVal(1, w + 1), nomClb)
-                            ElseIf Ok1 = (quipRxVal(4, w) = quipRxVal(3, w + 1)) OrElse
-                                   Ok1 = (quipRxVal(4, w) = quipRxVal(4, w + 1)) Then
-                                Dim nomClb = db_Select(Branche, String.Format("select NOM from clubs where ID={0}", db_Format(quipRxVal(4, w))))
-                                MsgInfo += ErrApp(468, quipRxVal(1, w), quipRxVal(1, w + 1), nomClb)
+                            ' A clash is any shared club or captain between the two rows.
+                            If vEquiTira(3, w) = vEquiTira(3, w + 1) OrElse
+                               vEquiTira(3, w) = vEquiTira(4, w + 1) Then
+                                Dim nomClb = db_Select(Branche, String.Format("select NOM from clubs where ID={0}", db_Format(vEquiTira(3, w))))
+                                MsgInfo += ErrApp(468, vEquiTira(1, w), vEquiTira(1, w + 1), nomClb)
+                            ElseIf vEquiTira(4, w) = vEquiTira(3, w + 1) OrElse
+                                   vEquiTira(4, w) = vEquiTira(4, w + 1) Then
+                                Dim nomClb = db_Select(Branche, String.Format("select NOM from clubs where ID={0}", db_Format(vEquiTira(4, w))))
+                                MsgInfo += ErrApp(468, vEquiTira(1, w), vEquiTira(1, w + 1), nomClb)
                             End If
                             w += 2
                             ' Once w passes iNbPoulesReg*4, one extra row is skipped after each
