@@ -262,7 +262,7 @@ Friend Class FTERRA03
                                     and e.ID=pe.ID_EQUI and pe.ID_CONCOURS=p.ID_CONCOURS and pe.ID_POUL=p.ID)=3
                and p.ID_CONCOURS=$$"
 
-        mcPoul3 = New List(Of ValueTuple(Of Integer, Integer))    'Liste des poules à 3 (unpaldef)
+        mcPoul3 = New List(Of ValueTuple(Of Integer, Integer))    'Liste des poules à 3 (tPoul3)
         iNbre = db_Select(Branche, sSql, sColNames)
         For I = 0 To iNbre - 1
             ' The "0" prefix turns a missing position into 0, while "0" & "3" still reads as 3.
@@ -274,9 +274,9 @@ Friend Class FTERRA03
             With oSheet
                 ' An office team in position 1 or 2 locks Terrain 1. Any other position, 0
                 ' included, locks Terrain 2.
-                For Each unpaldef In mcPoul3
+                For Each tPoul3 In mcPoul3
                     'N° de terrain ne peut pas être changé
-                    With .Cells(unpaldef.Item1 - 1, If(unpaldef.Item2 = 1 Or unpaldef.Item2 = 2, 2, 3))
+                    With .Cells(tPoul3.Item1 - 1, If(tPoul3.Item2 = 1 Or tPoul3.Item2 = 2, 2, 3))
                         .Locked = True
                         .BackColor = oSheet.GrayAreaBackColor
                     End With 'Me.sprTerrains.ActiveSheet.Cells
