@@ -300,7 +300,7 @@ Friend Class FTERRA03
 
     'MAJTerrain()
     Private Function MAJTerrain() As Boolean
-        Dim bSuccess As Boolean = False : Dim stlo As String
+        Dim bSuccess As Boolean = False : Dim sListeTerr As String
         Dim vTerr(,), vPoul(,), vMatch(,) As String
         Dim iNbre, I, J As Integer, sSql As String
 
@@ -373,11 +373,11 @@ Friend Class FTERRA03
                         ' This returns the pitch numbers used more than once across both columns.
                         ' Because of the union all, a pool with TERR1 equal to TERR2 is caught as
                         ' well. An empty result means there is no clash.
-                        stlo = db_Select(Branche, sSql)
+                        sListeTerr = db_Select(Branche, sSql)
                         'La requête ci-dessus renvoie la liste des terrains attribués à plusieurs poules
                         'Si la liste n'est pas vide, alors message d'erreur et arrêt du processus
-                        If stlo.Length > 0 Then
-                            ErrBox(ErrApp(326, stlo), E_IconErreur.ICON_EXCLAMATION)
+                        If sListeTerr.Length > 0 Then
+                            ErrBox(ErrApp(326, sListeTerr), E_IconErreur.ICON_EXCLAMATION)
                             db_Rollback(Branche)
                             Exit Function
                         End If
@@ -409,13 +409,13 @@ Friend Class FTERRA03
                             'Si la liste de terrains n'est pas vide, alors message d'alerte pour utilisateur et choix Yes ou No
                             '-> et sortie de la fonction
                             If iNbre > 0 Then
-                                stlo = ""
+                                sListeTerr = ""
                                 For I = 0 To iNbre - 1
-                                    stlo &= String.Format(",{0}", vTerr(0, I))
+                                    sListeTerr &= String.Format(",{0}", vTerr(0, I))
                                 Next
                                 ' Substring(1) drops the leading comma, so ",3,7" becomes "3,7".
                                 ' iNbre > 0 guarantees the string is not empty.
-                                If ErrQuestionBox(ErrApp(482, stlo.Substring(1))) = DialogResult.No Then
+                                If ErrQuestionBox(ErrApp(482, sListeTerr.Substring(1))) = DialogResult.No Then
                                     db_Rollback(Branche)
                                     Exit Function
                                 End If
