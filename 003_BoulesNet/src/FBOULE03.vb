@@ -53,7 +53,7 @@ Friend Class FBOULE03
     End Sub
 
     Private Sub btnAffiDire_Click() Handles btnAffiDire.Click
-        Dim soId As String
+        Dim sIDPoul As String
         Dim saNume_Pare(,) As String
         Dim iReponse As DialogResult
 
@@ -61,8 +61,8 @@ Friend Class FBOULE03
             '-Recherche de l'id de la poule en fonction de ses critères
             If Val(txtAffiDire0.Text) > 0 Then
                 'Si numéro de poule saisi
-                soId = db_Select(Branche, String.Format("select ID from POULES where NUME={0} and ID_CONCOURS={1}", Val(txtAffiDire0.Text).ToString(CultureInfo.InvariantCulture), gtConcours(Branche).sID))
-                If soId.Length = 0 Then
+                sIDPoul = db_Select(Branche, String.Format("select ID from POULES where NUME={0} and ID_CONCOURS={1}", Val(txtAffiDire0.Text).ToString(CultureInfo.InvariantCulture), gtConcours(Branche).sID))
+                If sIDPoul.Length = 0 Then
                     ErrBox(ErrApp(68, txtAffiDire0.Text), E_IconErreur.ICON_EXCLAMATION)
                     txtAffiDire0.Focus()
                 End If
@@ -73,57 +73,57 @@ Friend Class FBOULE03
                         Case 0
                             ErrBox(ErrApp(69, txtAffiDire1.Text), E_IconErreur.ICON_EXCLAMATION)
                             txtAffiDire1.Focus()
-                            soId = ""
+                            sIDPoul = ""
                         Case 1
-                            soId = db_Select(Branche, String.Format("select ID from POULES where (TERR1={0} or TERR2={1}) and ID_CONCOURS={2}", Val(txtAffiDire1.Text).ToString(CultureInfo.InvariantCulture), Val(txtAffiDire1.Text).ToString(CultureInfo.InvariantCulture), gtConcours(Branche).sID))
+                            sIDPoul = db_Select(Branche, String.Format("select ID from POULES where (TERR1={0} or TERR2={1}) and ID_CONCOURS={2}", Val(txtAffiDire1.Text).ToString(CultureInfo.InvariantCulture), Val(txtAffiDire1.Text).ToString(CultureInfo.InvariantCulture), gtConcours(Branche).sID))
                         Case Else
                             ErrBox(ErrApp(70, txtAffiDire1.Text), E_IconErreur.ICON_EXCLAMATION)
                             txtAffiDire1.Focus()
-                            soId = ""
+                            sIDPoul = ""
                     End Select
                 Else
                     If txtAffiDire2.Text.Trim.Length > 0 Then
                         'Si nom de joueur saisi
-                        soId = db_Format("%" & txtAffiDire2.Text.Trim() & "%")
+                        sIDPoul = db_Format("%" & txtAffiDire2.Text.Trim() & "%")
                         ' This matches player name or team captain, anywhere in the name, within
                         ' this competition. Pool IDs are distinct, so a pool found through two
                         ' players counts once. The Select Case treats the result as the number of
                         ' rows.
-                        Select Case db_Select(Branche, String.Format("select distinct P.ID_POUL from POUEQU P,EQUIPE E where P.ID_EQUI=E.ID and (E.NOM_JOUE like {0} or E.CHEFEQUI like {1}) and E.ID_CONCOURS={2}", soId, soId, gtConcours(Branche).sID), saNume_Pare)
+                        Select Case db_Select(Branche, String.Format("select distinct P.ID_POUL from POUEQU P,EQUIPE E where P.ID_EQUI=E.ID and (E.NOM_JOUE like {0} or E.CHEFEQUI like {1}) and E.ID_CONCOURS={2}", sIDPoul, sIDPoul, gtConcours(Branche).sID), saNume_Pare)
                             Case 0
                                 ErrBox(ErrApp(71, txtAffiDire2.Text), E_IconErreur.ICON_EXCLAMATION)
                                 txtAffiDire2.Focus()
-                                soId = ""
+                                sIDPoul = ""
                             Case 1
-                                soId = saNume_Pare(0, 0)
+                                sIDPoul = saNume_Pare(0, 0)
                             ' When several pools match, the list is rebuilt as 'Poule N - matched
-                            ' name' and offered in a combo. soId is set only if the user confirms
+                            ' name' and offered in a combo. sIDPoul is set only if the user confirms
                             ' with OK.
                             Case Else
                                 Erase saNume_Pare
                                 db_Select(Branche, String.Format("select P.ID,'Poule '&P.NUME&' - '&iif(E.NOM_JOUE like {0}, E.NOM_JOUE, E.CHEFEQUI) from POULES P,POUEQU PE,EQUIPE E 
                                            where P.ID=PE.ID_POUL and PE.ID_EQUI=E.ID and (E.NOM_JOUE like {1} or E.CHEFEQUI like {2}) 
-                                           and E.ID_CONCOURS={3} order by P.NUME", soId, soId, soId, gtConcours(Branche).sID), saNume_Pare)
+                                           and E.ID_CONCOURS={3} order by P.NUME", sIDPoul, sIDPoul, sIDPoul, gtConcours(Branche).sID), saNume_Pare)
                                 ErrMsg.TypeCtl = MetaM.cMetaM.TypeOfControl.cpmComboBox
                                 ErrMsg.Combo = saNume_Pare
                                 ErrMsg.BoxVisi = True
-                                soId = ""
+                                sIDPoul = ""
                                 iReponse = ErrQuestionBox(ErrApp(72, "<b>" & Trim(txtAffiDire2.Text) & "</b>", ""), "OK", Trad("Annuler"), "")
                                 If iReponse = DialogResult.Yes Then
-                                    soId = ErrMsg.ValueBox
+                                    sIDPoul = ErrMsg.ValueBox
                                 End If
                         End Select
                         Erase saNume_Pare
                     Else
-                        soId = ""
+                        sIDPoul = ""
                     End If
                 End If
             End If
             ' An empty value means an error was shown or nothing was entered, so no window opens.
             ' The new window steps through the competition's pools in number order.
-            If IsID(soId) Then
+            If IsID(sIDPoul) Then
                 'S'il n'y a pas eu d'erreur lors de la récupération de l'id de la poule à afficher
-                EmpileFenetre(Branche, "FBOULE03", E_Mode.MODE_CONSULTATION, db_FormatID(soId), "select ID from POULES", String.Format("ID_CONCOURS={0} order by NUME", gtConcours(Branche).sID), False)
+                EmpileFenetre(Branche, "FBOULE03", E_Mode.MODE_CONSULTATION, db_FormatID(sIDPoul), "select ID from POULES", String.Format("ID_CONCOURS={0} order by NUME", gtConcours(Branche).sID), False)
             End If
         Catch ex As System.Exception
             ErrAffiche(NOM_MODULE, "btnAffiDire_Click", ex)
