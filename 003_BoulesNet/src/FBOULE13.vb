@@ -684,38 +684,38 @@ Partial Public Class FBOULE13
     Private Sub chargeEntete()
         Try
 
-            Dim dsPensio() As String
+            Dim vEntete() As String
 
             ' There must be exactly one row with 11 columns, in the order read below. The inner
             ' joins drop the row when the contest has no CONRAP record or no matching club. The
             ' date is formatted in the query with MASQUE_DATE, so lblDate gets text, not a date
             ' value.
-            db_Select(Branche, String.Format("select format(C.DATECONC,'{0}'),B.NOM,C.LIBL,R.ARBI,R.LIEU,R.JURY,iif(R.RESPHORA='O','X',''),iif(R.ETATTERRECLA='O','X',''),iif(R.TENUTABL='O','X',''),iif(R.PLANPRIX='O','X',''),iif(R.AUTRREMA='N','X','') from CLUBS B,CONRAP R,CONCOU C where B.ID=C.ID_CLUB and R.ID_CONCOURS=C.ID and C.ID={1}", MASQUE_DATE, gtConcours(Branche).sID), dsPensio)
+            db_Select(Branche, String.Format("select format(C.DATECONC,'{0}'),B.NOM,C.LIBL,R.ARBI,R.LIEU,R.JURY,iif(R.RESPHORA='O','X',''),iif(R.ETATTERRECLA='O','X',''),iif(R.TENUTABL='O','X',''),iif(R.PLANPRIX='O','X',''),iif(R.AUTRREMA='N','X','') from CLUBS B,CONRAP R,CONCOU C where B.ID=C.ID_CLUB and R.ID_CONCOURS=C.ID and C.ID={1}", MASQUE_DATE, gtConcours(Branche).sID), vEntete)
 
             ' The indexes 0 to 10 follow the select list position by position. Reordering or
             ' adding a column there means shifting every index here. If fewer than 11 values come
             ' back, the indexing throws and the exception goes to ErrEmpile.
-            lblDate.Text = dsPensio(0)
-            lblClub.Text = dsPensio(1)
-            lblLibl.Text = dsPensio(2)
-            lblArbi.Text = dsPensio(3)
-            lblLieu.Text = dsPensio(4)
-            lblJury.Text = dsPensio(5)
+            lblDate.Text = vEntete(0)
+            lblClub.Text = vEntete(1)
+            lblLibl.Text = vEntete(2)
+            lblArbi.Text = vEntete(3)
+            lblLieu.Text = vEntete(4)
+            lblJury.Text = vEntete(5)
             ' Columns 6 to 9 hold "X" when the field is 'O'. Column 10 holds "X" when AUTRREMA is
             ' 'N', so for "Autres" the OK mark means the field was 'N'.
-            lblRespHora.Text = dsPensio(6)
-            lblEtatTerr.Text = dsPensio(7)
-            lblTenuTabl.Text = dsPensio(8)
-            lblPlanPrix.Text = dsPensio(9)
-            lblAutr.Text = dsPensio(10)
+            lblRespHora.Text = vEntete(6)
+            lblEtatTerr.Text = vEntete(7)
+            lblTenuTabl.Text = vEntete(8)
+            lblPlanPrix.Text = vEntete(9)
+            lblAutr.Text = vEntete(10)
 
             ' The "Pas OK" column is the exact complement of the OK column, so each line shows
             ' exactly one X. An empty or unexpected database value counts as not OK.
-            lblRespHora2.Text = If(dsPensio(6) = "X", "", "X")
-            lblEtatTerr2.Text = If(dsPensio(7) = "X", "", "X")
-            lblTenuTabl2.Text = If(dsPensio(8) = "X", "", "X")
-            lblPlanPrix2.Text = If(dsPensio(9) = "X", "", "X")
-            lblAutr2.Text = If(dsPensio(10) = "X", "", "X")
+            lblRespHora2.Text = If(vEntete(6) = "X", "", "X")
+            lblEtatTerr2.Text = If(vEntete(7) = "X", "", "X")
+            lblTenuTabl2.Text = If(vEntete(8) = "X", "", "X")
+            lblPlanPrix2.Text = If(vEntete(9) = "X", "", "X")
+            lblAutr2.Text = If(vEntete(10) = "X", "", "X")
 
         Catch ex As Exception
             ErrEmpile(NOM_MODULE, "chargeEntete", ex)
