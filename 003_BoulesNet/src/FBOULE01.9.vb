@@ -761,26 +761,27 @@ Private Sub Valider()
 End Sub
 
 ''' <summary>
-''' Builds s43 pools of four teams, then s32 pools of three, from the non-disqualified teams in
-''' TIRAPOUL order. It needs 4*s43 + 3*s32 to stay within lRecs. For example, with s43=2 and s32=2,
-''' pools 1-2 take teams 1-4 and 5-8, and pools 3-4 take teams 9-11 and 12-14.
+''' Builds iNbPoul4 pools of four teams, then iNbPoul3 pools of three, from the non-disqualified
+''' teams in TIRAPOUL order. It needs 4*iNbPoul4 + 3*iNbPoul3 to stay within lRecs. For example,
+''' with iNbPoul4=2 and iNbPoul3=2, pools 1-2 take teams 1-4 and 5-8, and pools 3-4 take teams
+''' 9-11 and 12-14.
 ''' </summary>
 Private Sub ValiderPoules()
 
-    Dim fJa As FJAUGE01
-    Dim d51 As DialogResult
+    Dim fJauge As FJAUGE01
+    Dim iReponse As DialogResult
     Dim bvIDs(,) As String
     Dim sSQL As String
     Dim lRecs As Integer
     Dim bv As Integer
-    Dim s43 As Integer
-    Dim s32 As Integer
+    Dim iNbPoul4 As Integer
+    Dim iNbPoul3 As Integer
 
     Try
-        d51 = ErrQuestionBox(ErrApp(457, Trad("des poules")), Trad("Créer les matchs"), Trad("Ne pas créer les matchs"), Trad("Non"))
+        iReponse = ErrQuestionBox(ErrApp(457, Trad("des poules")), Trad("Créer les matchs"), Trad("Ne pas créer les matchs"), Trad("Non"))
         ' Yes creates the pools and the first matches, No the pools only, and the third answer
         ' does nothing.
-        If d51 = DialogResult.Yes Or d51 = DialogResult.No Then
+        If iReponse = DialogResult.Yes Or iReponse = DialogResult.No Then
             ' extraire les équipes qualifiées
             sSQL = "select ID" _
                  & vbLf & "from EQUIPE" _
@@ -788,15 +789,15 @@ Private Sub ValiderPoules()
                  & vbLf & "order by TIRAPOUL"
             lRecs = db_Select(Branche, sSQL, bvIDs)
             If lRecs > 0 Then
-                fJa = New FJAUGE01(Branche)
-                fJa.NbJauges = 1
-                fJa.Libelle = Trad("Création des poules")
-                poules43(Branche, s43, s32, False, False, chkQualBase.Checked, Val(cboBase.Text))
+                fJauge = New FJAUGE01(Branche)
+                fJauge.NbJauges = 1
+                fJauge.Libelle = Trad("Création des poules")
+                poules43(Branche, iNbPoul4, iNbPoul3, False, False, chkQualBase.Checked, Val(cboBase.Text))
                 ' The gauge runs over the number of pools.
-                fJa(0) = s43 + s32
+                fJauge(0) = iNbPoul4 + iNbPoul3
                 Dim sIDPOUL As String
-                For bv = 1 To s43
-                    fJa.ActValue(0) = bv
+                For bv = 1 To iNbPoul4
+                    fJauge.ActValue(0) = bv
                     ' POULES and POUEQU IDs are both drawn from the "POULES" sequence.
                     sIDPOUL = db_NextID("POULES")
                     sSQL = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sIDPOUL, bv)
@@ -806,13 +807,13 @@ Private Sub ValiderPoules()
                         db_Exec(Branche, sSQL)
                     Next
                 Next
-                For bv = 1 To s32
-                    fJa.ActValue(0) = s43 + bv
+                For bv = 1 To iNbPoul3
+                    fJauge.ActValue(0) = iNbPoul4 + bv
                     sIDPOUL = db_NextID("POULES")
-                    sSQL = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sIDPOUL, s43 + bv)
+                    sSQL = String.Format("insert into POULES(ID,ID_CONCOURS,NUME) values ({0},$,{1})", sIDPOUL, iNbPoul4 + bv)
                     db_Exec(Branche, sSQL)
-                    ' Three-team pools start after the 4*s43 teams already placed.
-                    For lv As Integer = s43 * 4 + bv * 3 - 2 To s43 * 4 + bv * 3
+                    ' Three-team pools start after the 4*iNbPoul4 teams already placed.
+                    For lv As Integer = iNbPoul4 * 4 + bv * 3 - 2 To iNbPoul4 * 4 + bv * 3
                         sSQL = String.Format("insert into POUEQU(ID,ID_POUL,ID_EQUI,ID_CONCOURS) values ({0},{1},{2},$)", db_NextID("POULES"), sIDPOUL, db_FormatID(bvIDs(0, lv - 1)))
                         db_Exec(Branche, sSQL)
                     Next
@@ -825,16 +826,16 @@ Private Sub ValiderPoules()
                 db_Exec(Branche, "update EQUIPE set TIRAPOUL=NULL where DISQUALI='O' and ID_CONCOURS=$")
 
                 ValiderCreerRapport()
-                If d51 = DialogResult.Yes Then Creer1erMatch()
+                If iReponse = DialogResult.Yes Then Creer1erMatch()
 
                 ' One commit covers the pools, the resets, the report and the first matches.
                 db_Commit(Branche)
-                fJa.Close() : fJa = Nothing
+                fJauge.Close() : fJauge = Nothing
 
                 lblVali.Text = "O"
                 EtatCtlConcours()
                 DescG.Onglets(2).Refresh = True
-                ErrBox(ErrApp(458, Format(Now(), "HH""h""mm"), If(d51 = DialogResult.Yes, ErrApp(210, Trad("1ers")), ErrApp(459))), E_IconErreur.ICON_VU)
+                ErrBox(ErrApp(458, Format(Now(), "HH""h""mm"), If(iReponse = DialogResult.Yes, ErrApp(210, Trad("1ers")), ErrApp(459))), E_IconErreur.ICON_VU)
                 TimrGestTempInit()
 
             End If
@@ -846,8 +847,8 @@ Private Sub ValiderPoules()
     Finally
         ' Also closes the gauge on error. It is set to Nothing after the normal close so it is not
         ' closed twice.
-        If fJa IsNot Nothing Then
-            fJa.Close() : fJa = Nothing
+        If fJauge IsNot Nothing Then
+            fJauge.Close() : fJauge = Nothing
         End If
     End Try
 End Sub
