@@ -907,7 +907,7 @@ Friend Class FBOULE12
         Dim sCateJoue As String
         Dim sCateJoueur As String
         Dim TabEqui2(,) As String
-        Dim FJ01 As FJAUGE01
+        Dim fJauge As FJAUGE01
         Dim sID_EQUI As String
         Dim sSQL As String
         Dim iNbClub As Integer
@@ -935,12 +935,12 @@ Friend Class FBOULE12
             End If
 
             '*** Jauge à l'écran
-            FJ01 = New FJAUGE01(Branche)
-            FJ01.NbJauges = 1
-            FJ01.Libelle = Trad("Création des équipes")
+            fJauge = New FJAUGE01(Branche)
+            fJauge.NbJauges = 1
+            fJauge.Libelle = Trad("Création des équipes")
             ' The gauge maximum is the last index, not the count, so it matches the final i passed
             ' to ActValue.
-            FJ01(0) = iNbEqui
+            fJauge(0) = iNbEqui
 
             '*** Séléctionner les clubs aléatoirement
             If bHierarchie Then
@@ -1007,7 +1007,7 @@ Friend Class FBOULE12
 
             '*** Construire les équipes
             For i As Integer = 0 To iNbEqui
-                FJ01.ActValue(0) = i
+                fJauge.ActValue(0) = i
 
                 '*** Créer l'équipe
                 sID_EQUI = db_NextID("EQUIPE")
@@ -1035,12 +1035,12 @@ Friend Class FBOULE12
             Next i
 
             TabEqui2 = Nothing
-            FJ01.Close()
-            FJ01 = Nothing
+            fJauge.Close()
+            fJauge = Nothing
 
         Catch ex As Exception
-            If FJ01 IsNot Nothing Then FJ01.Close()
-            FJ01 = Nothing
+            If fJauge IsNot Nothing Then fJauge.Close()
+            fJauge = Nothing
             ErrEmpile(NOM_MODULE, "CreaEquipeAlea", ex)
         End Try
     End Sub
