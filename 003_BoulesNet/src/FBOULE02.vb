@@ -57,9 +57,9 @@ Friend Class FBOULE02
             End If
             W_SetPassData("$")
             DescG.Mode = E_Mode.MODE_MODIFICATION
-            Dim vfBoul As New FJOUEU03(Branche)
-            vfBoul.ShowDialog(Me)
-            vfBoul.Dispose()
+            Dim frmJoue As New FJOUEU03(Branche)
+            frmJoue.ShowDialog(Me)
+            frmJoue.Dispose()
             DescG.Mode = E_Mode.MODE_CONSULTATION
             If IsID(W_GetPassData) Then
                 DescG.Etat = AjouNbreJoue(Branche, "$", lblNatu.Text)
@@ -89,9 +89,9 @@ Friend Class FBOULE02
             End If
             W_SetPassData("$")
             DescG.Mode = E_Mode.MODE_MODIFICATION
-            Dim vfBoul As New FJOUEU04(Branche)
-            vfBoul.ShowDialog(Me)
-            vfBoul.Dispose()
+            Dim frmJoue As New FJOUEU04(Branche)
+            frmJoue.ShowDialog(Me)
+            frmJoue.Dispose()
             DescG.Mode = E_Mode.MODE_CONSULTATION
             If IsID(W_GetPassData) Then
                 DescG.Etat = AjouNbreJoue(Branche, "$", lblNatu.Text)
