@@ -2114,14 +2114,14 @@ from POULES P where P.ID_CONCOURS={0} And P.NUME=", BoulesNet.mdlBoulesTerrains.
     ''' and False is returned.
     ''' </summary>
     Public Function FBOULE17_Classement(ByVal DGTree As Integer, ByVal iBase As Integer) As Boolean
-        Dim sSel As T_ContexteOnglet
+        Dim tOnglet As T_ContexteOnglet
         Dim sSQL As String
         Dim SELEQUIP(,) As String
         Dim iCpt As Integer
 
         Try
-            sSel = fDescG(DGTree).Onglets(2)
-            sSQL = String.Format("select {0},Z.ID from \A A,\Z Z,{1} where {2} and A.ID=$ order by {3}", sSel.Champs, sSel.FromClause, sSel.WhereClause, sSel.OrderClause)
+            tOnglet = fDescG(DGTree).Onglets(2)
+            sSQL = String.Format("select {0},Z.ID from \A A,\Z Z,{1} where {2} and A.ID=$ order by {3}", tOnglet.Champs, tOnglet.FromClause, tOnglet.WhereClause, tOnglet.OrderClause)
 
             If db_Select(DGTree, sSQL, SELEQUIP) >= iBase Then
                 sSQL = String.Format("update EQUIPE set CLASSANSTOURFINA=NULL where ID_CONCOURS={0}", gtConcours(DGTree).sID)
