@@ -502,7 +502,7 @@ Partial Friend Class FBOULE17
     ''' Borders go on the first column of each workshop and on the overall total. The final tab
     ''' uses the same indexes shifted by 4. The tab is taken from DescG.OngletCourant.
     ''' </summary>
-    Private Sub SpreadBorderAtelier(ByVal sprd As FarPoint.Win.Spread.SheetView, ByVal iOnlg As Integer)
+    Private Sub SpreadBorderAtelier(ByVal sprd As FarPoint.Win.Spread.SheetView, ByVal iOngl As Integer)
         Dim isBorderComplex As New FarPoint.Win.ComplexBorderSide(CType(11, FarPoint.Win.ComplexBorderSideStyle), Color.Black)
 
         Select Case DescG.OngletCourant
