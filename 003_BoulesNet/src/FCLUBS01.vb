@@ -1038,7 +1038,7 @@ Friend Class FCLUBS01
             With DescG
 
                 ' Onglet des joueurs du club
-                lTabOnglet = .Onglets(1)
+                lTabOnglet = .Onglets(ID_ONGLJOUE)
                 With lTabOnglet
                     If mbGestSuis Then
                         .Libelles = Trad("Joueurs,Licence,En congé,Date sortie, ")
@@ -1062,7 +1062,7 @@ Friend Class FCLUBS01
                 End With
 
                 ' Onglet des joueurs du club par catégorie S, D, V, J, C et F
-                lTabOnglet = .Onglets(2)
+                lTabOnglet = .Onglets(ID_ONGLJOUC)
                 With lTabOnglet
                     .Libelles = Trad("Joueurs,Club,Licence,Âge,Catégorie,Entrée,Sortie")
                     .Tailles = "18,16,10,4,10,10,10"
@@ -1138,7 +1138,7 @@ Friend Class FCLUBS01
 
                 End With
 
-                Z_InitOnglets_OnglComite_ASSCAN_CLUBS(Branche, 3, -1, TABLE_ONGLET)
+                Z_InitOnglets_OnglComite_ASSCAN_CLUBS(Branche, ID_ONGLCOMI, -1, TABLE_ONGLET)
 
             End With
 
@@ -1156,7 +1156,7 @@ Friend Class FCLUBS01
                 Exit Sub
             End If
 
-            ColorSpread_OnglComite_ASSCAN_CLUBS(Branche, DescG.OngletCourant, 3, -1)
+            ColorSpread_OnglComite_ASSCAN_CLUBS(Branche, DescG.OngletCourant, ID_ONGLCOMI, -1)
 
         Catch ex As Exception
             ' Forces a reload the next time the tab is shown.
@@ -1349,7 +1349,7 @@ Friend Class FCLUBS01
 
             K_Onglet_Annuler(Branche, DescG.OngletCourant)
 
-            ColorSpread_OnglComite_ASSCAN_CLUBS(Branche, DescG.OngletCourant, 3, -1)
+            ColorSpread_OnglComite_ASSCAN_CLUBS(Branche, DescG.OngletCourant, ID_ONGLCOMI, -1)
 
             btnOngletAfficher3.Enabled = True
 
