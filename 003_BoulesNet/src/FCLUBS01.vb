@@ -1058,7 +1058,7 @@ Friend Class FCLUBS01
                     ' Onglet de la table Z
                     '----------------------
                     TabZ = Split(TABLE_ONGLET, ",")
-                    .TableZ = TabZ(1)
+                    .TableZ = TabZ(ID_ONGLJOUE)
                 End With
 
                 ' Onglet des joueurs du club par catégorie S, D, V, J, C et F
@@ -1083,7 +1083,7 @@ Friend Class FCLUBS01
                     ' Onglet de la table Z
                     '----------------------
                     TabZ = Split(TABLE_ONGLET, ",")
-                    .TableZ = TabZ(2)
+                    .TableZ = TabZ(ID_ONGLJOUC)
 
                     '----------------------
                     ' Zone D Quickbox
@@ -1219,7 +1219,7 @@ Friend Class FCLUBS01
 
             If lbInsert Then
                 Select Case Index
-                    Case 2
+                    Case ID_ONGLJOUC
                         'Onglet "Joueur" du club
                         db_Select(Branche, "select ID_JOUE,CATE,LICE from JOUCLU where ID=" & DescS.ID, lsRequete)
                         TabChamp(0) = db_NextID("JOUEUR")
@@ -1258,7 +1258,7 @@ Friend Class FCLUBS01
             If Not DescG.Etat Then Exit Sub
 
             Select Case DescG.OngletCourant
-                Case 1, 2 ' Onglets des joueurs du club
+                Case ID_ONGLJOUE, ID_ONGLJOUC ' Onglets des joueurs du club
                     If mbGestSuis Then
                         ' For FCLUBS02, Afficher on the player tabs opens nothing.
                         If NOM_MODULE = "FCLUBS01" Then
@@ -1273,7 +1273,7 @@ Friend Class FCLUBS01
                         "select ID from \Z",
                         "ID_CLUB=$ order by NOM&' '&PREN", True)
                     End If
-                Case 3
+                Case ID_ONGLCOMI
                     btnOngletAfficher_Comite(Branche, "COMITE", "ID_CLUB")
             End Select
 
@@ -1291,7 +1291,7 @@ Friend Class FCLUBS01
             If Not DescG.Etat Then Exit Sub
 
             Select Case DescG.OngletCourant
-                Case 1 ' Onglet des joueurs du club
+                Case ID_ONGLJOUE ' Onglet des joueurs du club
                     EmpileFenetre(Branche, "FJOUEU01", E_Mode.MODE_CREATION,
                         W_GetCurrentOngletID(Branche),
                         "select J.ID from \Z J,JOUCLU JC",
