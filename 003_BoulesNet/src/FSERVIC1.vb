@@ -1503,7 +1503,7 @@ Friend Class FSERVIC1
 
                 ' Exploitation du retour base de données
                 If iNbOcc > 0 Then
-                    Dim pga_total As Integer
+                    Dim iNbTotal As Integer
                     ' Affichage du nombre d'occurrences trouvées
                     If iNbOcc < InfoMG.NbOccuRech Or Not blnultimapage Then
                         If iNbOcc = 1 Then
@@ -1513,8 +1513,8 @@ Friend Class FSERVIC1
                         End If
                     Else
                         ' Calcul total des occurences
-                        pga_total = db_Select(Branche, String.Format("select count(1) {0}", sFROM))
-                        lblMsg.Text = String.Format("{0} {1} {2}", iNbOcc, Trad("premières occurrences affichées sur un total de"), pga_total)
+                        iNbTotal = db_Select(Branche, String.Format("select count(1) {0}", sFROM))
+                        lblMsg.Text = String.Format("{0} {1} {2}", iNbOcc, Trad("premières occurrences affichées sur un total de"), iNbTotal)
                     End If
 
                     ' Remplissage du spread sheet de résultats par tableau
