@@ -1238,7 +1238,7 @@ Friend Class FSERVIC1
                 ' descriptors.
                 Dim sType As Boolean = DescS.Mode = E_ModeService.SERVICE_R
                 ' True means the result is capped at InfoMG.NbOccuRech rows.
-                Dim blnultimapage As Boolean = True
+                Dim bLimite As Boolean = True
 
                 sWHERE = ""
                 Dim v_ope_encours As String
@@ -1369,7 +1369,7 @@ Friend Class FSERVIC1
                             Else
                                 sBkLg = sBkLg.Replace("%C%", sWHERE)
                             End If
-                            blnultimapage = False
+                            bLimite = False
                         End If
                     Case E_ModeService.SERVICE_D
                         ' Where clause
@@ -1380,7 +1380,7 @@ Friend Class FSERVIC1
                             Else
                                 sBkLg = sBkLg.Replace("%C%", sWHERE)
                             End If
-                            blnultimapage = False
+                            bLimite = False
                         End If
                     Case E_ModeService.SERVICE_D2
                         sBkLg = DescG.D2(DescG.D2Courante).WhereClause
@@ -1390,7 +1390,7 @@ Friend Class FSERVIC1
                             Else
                                 sBkLg = sBkLg.Replace("%C%", sWHERE)
                             End If
-                            blnultimapage = False
+                            bLimite = False
                         End If
                 End Select
 
@@ -1492,7 +1492,7 @@ Friend Class FSERVIC1
                 End Select
 
                 ' Requête + remplissage du SpreadSheet
-                If blnultimapage Then
+                If bLimite Then
                     ' The list has already been emptied, so a failed or empty search shows no
                     ' stale rows. The field list begins with the identifier, so result column 0
                     ' lands in the hidden ID column.
@@ -1505,7 +1505,7 @@ Friend Class FSERVIC1
                 If iNbOcc > 0 Then
                     Dim iNbTotal As Integer
                     ' Affichage du nombre d'occurrences trouvées
-                    If iNbOcc < InfoMG.NbOccuRech Or Not blnultimapage Then
+                    If iNbOcc < InfoMG.NbOccuRech Or Not bLimite Then
                         If iNbOcc = 1 Then
                             lblMsg.Text = String.Format("1 {0}", Trad("occurrence trouvée"))
                         Else
