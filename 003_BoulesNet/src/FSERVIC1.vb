@@ -290,13 +290,13 @@ Friend Class FSERVIC1
                     With DescG.R
                         W_SplitVirg(.Champs, sChamp)
                         sLib = Split(.Libelles, ",")
-                        Dim sIrandCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
+                        Dim iMaxCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
                         sTaille = Split(.Tailles, ",")
 
                         ' Ajout de la colonne ID   
                         dChamp.Add(idxRes, "A.ID")
 
-                        For iCC = 0 To sIrandCol
+                        For iCC = 0 To iMaxCol
 
                             Select Case .DescChamps(iCC).ListeCriteres
 
@@ -407,7 +407,7 @@ Friend Class FSERVIC1
 
                         W_SplitVirg(.Champs, sChamp)
                         sLib = Split(.Libelles, ",")
-                        Dim sIrandCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
+                        Dim iMaxCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
                         sTaille = Split(.Tailles, ",")
 
                         ' Ajout de la colonne ID  
@@ -419,7 +419,7 @@ Friend Class FSERVIC1
                             dChamp.Add(idxRes, .ColoRame)
                         End If
 
-                        For iCC = 0 To sIrandCol
+                        For iCC = 0 To iMaxCol
 
                             Select Case .DescChamps(iCC).ListCrit
 
@@ -521,7 +521,7 @@ Friend Class FSERVIC1
 
                         W_SplitVirg(.Champs, sChamp)
                         sLib = Split(.Libelles, ",")
-                        Dim sIrandCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
+                        Dim iMaxCol As Integer = sLib.GetUpperBound(0) ' indice la plus haute de la chaîne recue
                         sTaille = Split(.Tailles, ",")
 
                         ' Ajout de la colonne ID 
@@ -531,7 +531,7 @@ Friend Class FSERVIC1
                             dChamp.Add(idxRes, .ColoRame)
                         End If
 
-                        For iCC = 0 To sIrandCol
+                        For iCC = 0 To iMaxCol
 
                             Select Case .DescChamps(iCC).ListCrit
 
