@@ -694,7 +694,7 @@ Friend Class FSERVIC1
     '--------------------------------------------
     ' DESSIN DE CRITERES
     '--------------------------------------------
-    Private Sub designCrit(ByVal dCrit As Dictionary(Of Integer, Criteres), ByVal irandFin As Integer)
+    Private Sub designCrit(ByVal dCrit As Dictionary(Of Integer, Criteres), ByVal iMaxIdx As Integer)
         Try
             sprdCriteres.EditModeReplace = True
 
@@ -710,10 +710,10 @@ Friend Class FSERVIC1
                     .OperationMode = OperationMode.Normal
 
                     ' Dimensionnement de l'axe vertical
-                    .RowCount = irandFin + 1
+                    .RowCount = iMaxIdx + 1
 
                     ' Initialisation des colonnes
-                    For i As Integer = 0 To irandFin
+                    For i As Integer = 0 To iMaxIdx
                         ' Row i of sprdCriteres matches key i in dCrit and in mdCritChamp.
                         ' btnRechercher relies on this to find the field of each row.
                         .Rows(i).Label = dCrit(i).LibelleColonne
@@ -902,7 +902,7 @@ Friend Class FSERVIC1
     '--------------------------------------------
     ' DESSIN DE LA LISTE DE RESULTATS
     '--------------------------------------------
-    Private Sub designList(ByVal dList As Dictionary(Of Integer, Resultats), ByVal irandFin As Integer)
+    Private Sub designList(ByVal dList As Dictionary(Of Integer, Resultats), ByVal iMaxIdx As Integer)
         Dim vLarge As Single
         Try
 
@@ -916,10 +916,10 @@ Friend Class FSERVIC1
 
                     ' Column 0 holds the ID, followed by one column per result field, e.g. idxRes
                     ' = 2 gives 4 columns.
-                    .ColumnCount = irandFin + 2
+                    .ColumnCount = iMaxIdx + 2
 
                     ' Initialisation des colonnes
-                    For i As Integer = 1 To irandFin + 1
+                    For i As Integer = 1 To iMaxIdx + 1
 
                         ' Libellé de colonnes
                         .Columns(i).Label = dList(i - 1).LibelleColonne
