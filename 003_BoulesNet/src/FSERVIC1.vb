@@ -1236,7 +1236,7 @@ Friend Class FSERVIC1
                 Dim imax As Integer
                 ' True only in mode R, the only mode that writes entered values back to
                 ' descriptors.
-                Dim sType As Boolean = DescS.Mode = E_ModeService.SERVICE_R
+                Dim bModeR As Boolean = DescS.Mode = E_ModeService.SERVICE_R
                 ' True means the result is capped at InfoMG.NbOccuRech rows.
                 Dim bLimite As Boolean = True
 
@@ -1258,7 +1258,7 @@ Friend Class FSERVIC1
                     Else
                         v_ope_encours = sprdCriteres.ActiveSheet.GetText(inumcol, ID_COL_CRIT).Trim
                     End If
-                    If sType Then
+                    If bModeR Then
                         ' Mode R writes the entered value back into its field descriptor even when
                         ' it is empty, so a cleared criterion is remembered as cleared. The
                         ' descriptor index comes from the hidden link column; that cell must hold
@@ -1270,7 +1270,7 @@ Friend Class FSERVIC1
 
                         ' On sauvegarde la valeur saisie en mode F
                         strOper = sprdCriteres.ActiveSheet.GetText(inumcol, ID_COL_OPER)
-                        If sType Then
+                        If bModeR Then
                             ' The operator is remembered only for rows that have a value.
                             DescG.R.DescChamps(CInt(sprdCriteres.ActiveSheet.Cells(inumcol, ID_COL_LIENPARAM).Text)).OperateurSaisi = strOper
                         End If
