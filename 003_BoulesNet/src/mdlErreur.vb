@@ -164,14 +164,14 @@ Friend Module mdlErreur
     ''' </summary>
     Public Function CouleursHTML(ByVal sMess As String) As String
         Dim iPosDeb, iPosFin As Integer
-        Dim sCul As String
+        Dim sCouleur As String
         'Traitement des couleurs de texte
         iPosDeb = (sMess.IndexOf("<c=") + 3)
         iPosFin = -1
         Do While iPosDeb >= 3
             iPosFin = sMess.IndexOf(">", iPosDeb)
-            sCul = sMess.Substring(iPosDeb, (iPosFin - iPosDeb))
-            sMess = sMess.Replace($"<c={sCul}>", $"<font color=""{sCul}"">")
+            sCouleur = sMess.Substring(iPosDeb, (iPosFin - iPosDeb))
+            sMess = sMess.Replace($"<c={sCouleur}>", $"<font color=""{sCouleur}"">")
             iPosDeb = (sMess.IndexOf("<c=") + 3)
         Loop
         ' Closing tags are converted only if at least one opening tag of the same kind was found.
@@ -184,8 +184,8 @@ Friend Module mdlErreur
         iPosDeb = (sMess.IndexOf("<cb=") + 4)
         Do While iPosDeb >= 4
             iPosFin = sMess.IndexOf(">", iPosDeb)
-            sCul = sMess.Substring(iPosDeb, (iPosFin - iPosDeb))
-            sMess = sMess.Replace($"<cb={sCul}>", $"<span style=""background-color:{sCul};"">")
+            sCouleur = sMess.Substring(iPosDeb, (iPosFin - iPosDeb))
+            sMess = sMess.Replace($"<cb={sCouleur}>", $"<span style=""background-color:{sCouleur};"">")
             iPosDeb = (sMess.IndexOf("<cb=") + 4)
         Loop
         If iPosFin >= 0 Then
