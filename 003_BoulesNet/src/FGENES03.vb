@@ -102,7 +102,7 @@ Public Class FGENES03 : Inherits FBASE001
     Private Sub LancCopie()
         Dim sRequ As String
         Dim sEdition As String
-        Dim sRid As String
+        Dim sIDRacine As String
         Try
             If W_ActionEnCours() Then Exit Sub
             If mbXDA Then Exit Sub
@@ -120,11 +120,11 @@ Public Class FGENES03 : Inherits FBASE001
             Else
                 sRequ = ""
             End If
-            sRid = fDescG(Branche, 1).ID
+            sIDRacine = fDescG(Branche, 1).ID
             If sRequ.Length > 0 Then
-                sRequ = sRequ.Replace("%ID%", sRid)
-                sRid = db_Select(Branche, sRequ)
-                sRid = db_FormatID(sRid)
+                sRequ = sRequ.Replace("%ID%", sIDRacine)
+                sIDRacine = db_Select(Branche, sRequ)
+                sIDRacine = db_FormatID(sIDRacine)
             End If
             GetSprdOnglet(Branche, 1).ActiveSheet.RowCount = 0
             ' Quotes are removed from the id because this text goes into the suggested file name.
@@ -163,7 +163,7 @@ Public Class FGENES03 : Inherits FBASE001
             mbStop = False
             mbExec = True
             GetSprdOnglet(Branche, 1).Enabled = False
-            thdExecScript.RunWorkerAsync(sRid)
+            thdExecScript.RunWorkerAsync(sIDRacine)
         Catch ex As System.Exception
             If mbFichOuvert Then filScript.Close()
             mbFichOuvert = False
