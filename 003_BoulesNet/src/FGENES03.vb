@@ -139,14 +139,14 @@ Public Class FGENES03 : Inherits FBASE001
             filScript.WriteLine(String.Format("-- Versions:Prog:{0}:DB:{1}", InfoMG.VersProg, InfoMG.VersDB))
             filScript.WriteLine("")
             filScript.WriteLine("--Variables de colonnes")
-            For Each steCopyDoss In msInfoCopie
-                If steCopyDoss.Value.sTable.Length > 0 And steCopyDoss.Value.sColonnes.Length > 0 Then
+            For Each kvCopyDoss In msInfoCopie
+                If kvCopyDoss.Value.sTable.Length > 0 And kvCopyDoss.Value.sColonnes.Length > 0 Then
                     ' Each table's column list is declared once as a variable. The statements
                     ' refer to it as %variable% instead of repeating the columns.
                     filScript.WriteLine(String.Format("set /*{0}*/{1}=""{2}"";",
-                                                      steCopyDoss.Value.sTable,
-                                                      steCopyDoss.Value.sVariable,
-                                                      steCopyDoss.Value.sColonnes))
+                                                      kvCopyDoss.Value.sTable,
+                                                      kvCopyDoss.Value.sVariable,
+                                                      kvCopyDoss.Value.sColonnes))
                 End If
             Next
             filScript.WriteLine("")
