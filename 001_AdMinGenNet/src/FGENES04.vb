@@ -474,10 +474,10 @@ Friend Class FGENES04
                     Dim sV As String
                     ' User variables are replaced first, so one named like a built-in token below
                     ' takes its place. Names match whatever their case.
-                    For Each parv As KeyValuePair(Of String, String) In cdVarb
-                        sV = String.Format("%{0}%", parv.Key)
+                    For Each kvVarb As KeyValuePair(Of String, String) In cdVarb
+                        sV = String.Format("%{0}%", kvVarb.Key)
                         If (sStr.IndexOf(sV, System.StringComparison.InvariantCultureIgnoreCase) >= 0) Then
-                            sStr = Replace(sStr, sV, parv.Value)
+                            sStr = Replace(sStr, sV, kvVarb.Value)
                         End If
                     Next
                 End If
