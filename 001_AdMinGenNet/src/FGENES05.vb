@@ -533,7 +533,7 @@ Public Class FGENES05
             Dim lsTabl As String
             Dim lsCols As String = ""
             Dim lsVals As String = ""
-            Dim boF As Boolean = True   ' Boolean de passage sur le 1er item des champs.
+            Dim bPremier As Boolean = True   ' Boolean de passage sur le 1er item des champs.
 
             '/* Consultation de la question en mode débug
             ' */
@@ -570,16 +570,16 @@ Public Class FGENES05
                     file.WriteLine("--Merge des occurrences")
                     Do
                         lsVals = ""
-                        boF = True
+                        bPremier = True
                         For ixC = 0 To ixMax
                             If ColsRes(ixC) = "ID" Then
                                 ' The ID value becomes the match key of the merge line, e.g. merge
                                 ' into CLIENTS (ID=12) set (%C%) values (…).
                                 lsCleCtr = String.Format(" (ID={0})", db_Format(SQLRes(ixC, ixS)))
                             End If
-                            If boF Then
+                            If bPremier Then
                                 lsVals = db_Format(SQLRes(ixC, ixS))
-                                boF = False
+                                bPremier = False
                             Else
                                 lsVals &= "," & db_Format(SQLRes(ixC, ixS))
                             End If
@@ -596,11 +596,11 @@ Public Class FGENES05
                     file.WriteLine("--Insertion des nouvelles occurrences")
                     Do
                         lsVals = ""
-                        boF = True
+                        bPremier = True
                         For ixC = 0 To ixMax
-                            If boF Then
+                            If bPremier Then
                                 lsVals = db_Format(SQLRes(ixC, ixS))
-                                boF = False
+                                bPremier = False
                             Else
                                 lsVals &= "," & db_Format(SQLRes(ixC, ixS))
                             End If
@@ -616,15 +616,15 @@ Public Class FGENES05
                     Do
                         lsCols = ""
                         lsVals = ""
-                        boF = True
+                        bPremier = True
                         For ixC = 0 To ixMax
                             If ColsRes(ixC) = "ID" Then
                                 ' ID goes into the where clause and is left out of the set list,
                                 ' giving e.g. update CLIENTS set NOM=…,VILLE=… where ID=12.
                                 lsCleCtr = " where ID=" & db_Format(SQLRes(ixC, ixS))
-                            ElseIf boF Then
+                            ElseIf bPremier Then
                                 lsCols = ColsRes(ixC) & "=" & db_Format(SQLRes(ixC, ixS))
-                                boF = False
+                                bPremier = False
                             Else
                                 lsCols &= String.Format(",{0}={1}", ColsRes(ixC), db_Format(SQLRes(ixC, ixS)))
                             End If
