@@ -258,17 +258,11 @@ Public Class FGENES05
                 ' The row cap is added only when the maximum is above 0 and the text has neither
                 ' "union" nor " TOP ". A maximum of 0 means no cap.
                 If txtMax.Value > 0 And lsSql.IndexOf("union", StringComparison.InvariantCultureIgnoreCase) = -1 AndAlso lsSql.IndexOf(" TOP ", StringComparison.InvariantCultureIgnoreCase) = -1 Then
-                    If lsSql.IndexOf(" DISTINCT ", StringComparison.InvariantCultureIgnoreCase) = -1 Then
-                        ' Replace with start 1 and count 1 changes only the first SELECT, in any
-                        ' case, leaving any inside the typed filter. For example, with a maximum of
-                        ' 1000, "select ID,NOM from CLIENTS as C" becomes "SELECT TOP 1000  ID,NOM
-                        ' from CLIENTS as C".
-                        lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, 1, CompareMethod.Text)
-                    Else
-                        ' A DISTINCT can only come from the typed filter, so the cap still goes on
-                        ' the first SELECT only.
-                        lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, 1, CompareMethod.Text)
-                    End If
+                    ' Replace with start 1 and count 1 changes only the first SELECT, in any
+                    ' case, leaving any inside the typed filter, a DISTINCT there included. For
+                    ' example, with a maximum of 1000, "select ID,NOM from CLIENTS as C" becomes
+                    ' "SELECT TOP 1000  ID,NOM from CLIENTS as C".
+                    lsSql = Replace(lsSql, "SELECT", String.Format("SELECT TOP {0} ", txtMax.Text), 1, 1, CompareMethod.Text)
                 End If
 
                 SelectInSpread(lsSql)
