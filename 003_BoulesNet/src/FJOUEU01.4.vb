@@ -512,12 +512,12 @@ Partial Class FJOUEU01
         S(106) = "bb www bbb w b w bb"
     End Sub
     ''' <summary>
-    ''' Returns the module pattern for foo in code set B: start B (104), the data, a checksum and
+    ''' Returns the module pattern for sTexte in code set B: start B (104), the data, a checksum and
     ''' stop (106). The checksum is 104 plus each value times its 1-based position, mod 103. For
     ''' "A1": 104 + 33×1 + 17×2 = 171, and 171 mod 103 = 68. The result has 11×(length+3)+2 modules,
     ''' 57 for "A1". On any failure it returns "b", a single bar module.
     ''' </summary>
-    Private Function Code128B(foo As String) As String
+    Private Function Code128B(sTexte As String) As String
 
         Try
             ' Holds the start, up to 253 characters, the checksum and the stop. Longer input
@@ -532,12 +532,12 @@ Partial Class FJOUEU01
 
             sum = 104
 
-            checksum = foo.Length
+            checksum = sTexte.Length
             For x = 1 To checksum
                 y = 0
                 While y <= 94
                     ' Equals compares ordinally, so case is kept despite Option Compare Text.
-                    If foo.Substring(x - 1, 1).Equals(B(y)) Then
+                    If sTexte.Substring(x - 1, 1).Equals(B(y)) Then
                         a(x) = C(y)
                         Exit While
                     End If
