@@ -207,7 +207,7 @@ Partial Class FJOUEU01
         End Try
     End Sub
     Protected Overrides Sub Z_InitCreation()
-        Dim as0() As String = Nothing
+        Dim vClub() As String = Nothing
         Try
             ' Read before ZX_InitCreation so a club already chosen survives the reset of the
             ' fields.
@@ -236,14 +236,14 @@ Partial Class FJOUEU01
                     " CLUBS C," &
                     "ASSCAN A" &
                     " where A.ID=C.ID_CANT" &
-                    " and C.ID={0}", msIDClubAvanCrea), as0)
-                lblCant.Text = as0(0)
+                    " and C.ID={0}", msIDClubAvanCrea), vClub)
+                lblCant.Text = vClub(0)
                 ' Canton number padded to 2 digits and club number to 3, so 7 shows as "07" and 45
                 ' as "045".
-                lblCantLice.Text = Format(CInt(as0(1)), "00").ToString
+                lblCantLice.Text = Format(CInt(vClub(1)), "00").ToString
 
-                d2Club.Text = as0(2)
-                lblClubLice.Text = Format(CInt(as0(3)), "000").ToString
+                d2Club.Text = vClub(2)
+                lblClubLice.Text = Format(CInt(vClub(3)), "000").ToString
 
                 ' Cleared once used, and also in the Catch, so a later creation does not inherit
                 ' this club.
