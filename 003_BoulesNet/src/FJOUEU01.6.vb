@@ -240,10 +240,10 @@ Partial Class FJOUEU01
                 lblCant.Text = vClub(0)
                 ' Canton number padded to 2 digits and club number to 3, so 7 shows as "07" and 45
                 ' as "045".
-                lblCantLice.Text = Format(CInt(vClub(1)), "00").ToString
+                lblCantLice.Text = Format(CInt(vClub(1)), "00")
 
                 d2Club.Text = vClub(2)
-                lblClubLice.Text = Format(CInt(vClub(3)), "000").ToString
+                lblClubLice.Text = Format(CInt(vClub(3)), "000")
 
                 ' Cleared once used, and also in the Catch, so a later creation does not inherit
                 ' this club.
