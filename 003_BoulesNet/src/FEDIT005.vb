@@ -2482,14 +2482,14 @@ Partial Friend Class FEDIT005
     Private Sub ParserSpread_SetColWidth(sFct As String)
         'recuperer les params et virgule virif
         Dim tTemp() As String = Nothing
-        Dim iColurn As Integer
+        Dim iCol As Integer
         Dim fWidth As Single
 
         Try
             W_SplitVirg(ParserSpread_GetParam(sFct), tTemp)
-            iColurn = CInt("0" & Eval(tTemp(0), "i"))
+            iCol = CInt("0" & Eval(tTemp(0), "i"))
             fWidth = CSng("0" & Eval(tTemp(1), "f"))
-            sprdOnglet1.ActiveSheet.Columns(iColurn - 1).Width = fWidth
+            sprdOnglet1.ActiveSheet.Columns(iCol - 1).Width = fWidth
         Catch ex As Exception
             mdlErreur.ErrEmpile(NOM_MODULE, "ParserSpread_SetColWidth(" & sFct & ")", ex)
         End Try
