@@ -98,9 +98,9 @@ Partial Friend Class FEDIT005
         If mbXDA = False Then _
         Jauge.MinValue(idx) = iVale
     End Sub
-    Private Function Jauge_MinxValue(idx As Integer) As Integer
+    Private Function Jauge_MinValue(idx As Integer) As Integer
         If mbXDA = True Then Return 0
-        Jauge_MinxValue = Jauge.MinValue(idx)
+        Jauge_MinValue = Jauge.MinValue(idx)
     End Function
     Private Sub Jauge_ActValue(idx As Integer, iVale As Integer)
         If mbXDA = False Then _
