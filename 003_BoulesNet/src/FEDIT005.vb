@@ -1748,11 +1748,11 @@ Partial Friend Class FEDIT005
         ' must close with "/>".
         If bBaliseSprd Then RE += "|\<(addcol|colcount|copycelltextrange|copycol|getcolwidth|setcellformula|setcelltext|setcolwidth)\s?\(.*?\)\/\>"
 
-        Dim re_insitu As New System.Text.RegularExpressions.Regex(RE, _
+        Dim reBalises As New System.Text.RegularExpressions.Regex(RE, _
                      System.Text.RegularExpressions.RegexOptions.Multiline Or _
                      System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 
-        Matches = re_insitu.Matches(sRequEdit)
+        Matches = reBalises.Matches(sRequEdit)
 
         ' Only the top-level call drives Jauge bar 1; nested calls leave it alone.
         If bJaug Then
@@ -2285,10 +2285,10 @@ Partial Friend Class FEDIT005
         Try
             etat = E_SearchNextEndTag.NULL
             Dim sRE As String = "\<\/?div\s?(\>|((start:\d+)|(transpose:\d+\+?)).*?\>)"
-            Dim re_insitu As New System.Text.RegularExpressions.Regex(sRE, _
+            Dim reBalises As New System.Text.RegularExpressions.Regex(sRE, _
                                    System.Text.RegularExpressions.RegexOptions.Multiline Or _
                                    System.Text.RegularExpressions.RegexOptions.IgnoreCase)
-            Dim Matches As System.Text.RegularExpressions.MatchCollection = re_insitu.Matches(sSqlUse)
+            Dim Matches As System.Text.RegularExpressions.MatchCollection = reBalises.Matches(sSqlUse)
 
             ParserSQL2SQLUSEDIV = New List(Of tDiv)
             For Each Match In Matches
