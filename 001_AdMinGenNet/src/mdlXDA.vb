@@ -298,9 +298,9 @@ Module mdlXDA
     Return XDA_SetFileNameOut()
   End Function
 
-  Public Sub XDA_TraiteFile(ByVal DGTree As Integer, ByVal bXDAEmtpy As Boolean)
+  Public Sub XDA_TraiteFile(ByVal DGTree As Integer, ByVal bXDAEmpty As Boolean)
     Try
-      If bXDAEmtpy Then
+      If bXDAEmpty Then
         XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 909, "Liste vide", "Aucune donnée retournée, document non traité")
       Else
         ' Traitement des types spécifiés dans Minigene Monde
@@ -331,7 +331,7 @@ Module mdlXDA
 
     Catch ex As Exception
       InfoMG.XDA.Statut = False
-      XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 960, $"Exécution Erreur: XDA_TraiteFile(XDAEmtpy:{bXDAEmtpy})", $"{ex.Message} / {ex.InnerException?.Message}")
+      XDA_Log(InfoMG.XDA.ID, InfoMG.XDA.ID_Run, 960, $"Exécution Erreur: XDA_TraiteFile(XDAEmtpy:{bXDAEmpty})", $"{ex.Message} / {ex.InnerException?.Message}")
     End Try
   End Sub
 
