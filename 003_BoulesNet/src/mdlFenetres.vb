@@ -482,7 +482,7 @@ Module mdlFenetres
     End Function
     Friend Sub FermerTout(DGTree As Integer)
         Dim kk As Queue(Of Integer)
-        Dim k_listNiveau As Integer
+        Dim iDGTree As Integer
         If fDescGOpenTree Then
 
             If ZX_FenetreControlerAll(DGTree) Then
@@ -520,8 +520,8 @@ Module mdlFenetres
                 ' Trees are removed only after the loop, because removing keys from dDescG inside
                 ' the For Each over it raises InvalidOperationException.
                 While kk.Count > 0
-                    k_listNiveau = kk.Dequeue
-                    dDescG.Remove(k_listNiveau)
+                    iDGTree = kk.Dequeue
+                    dDescG.Remove(iDGTree)
                 End While
                 kk = Nothing
 
