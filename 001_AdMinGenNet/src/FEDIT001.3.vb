@@ -15,7 +15,7 @@ Partial Public Class FEDIT001
         With DescG.Onglets(1).D
             Select Case ID_TB
             ' This list must match the cell-type case in Z_QuickControlerAvantCreation.
-            Case ID_TB_CELLTYPE_EDIT, ID_TB_CELLTYPE_DATE, 14
+            Case ID_TB_CELLTYPE_EDIT, ID_TB_CELLTYPE_DATE, ID_TB_CELLTYPE_NUMBER
                 ' For any other cell type, the existing QB is left as it is.
                 Select Case miCellType
                 Case E_CellType.CT_DATETIME, E_CellType.CT_DATE
@@ -105,9 +105,8 @@ Partial Public Class FEDIT001
                             .Footer = 0
                         }
                     sprd.ActiveSheet.PrintInfo = oPrintInfo
-                ' This list must stay the same as the cell-type case in ParamQB, including the
-                ' literal 14.
-                Case ID_TB_CELLTYPE_EDIT, ID_TB_CELLTYPE_DATE, 14
+                ' This list must stay the same as the cell-type case in ParamQB.
+                Case ID_TB_CELLTYPE_EDIT, ID_TB_CELLTYPE_DATE, ID_TB_CELLTYPE_NUMBER
                     ' -2 means no selection has been seen yet. The first range's column and row
                     ' are kept and passed as (row, column) to InitToolbarFromSpread. If there is
                     ' no selection, -2 is passed.
