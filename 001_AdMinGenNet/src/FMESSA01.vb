@@ -369,9 +369,8 @@ SortieOK:
             sReq = db_Select(Branche, sReq)
             If DescG.CodeOuti = "FMESSA02" AndAlso Val(sReq) < 7000 Then sReq = "6999"
             ' Val turns a missing maximum into 0, so the first message gets number 1 (7000 in the
-            ' XDA variant). Example: a
-            ' maximum of 6998 gives 6999. A result above the box's Maximum of 9999 throws, and the
-            ' error is stacked by the Catch below.
+            ' XDA variant). Example: a maximum of 6998 gives 6999. A result above the box's
+            ' Maximum of 9999 throws, and the error is stacked by the Catch below.
             Me.txtMESS.Value = CDec(Val(sReq) + 1)
 
             btnAffiMess.Enabled = False
