@@ -319,7 +319,7 @@ Partial Module mdlMiniGene
         Dim Ko As Boolean
         Dim ValSelect(,) As String
         Dim NomChp() As String
-        Dim ValSelecters(,) As String
+        Dim vLienZA(,) As String
         Dim NTMoins As Integer
 
         Ko = False
@@ -360,13 +360,13 @@ Partial Module mdlMiniGene
                         '-----------------------------------------------------------------------------------
                         '--- Controle si il y a des tables 2
 
-                        If db_Select(DGTree, String.Format("select LIENZA from OUTILS where LIENZA is not null and CODEOUTI={0}", db_Format(.CodeOuti)), ValSelecters) > 0 Then
+                        If db_Select(DGTree, String.Format("select LIENZA from OUTILS where LIENZA is not null and CODEOUTI={0}", db_Format(.CodeOuti)), vLienZA) > 0 Then
 
                             Dim NomTable As String, ChpMoteur As String
-                            NTMoins = ValSelecters.GetUpperBound(1)
+                            NTMoins = vLienZA.GetUpperBound(1)
                             For NT = 0 To NTMoins
 
-                                ChpMoteur = ValSelecters(0, NT)
+                                ChpMoteur = vLienZA(0, NT)
                                 '----extraction nom table
                                 NomTable = ChpMoteur.Substring(0, ChpMoteur.IndexOf("."))
                                 '----extraction nom chp
