@@ -388,18 +388,18 @@ Partial Module mdlMiniGene
 
                             End With
 
-                            Dim bSend As New FSERVIC1(DGTree)
+                            Dim frmService As New FSERVIC1(DGTree)
                             ' The dialog is owned by the record form, or by the main form when
                             ' there is none.
                             If .Frm Is Nothing Then
-                                bSend.ShowDialog(FMAIN001)
+                                frmService.ShowDialog(FMAIN001)
                             Else
-                                bSend.ShowDialog(.Frm)
+                                frmService.ShowDialog(.Frm)
                             End If
 
 
-                            bSend.Dispose()
-                            bSend = Nothing
+                            frmService.Dispose()
+                            frmService = Nothing
                             If fDescS(DGTree).Fermer = False Then
                                 'Cela correspond au OLD_PRGxxxx.
                                 If fDescS(DGTree).ID.Length > 0 Then
