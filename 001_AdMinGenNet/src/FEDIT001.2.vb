@@ -592,7 +592,7 @@ Partial Public Class FEDIT001
                     ' The button is checked after PageOrientation runs. tbButtonChecked also
                     ' unchecks the other orientation.
                     tbButtonChecked(Index, True)
-                Case 9
+                Case ID_TB_CELLTYPE_GENERAL
                     CellGeneral()
                 Case ID_TB_CELLTYPE_DATE, ID_TB_CELLTYPE_NUMBER, ID_TB_CELLTYPE_EDIT
                     ' Date, number and text types are set through the same modal dialog as page
