@@ -284,36 +284,24 @@ Public Class FrameworkTests
     End Sub
 
     <Fact>
-    Public Sub ScreenStoresTwoCommasAsTyped()
-        TestSession.Start()
-        Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
-        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Genève,, Lac" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "99"
-        Click(f.btnGestionEnregistrer)
-        Assert.Equal("Genève,, Lac", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
-        Click(f.btnGestionModifier)
-        f.txtLibelle.Text = "Rive,, droite"
-        Click(f.btnGestionEnregistrer)
-        Assert.Equal("Rive,, droite", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
-    End Sub
-
-    <Fact>
     Public Sub ScreenCreatesModifiesCancelsAndDeletesARecord()
         TestSession.Start()
         ' No association in the seed: the search window asks for a new one.
         Dim f = Assert.IsType(Of FASSCA01)(TestSession.OpenScreen("FASSCA01"))
         Dim b As Integer = Main.Branche
         Assert.Equal(E_Mode.MODE_CREATION, fDescG(b).Mode)
-        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Association de test" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "99"
+        ' A text with two commas is stored as typed.
+        f.txtCode.Text = "TST" : f.txtCant.Text = "GE" : f.txtLibelle.Text = "Association de test" : f.datEntr.Text = "01.01.2020" : f.txtNume.Text = "99" : f.txtUrl.Text = "lac,, rive"
         Click(f.btnGestionEnregistrer)
         Assert.Equal(E_Mode.MODE_CONSULTATION, fDescG(b).Mode)
-        Assert.Equal("Association de test", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        Assert.Equal("Association de test|lac,, rive", db_Select(0, "select NOM||'|'||WEB from ASSCAN where CODE='TST'"))
         ' Modifying locks the record until it is saved.
         Click(f.btnGestionModifier)
         Assert.Equal(E_Mode.MODE_MODIFICATION, fDescG(b).Mode)
         Assert.Equal("1", db_Select(0, "select count(*) from LOCKED"))
-        f.txtLibelle.Text = "Nouveau nom"
+        f.txtLibelle.Text = "Nouveau nom" : f.txtUrl.Text = "rive,, droite"
         Click(f.btnGestionEnregistrer)
-        Assert.Equal("Nouveau nom", db_Select(0, "select NOM from ASSCAN where CODE='TST'"))
+        Assert.Equal("Nouveau nom|rive,, droite", db_Select(0, "select NOM||'|'||WEB from ASSCAN where CODE='TST'"))
         Assert.Equal("0", db_Select(0, "select count(*) from LOCKED"))
         ' Cancelling puts the record's values back.
         Click(f.btnGestionModifier)
