@@ -1213,14 +1213,14 @@ Public Class cMetaM
 
     Public Sub Clear()
         Select Case _TypeCtl
-            Case TypeOfControl.cpmTextBox, TypeOfControl.cpmD2, TypeOfControl.cpmTextBoxMulti
+            Case TypeOfControl.cpmTextBox, TypeOfControl.cpmD2, TypeOfControl.cpmTextBoxMulti, TypeOfControl.cpmTime
                 Text = ""
             Case TypeOfControl.cpmLabel
                 Text = ""
             Case TypeOfControl.cpmComboBox
                 ' Removes every item, not only the selection.
                 cbo.Items.Clear()
-            Case TypeOfControl.cpmDate, TypeOfControl.cpmTime
+            Case TypeOfControl.cpmDate
                 ' gsMaskDateLike "##.##.####" becomes "99.99.9999", where 9 is an optional digit
                 ' in a MaskedTextBox mask.
                 Mask = gsMaskDateLike.Replace("#", "9")
@@ -1268,7 +1268,7 @@ Public Class cMetaM
         'Récupérer la dimension + vider la combo
         If _TypeCtl = TypeOfControl.cpmComboBox Then
             cbo.Items.Clear()
-            For i As Integer = 0 To items.GetUpperBound(dimension)
+            For i As Integer = 0 To items.GetUpperBound(1)
                 cbo.Items.Add(items(dimension, i))
             Next
         End If
@@ -1314,10 +1314,9 @@ Public Class cMetaM
                 hwnd = cbo.Handle
             Case TypeOfControl.cpmCheckBox
                 hwnd = IntPtr.Zero
-            Case TypeOfControl.cpmDate, TypeOfControl.cpmMontant, TypeOfControl.cpmMasque
+            Case TypeOfControl.cpmDate, TypeOfControl.cpmMontant, TypeOfControl.cpmMasque, TypeOfControl.cpmTime
                 hwnd = msk.Handle
             Case Else
-                hwnd = msk.Handle
                 hwnd = IntPtr.Zero
         End Select
     End Function

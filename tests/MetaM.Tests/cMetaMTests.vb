@@ -74,6 +74,10 @@ Public Class cMetaMTests
         Assert.Equal("", ctl.Text)
         Raise(ctl, "OnLeave", EventArgs.Empty)
         Assert.Equal("__:__", ctl.msk.Text)
+        Assert.Equal(ctl.msk.Handle, ctl.hwnd())
+        ctl.Clear()
+        ctl.msk.Text = "1745"
+        Assert.Equal("17:45", ctl.Text)
     End Sub
 
     <Fact>
@@ -99,6 +103,8 @@ Public Class cMetaMTests
         Assert.Equal("Court B", ctl.Text)
         ctl.Text = ""
         Assert.Equal(-1, ctl.ListIndex)
+        ctl.Add(New String(,) {{"1", "2", "3"}, {"Court A", "Court B", "Court C"}}, 0)
+        Assert.Equal(3, ctl.ListCount())
     End Sub
 
 End Class
