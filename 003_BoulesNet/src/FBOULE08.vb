@@ -715,7 +715,7 @@ Partial Friend Class FBOULE08
 
                     'Sélectionne l'équipe sur lequelle on a double clické
                     cboEqui.SelectedIndex = -1
-                    cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), .GetText(e.Row, .ColumnCount - 2))
+                    cboEqui.SelectedIndex = W_GetListIndexCombo(ChampsEcran("cboEqui"), .GetText(e.Row, .ColumnCount - 3))
 
                     ' Cancel stops the grid's own double-click handling.
                     e.Cancel = True

@@ -1361,10 +1361,11 @@ ExitZ:
 
     Private Sub thdGeneResu_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles thdGeneResu.DoWork
         Try
-            ' GenererResultats catches its own exceptions, so a failed run still reaches
-            ' RunWorkerCompleted as finished unless mbStop is set.
+            ' GenererResultats stacks its error and rethrows it; a failed run then ends in
+            ' RunWorkerCompleted as stopped, with sending disabled.
             Call GenererResultats()
         Catch ex As Exception
+            mbStop = True
             ErrAffiche(NOM_MODULE, "thdGeneResu_DoWork", ex)
         End Try
     End Sub

@@ -12,7 +12,7 @@ Public Class CompetitionTests
     Private Shared msNo As String = ""
 
     ''' <summary>A double click on a row of a grid, as its CellDoubleClick handlers receive it.</summary>
-    Private Shared Sub DoubleClick(oSpread As FarPoint.Win.Spread.FpSpread, iRow As Integer)
+    Friend Shared Sub DoubleClick(oSpread As FarPoint.Win.Spread.FpSpread, iRow As Integer)
         oSpread.ActiveSheet.SetActiveCell(iRow, 0)
         Dim d As [Delegate] = DirectCast(GetType(FarPoint.Win.Spread.FpSpread).GetField("CellDoubleClickEvent", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(oSpread), [Delegate])
         d.DynamicInvoke(oSpread, New FarPoint.Win.Spread.CellClickEventArgs(iRow, 0, 0, 0, MouseButtons.Left, False, False))

@@ -214,6 +214,9 @@ Public Class CompetitionTests2
         Click(f.btnValider)
         Assert.Contains(ErrApp(28, "3", "EQUIPE 1"), TestSession.Dialogs)
         Assert.Equal(1, db_SelectCount(0, $"TIRSOR where STAD=2 and ID_CONCOURS={sConc}"))
+        ' A double click on a team's row selects that team.
+        CompetitionTests.DoubleClick(f.sprdOnglet0, 2)
+        Assert.Equal(f.sprdOnglet0.ActiveSheet.GetText(2, 0), f.cboEqui.Text)
     End Sub
 
     <Fact>
@@ -419,10 +422,18 @@ Public Class CompetitionTests2
     Public Sub FBOULE09_GeneratesTheResultsFile()
         TestSession.Start()
         Dim sConc As String = NewConcours(NewClub(), "POULES", "TRIPLETTE", 4)
-        db_Exec(0, $"insert into CONRAP(ID,ID_CONCOURS,LIEU) values ({db_NextID("CONRAP")},{sConc},'Genève')")
         Dim f As FBOULE09 = Assert.IsType(Of FBOULE09)(Open("FBOULE09", sConc))
+        ' Without the report's place the run fails, and is not offered for sending.
         Click(f.btnFTPGenerer)
         Dim dEnd As Date = Now.AddSeconds(30)
+        Do Until f.btnFTPGenerer.Enabled OrElse Now > dEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.Equal(Trad("Traitement stoppé !"), f.lblGenererFichier.Text)
+        db_Exec(0, $"insert into CONRAP(ID,ID_CONCOURS,LIEU) values ({db_NextID("CONRAP")},{sConc},'Genève')")
+        Click(f.btnFTPGenerer)
+        dEnd = Now.AddSeconds(30)
         Do Until f.btnFTPGenerer.Enabled OrElse Now > dEnd
             Application.DoEvents()
             Threading.Thread.Sleep(20)
