@@ -415,9 +415,12 @@ Public Module mdlDBTools
                         End If
                     Next
                     ' When the loop ends, iCpt equals the last index, so the final pair is written
-                    ' without a trailing comma. ID is never updated.
+                    ' without a trailing comma; a last ID drops the comma of the pair before. ID is
+                    ' never updated.
                     If sChamps(iCpt) <> "ID" Then
                         sQry = sQry & String.Format("{0}={1}", sChamps(iCpt), sVale(iCpt))
+                    Else
+                        sQry = sQry.TrimEnd(" "c, ","c)
                     End If
                     sQry = sQry & String.Format(" where {0}", sCols(1))
                     db_Merge = db_Exec(DGTree, sQry, False)
@@ -998,8 +1001,8 @@ InserRec: db_Merge = 0
                 Sequ.iNextID += 1
             Else
                 sTemp = db_Select(0, String.Format("select NEXT_ID from SEQUEN where SEQU='{0}'", sSequ))
-                ' An empty read falls back to the MINGEN sequence.
-                If sTemp = "" Then
+                ' An empty read falls back to the MINGEN sequence; an empty MINGEN read fails below.
+                If sTemp = "" AndAlso sSequ <> "MINGEN" Then
                     db_NextID = db_NextID()
                     Exit Function
                 Else

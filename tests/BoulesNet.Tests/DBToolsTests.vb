@@ -68,6 +68,21 @@ Public Class DBToolsTests
         Assert.Equal(iCach + 1, sIDs.Distinct.Count)
         Assert.All(sIDs, Sub(sID) Assert.True(IsID(sID), sID))
         Assert.True(CLng(db_Select(0, "select NEXT_ID from SEQUEN where SEQU='MINGEN'")) > CLng(sIDs.Last.Substring(16, 7)))
+        ' Without its row, MINGEN ends in the error path once its block is spent.
+        db_Exec(0, "update SEQUEN set SEQU='MINGEN0' where SEQU='MINGEN'")
+        Try
+            Assert.Throws(Of ApplicationException)(Sub() Enumerable.Range(0, iCach + 1).Select(Function(i) db_NextID()).ToList())
+        Finally
+            db_Exec(0, "update SEQUEN set SEQU='MINGEN' where SEQU='MINGEN0'")
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Merge_UpdatesTheRowItFinds()
+        db_Exec(0, "insert into TDBTOOLS(ID,NOM) values ('m','Ann')")
+        ' The column list ends with ID, which is not updated.
+        db_Exec(0, "merge into TDBTOOLS (ID='m') set (NOM,ID) values ('Bob','m')")
+        Assert.Equal("Bob", db_Select(0, "select NOM from TDBTOOLS where ID='m'"))
     End Sub
 
     <Fact>
