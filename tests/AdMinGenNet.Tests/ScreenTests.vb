@@ -56,15 +56,6 @@ Public Class ScreenTests
         Assert.Equal(iCount, db_SelectCount(0, sTable))
     End Sub
 
-    Private Shared Sub WaitFor(bDone As Func(Of Boolean))
-        Dim dEnd As Date = Now.AddSeconds(30)
-        Do Until bDone() OrElse Now > dEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(bDone())
-    End Sub
-
     <Fact>
     Public Sub LoginWithTheShippedDataEndsInTheExpiryMessage()
         TestSession.Start()

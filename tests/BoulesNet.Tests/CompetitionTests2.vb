@@ -425,19 +425,11 @@ Public Class CompetitionTests2
         Dim f As FBOULE09 = Assert.IsType(Of FBOULE09)(Open("FBOULE09", sConc))
         ' Without the report's place the run fails, and is not offered for sending.
         Click(f.btnFTPGenerer)
-        Dim dEnd As Date = Now.AddSeconds(30)
-        Do Until f.btnFTPGenerer.Enabled OrElse Now > dEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        WaitFor(Function() f.btnFTPGenerer.Enabled)
         Assert.Equal(Trad("Traitement stoppé !"), f.lblGenererFichier.Text)
         db_Exec(0, $"insert into CONRAP(ID,ID_CONCOURS,LIEU) values ({db_NextID("CONRAP")},{sConc},'Genève')")
         Click(f.btnFTPGenerer)
-        dEnd = Now.AddSeconds(30)
-        Do Until f.btnFTPGenerer.Enabled OrElse Now > dEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        WaitFor(Function() f.btnFTPGenerer.Enabled)
         ' Propaganda, seniors, triplette, pools, not mitigated; the four teams of the club.
         Assert.Contains("Data=CP¤S¤T¤P4¤NM", f.txtFichResu.Text)
         Assert.Contains("Equi=4", f.txtFichResu.Text)

@@ -104,11 +104,7 @@ Public Class DuplicationTests
         Click(f6.btnResuInet)
         Dim f As FBOULE09 = Assert.IsType(Of FBOULE09)(fDescG(b).Frm)
         Click(f.btnFTPGenerer)
-        Dim dEnd As Date = Now.AddSeconds(30)
-        Do Until f.btnFTPGenerer.Enabled OrElse Now > dEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
+        WaitFor(Function() f.btnFTPGenerer.Enabled)
         Dim sLines() As String = f.txtFichResu.Text.Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
         Dim sKeys As String = String.Join(",", sLines.SkipWhile(Function(s) s <> "[A]").Skip(1).TakeWhile(Function(s) Not s.StartsWith("[")) _
                                                      .Select(Function(s) s.Split("="c)(0)).Where(Function(s) IsNumeric(s)))

@@ -26,15 +26,6 @@ Public Class FrameworkTests
         Click(Main.btnUnlock)
     End Sub
 
-    Private Shared Sub WaitFor(bDone As Func(Of Boolean))
-        Dim dEnd As Date = Now.AddSeconds(30)
-        Do Until bDone() OrElse Now > dEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-        Assert.True(bDone())
-    End Sub
-
     <Fact>
     Public Sub MainMenusAndToolBarAreBuiltFromTheSeed()
         TestSession.Start()

@@ -193,6 +193,16 @@ Friend Module TestSession
         Next
     End Sub
 
+    ''' <summary>Lets the window run until bDone holds, for at most 30 seconds.</summary>
+    Public Sub WaitFor(bDone As Func(Of Boolean))
+        Dim dEnd As Date = Now.AddSeconds(30)
+        Do Until bDone() OrElse Now > dEnd
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Assert.True(bDone())
+    End Sub
+
     ''' <summary>Hands a window message to a control as the system does on user input.</summary>
     Public Sub Send(oCtl As Control, iMsg As Integer, iWParam As Integer, iLParam As Integer)
         Dim m As Message = Message.Create(oCtl.Handle, iMsg, New IntPtr(iWParam), New IntPtr(iLParam))
